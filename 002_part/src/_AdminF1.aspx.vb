@@ -1,0 +1,426 @@
+Imports System.Data.OleDb
+
+Partial Public Class _AdminF1
+    Inherits System.Web.UI.Page
+
+
+    ''' <summary>
+    ''' Records the documents as checked and passing. It sets Pass9 and S_Expert_Code_5 to "T".
+    ''' Apart from those two values and the message, it is the same as ButtonNoConfirm_Click, so
+    ''' keep the two in step.
+    ''' </summary>
+    Protected Sub ButtonConfirm_Click(sender As Object, e As EventArgs)
+        ' ******************************************************** พบข้อผิดพลาดที่เกิดจาก BUG ของ VB.net  ของชื่อตัวแปร PARAMETER ที่แตกต่างจาก Oracle ********************************************************
+        ' ********************************************************************************************************************************************************************************************
+        Dim mycon As freshy4dbform
+        Dim i4dbName As String = ""
+        Dim P4passwd As String = ""
+        Dim P4table As String = ""
+        Dim i4mytb As Integer
+        Dim i4tableName As String = ""
+
+        ' START ROTIN
+        
+        i4mytb = RadioButtonMO.SelectedIndex
+        ' Index 0 selects the grade 3 database. Any other index, including -1 when nothing is
+        ' selected, falls through to grade 4.
+        If i4mytb = 0 Then
+            i4dbName = "~/freshydata/databases/FreshyForm3.accdb"
+            P4passwd = "<DB_PASSWORD_F3>"
+            P4table = "StudentF3"
+            i4tableName = "3"
+        Else
+            i4dbName = "~/freshydata/databases/FreshyForm4.accdb"
+            P4passwd = "<DB_PASSWORD_F4>"
+            P4table = "StudentF4"
+            i4tableName = "4"
+        End If
+        '    ****** Open mY DataBase *********
+        mycon = New freshy4dbform(Server.MapPath(i4dbName))
+        mycon.Password = P4passwd
+
+        Dim Pcmd As OleDbCommand
+        Dim UpData As String
+        ' The table name is joined into the SQL text because it cannot be passed as a parameter.
+        ' It only ever takes one of the two fixed values above.
+        UpData = "Update " & P4table & " Set Paper1_OK=@P1,Paper2_OK=@P2,Paper3_OK=@P3,Paper4_OK=@P4,Paper5_OK=@P5,Paper6_OK=@P6,Paper7_OK=@P7,Paper8_OK=@P8,Paper9_OK=@P9,Pass9=@P10,S_Expert_Code_5=@P11,UpdateTime=@P12 Where Admit_Counter=@P13"
+        Pcmd = mycon.CreateCommand(UpData)
+        ' There is one type letter per placeholder, in the order @P1..@P13 appear in the SQL. OLE
+        ' DB binds parameters by position, not by name. Adding or moving a column means changing
+        ' this string at the same position.
+        mycon.CreateParameter(Pcmd, "BBBBBBBBBTTTI")
+        '  เริ่มต้นกำหนดข้อมูล 
+
+        Pcmd.Parameters("@P1").Value = BooleanIS(RadioButtonPict1.SelectedIndex)
+        Pcmd.Parameters("@P2").Value = BooleanIS(RadioButtonPict2.SelectedIndex)
+        Pcmd.Parameters("@P3").Value = BooleanIS(RadioButtonPict3.SelectedIndex)
+        Pcmd.Parameters("@P4").Value = BooleanIS(RadioButtonPict4.SelectedIndex)
+        Pcmd.Parameters("@P5").Value = BooleanIS(RadioButtonPict5.SelectedIndex)
+        Pcmd.Parameters("@P6").Value = BooleanIS(RadioButtonPict6.SelectedIndex)
+        Pcmd.Parameters("@P7").Value = BooleanIS(RadioButtonPict7.SelectedIndex)
+        Pcmd.Parameters("@P8").Value = BooleanIS(RadioButtonPict8.SelectedIndex)
+        Pcmd.Parameters("@P9").Value = BooleanIS(RadioButtonPict9.SelectedIndex)
+        Pcmd.Parameters("@P10").Value = "T"
+        Pcmd.Parameters("@P11").Value = "T"
+        ' Adding 543 to the year gives the Buddhist Era year, so 2016 is stored as 2559. The value
+        ' is text in the form "dd/MM/yyyy HH:mm ss", with a space before the seconds, as in the
+        ' example.
+        Pcmd.Parameters("@P12").Value = digit2(Now.Day) & "/" & digit2(Now.Month) & "/" & digit2(Now.Year + 543) & " " & DateTime.Now.ToString("HH:mm ss")   '   2/08/2559 16:09 05
+        Pcmd.Parameters("@P13").Value = Admit_Counter.Text.ToString()
+        Dim nNumbUpd As Integer
+        nNumbUpd = mycon.Execute(Pcmd)
+        ' Only -1 is treated as a failure. Any other result, zero included, shows the success
+        ' message.
+        If nNumbUpd = -1 Then
+            Message(Me.Page, "ไม่สามารถบันทึกผลการตรวจสอบเอกสารหลักฐานนักเรียนขอสมัคร  [" + _
+                    DropPrefix.Text.ToString() + _
+                    TextFirstName.Text.ToString() + "  " + _
+                    TextLastName.Text.ToString() + "]\nตรวจสอบข้อมูล Fail")
+        Else
+            Message(Me.Page, "บันทึกผลการตรวจสอบ [ผ่าน] เอกสารหลักฐานนักเรียนขอสมัคร  [" + _
+                    DropPrefix.Text.ToString() + _
+                    TextFirstName.Text.ToString() + "  " + _
+                    TextLastName.Text.ToString() + "]\nตรวจสอบข้อมูล OK")
+        End If
+
+    End Sub
+    ''' <summary>
+    ''' Item 0 of each document radio list means the document is present. Any other index, including
+    ''' -1 for no selection, is stored as False.
+    ''' </summary>
+    Private Function BooleanIS(nSelect As Integer) As Boolean
+        Dim xchk As Boolean = False
+        If nSelect = 0 Then
+            xchk = True
+        End If
+        Return xchk
+    End Function
+    Protected Sub DropPINX_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DropPINX.SelectedIndexChanged
+        Dim Pin As String = DropPINX.SelectedValue.ToString()
+        ReloadData(Pin)
+    End Sub
+    Protected Sub DropPINY_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DropPINY.SelectedIndexChanged
+        Dim Pin As String = DropPINY.SelectedValue.ToString()
+        ReloadData(Pin)
+    End Sub
+
+    ''' <summary>
+    ''' Saves the corrected application with the PIN from TextPIN0 as the key. If that succeeds, it
+    ''' sets PassX and the reform status by Admit_Counter.
+    ''' </summary>
+    Protected Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click
+        ' [2] ************* เขียนสั่ง UPDATE เพื่อบันทึกข้อมูลใบสมัครรายคน   Reformed Form data  ***************
+        '  เชค ความถูกต้อง
+        ' What IT ADDRESS
+        Dim IP as String = "xxx.xxx.xxx.xxx"
+        ' X-Forwarded-For is used first and may hold a comma-separated list of addresses, which is
+        ' stored as is. In VB, a header that is absent (Nothing) also equals "", so the fallback
+        ' covers both cases.
+        IP = Request.ServerVariables("HTTP_X_FORWARDED_FOR")
+        If (IP = "") Then
+            IP = Request.ServerVariables("REMOTE_ADDR")
+        End If
+        Dim File101 as Boolean = True
+        ' This is the PIN the record was loaded with, and it is the WHERE key. TextPIN holds the
+        ' new value written to the PIN column. Keeping them separate lets the PIN be corrected
+        ' without losing the row.
+        Dim P4PIN as String = TextPIN0.Text.ToString().Trim()
+        Dim P4dbName As String = ""
+        Dim P4passwd As String = ""
+        Dim P4table As String = ""
+        Dim i4tableName As String = ""
+
+        ' Here the grade comes from the XMO hidden value, not RadioButtonMO. "0" selects grade 3,
+        ' and anything else selects grade 4.
+        If XMO.Value = "0" Then
+            P4dbName = "~/freshydata/databases/FreshyForm3.accdb"
+            P4passwd = "<DB_PASSWORD_F3>"
+            P4table = "StudentF3"
+            i4tableName = "3"
+        Else
+            P4dbName = "~/freshydata/databases/FreshyForm4.accdb"
+            P4passwd = "<DB_PASSWORD_F4>"
+            P4table = "StudentF4"
+            i4tableName = "4"
+        End If
+        ' An empty key PIN skips the update entirely and shows the "not saved" message.
+        If CheckBlankData() And File101 And Not (P4PIN = "") Then
+
+            Dim UCaption As String = ""
+            '     ****** Open mY DataBase *********
+            Dim mycon As freshy4dbform = New freshy4dbform(Server.MapPath(P4dbName))
+            mycon.Password = P4passwd
+
+            '        *************** UPDAT DATA **************
+            Dim UpData as string
+            UPData = "Update " & P4table & " Set FIRSTNAME=@P1,LASTNAME=@P2,NICKNAME=@P3,EnglishNAME=@P4,PIN=@P5,BIRTHDAY=@P6,AdType=@P7,Program_Code=@P8,PROGRAM=@P9,PREFIX=@P10,Blood_Group=@P11,Talent=@P12,Mobile=@P13,E_Mail=@P14," & _
+                                             "ExSCH_NAME=@P15,ExSCH_AMPHUR=@P16,ExSCH_PROVINCE=@P17,ExEDBE=@P18,ClientIP=@P19,SEX=@P20,RELIGION=@P21,Race=@P22,Nationality=@P23,CRIPPLE=@P24,Talent_Code=@P25,Weight=@P26,Height=@P27,Home_ID=@P28,P_HOME=@P29,p_village=@P30,P_NO=@P31,P_GROUP=@P32,P_SOI=@P33,P_STREET=@P34,P_TUMBOL=@P35,P_AMPHUR=@P36," & _
+                                             "P_PROVINCE=@P37,P_ZIP=@P38,P_PHONE=@P39,Latitude=@P40,Longitude=@P41,AdService=@P42,TRAVELBY=@P43,S_HM_FAR=@P44,S_HM_TravelFee=@P45,S_HM_TravelTime=@P46," & _
+                                             "BTAMBOL=@P47,BAMPHUR=@P48,BPROVINCE=@P49,BHOSPITAL=@P50,Home_Related=@P51,School_Related=@P52,House_Code=@P53,F_PIN=@P54,F_NAME=@P55,F_Occupation=@P56,F_EARN=@P57,F_Mobile=@P58,F_Cripple=@P59,M_PIN=@P60,M_NAME=@P61,M_Occupation=@P62,M_EARN=@P63,M_Mobile=@P64,M_Cripple=@P65,A_PIN=@P66,A_NAME=@P67,A_Occupation=@P68,A_EARN=@P69,A_Mobile=@P70,A_Relative=@P71,A_Cripple=@P72," & _
+                                             "FM_Status=@P73,A_Relation=@P74,ChkData=@P75,UpdateTime=@P76,DATE_ReForm=@P77,Admit_Reform_Status=@P78,ExSCH_TUMBOL=@P79,ComeInDay=@P80,EPREFIX=@P81,EFIRSTNAME=@P82,ELASTNAME=@P83 Where PIN=@P84"
+            Dim DBpcm As OleDbCommand
+            DBpcm = mycon.CreateCommand(UpData)
+            ' There are 84 type letters, one per placeholder @P1..@P84, in SQL order, because
+            ' binding is positional. The letters and the SET list must be edited together.
+            mycon.CreateParameter(DBpcm, "TTTTTTTTTTTTTTTTTTTIIIIIISSTTTTTTTTTTTTTTIISSSTTTTIIITTISTITTISTITTISTTIIITTTTTTTTTT")  ' 84
+            ' EnglishNAME is the English prefix, first name, two spaces and last name joined. It
+            ' is built from the same fields that are also saved separately as @P81..@P83.
+            UCaption = TextEPREFIX.Text.ToString() + TextEFirstName.Text.ToString() + "  " + TextELastName.Text.ToString()
+            DBpcm.Parameters("@P1").Value = TextFirstName.Text.ToString()       ' FIRSTNAME
+            DBpcm.Parameters("@P2").Value = TextLastName.Text.ToString()
+            DBpcm.Parameters("@P3").Value = TextNICKNAME.Text.ToString()
+            DBpcm.Parameters("@P4").Value = UCaption
+
+            DBpcm.Parameters("@P5").Value = TextPIN.Text.ToString()
+            DBpcm.Parameters("@P6").Value = TextBirthDay.Text.ToString()
+            ' Each selection is copied into a label before it is bound, so the page shows the
+            ' values that were saved.
+            LblAdType.Text = DropAdType.SelectedValue.ToString()
+            DBpcm.Parameters("@P7").Value = LblAdType.Text
+            lblProgram.Text = DropProgram.SelectedValue.ToString()
+            lblPrograms.Text = DropProgram.SelectedItem.ToString()
+            DBpcm.Parameters("@P8").Value = lblProgram.Text
+            ' Program_Code stores the selected value and PROGRAM stores the visible item text.
+            DBpcm.Parameters("@P9").Value = lblPrograms.Text
+            lblPrefix.Text = DropPrefix.Text.ToString()
+            DBpcm.Parameters("@P10").Value = lblPrefix.Text
+            ' Blood_Group stores the item text, not its value.
+            DBpcm.Parameters("@P11").Value = DropBlood.SelectedItem.ToString()
+            DBpcm.Parameters("@P12").Value = TextTalent.Text.ToString()
+            DBpcm.Parameters("@P13").Value = TextMobile.Text.ToString()
+            DBpcm.Parameters("@P14").Value = TextE_Mail.Text.ToString()    '    E_mail
+            DBpcm.Parameters("@P15").Value = TextSCH_NAME.Text.ToString()
+            DBpcm.Parameters("@P16").Value = TextSCH_Amphur.Text.ToString()
+            DBpcm.Parameters("@P17").Value = TextSCH_Province.Text.ToString()
+            DBpcm.Parameters("@P18").Value = TextExEDBE.Text.ToString()
+            DBpcm.Parameters("@P19").Value = IP
+            
+            lblSex.Text = RadioButtonList1.SelectedValue.ToString()
+
+            DBpcm.Parameters("@P20").Value = lblSex.Text
+            lblReligion.Text = DropReligion.SelectedValue.ToString()
+            lblRace.Text = DropRace.SelectedValue.ToString()
+            lblNationality.Text = DropNationality.SelectedValue.ToString()
+            lblCRIPPLE.Text = DropCRIPPLE.SelectedValue.ToString()
+            lblTalent.Text = DropTalent.SelectedValue.ToString()
+            DBpcm.Parameters("@P21").Value = lblReligion.Text
+            DBpcm.Parameters("@P22").Value = lblRace.Text
+            DBpcm.Parameters("@P23").Value = lblNationality.Text
+            DBpcm.Parameters("@P24").Value = lblCRIPPLE.Text
+            DBpcm.Parameters("@P25").Value = lblTalent.Text
+            DBpcm.Parameters("@P26").Value = NumbWeight.Text.ToString()
+            DBpcm.Parameters("@P27").Value = NumbHeight.Text.ToString()
+
+            DBpcm.Parameters("@P28").Value = TextHome_ID.Text.ToString()
+            DBpcm.Parameters("@P29").Value = TextP_HOME.Text.ToString()
+            DBpcm.Parameters("@P30").Value = TextP_VILLAGE.Text.ToString()
+            DBpcm.Parameters("@P31").Value = TextP_NO.Text.ToString()
+            DBpcm.Parameters("@P32").Value = TextP_GROUP.Text.ToString()
+            DBpcm.Parameters("@P33").Value = TextSoi.Text.ToString()
+            DBpcm.Parameters("@P34").Value = TextStreet.Text.ToString()
+            DBpcm.Parameters("@P35").Value = TextP_TUMBOL.Text.ToString()
+            DBpcm.Parameters("@P36").Value = TextP_AMPHUR.Text.ToString()
+            '(11)        P_PROVINCE,P_ZIP, P_PHONE, Latitude, Longitude, AdService, TRAVELBY, S_HM_FAR, S_HM_TravelFee, S_HM_TravelTime,
+            DBpcm.Parameters("@P37").Value = TextP_PROVINC.Text.ToString()
+            DBpcm.Parameters("@P38").Value = TextP_ZIP.Text.ToString()
+            DBpcm.Parameters("@P39").Value = TextP_PHONE.Text.ToString()
+            DBpcm.Parameters("@P40").Value = TextLatitude.Text.ToString()
+            DBpcm.Parameters("@P41").Value = TextLongitude.Text.ToString()
+            lblAdservice.Text = RadioButtonList2.SelectedValue.ToString()
+            DBpcm.Parameters("@P42").Value = lblAdservice.Text
+            lblTRAVELBY.Text = DropTRAVELBY.SelectedValue.ToString()
+            DBpcm.Parameters("@P43").Value = lblTRAVELBY.Text
+            DBpcm.Parameters("@P44").Value = NumbS_HM_FAR.Text.ToString()
+            DBpcm.Parameters("@P45").Value = NumbS_HM_TravelFee.Text.ToString()
+            DBpcm.Parameters("@P46").Value = NumbS_HM_TravelTime.Text.ToString()
+
+            '(4)        BTAMBOL,BAMPHUR,BPROVINCE,BHOSPITAL
+            DBpcm.Parameters("@P47").Value = TextBTambol.Text.ToString()
+            DBpcm.Parameters("@P48").Value = TextBAmphur.Text.ToString()
+            DBpcm.Parameters("@P49").Value = TextBProvince.Text.ToString()
+            DBpcm.Parameters("@P50").Value = TextBHospital.Text.ToString()
+            '              Home_Related , School_Related ,House_Code,F_PIN,F_NAME,F_Occupation,F_EARN,F_Mobile,F_Cripple ,M_PIN,M_NAME,M_Occupation,M_EARN,M_Mobile,M_Cripple,A_PIN,A_NAME,A_Occupation,A_EARN,
+            '                   A_Mobile, A_Relative, A_Cripple
+            DBpcm.Parameters("@P51").Value = NumbHome_Related.Text.ToString()
+            DBpcm.Parameters("@P52").Value = NumbSchool_Related.Text.ToString()
+            lblHouseCode.Text = DropHouseCode.SelectedValue.ToString()
+            DBpcm.Parameters("@P53").Value = lblHouseCode.Text
+            lblF_Occupation.Text = DropF_Occupation.SelectedValue.ToString()
+            lblF_CRIPPLE.Text = DropF_CRIPPLE.SelectedValue.ToString()
+            DBpcm.Parameters("@P54").Value = TextF_PIN.Text.ToString()
+            DBpcm.Parameters("@P55").Value = TextF_NAME.Text.ToString()
+            DBpcm.Parameters("@P56").Value = lblF_Occupation.Text
+            DBpcm.Parameters("@P57").Value = NumbF_EARN.Text.ToString()
+            DBpcm.Parameters("@P58").Value = TextF_MOBILE.Text.ToString()
+            DBpcm.Parameters("@P59").Value = lblF_CRIPPLE.Text
+            lblM_Occupation.Text = DropM_Occupation.SelectedValue.ToString()
+            lblM_CRIPPLE.Text = DropM_CRIPPLE.SelectedValue.ToString()
+            DBpcm.Parameters("@P60").Value = TextM_PIN.Text.ToString()
+            DBpcm.Parameters("@P61").Value = TextM_NAME.Text.ToString()
+            DBpcm.Parameters("@P62").Value = lblM_Occupation.Text
+            DBpcm.Parameters("@P63").Value = NumbM_EARN.Text.ToString()
+            DBpcm.Parameters("@P64").Value = TextM_MOBILE.Text.ToString()
+            DBpcm.Parameters("@P65").Value = lblM_CRIPPLE.Text
+            lblA_Occupation.Text = DropA_Occupation.SelectedValue.ToString()
+            lblA_CRIPPLE.Text = DropA_CRIPPLE.SelectedValue.ToString()
+            DBpcm.Parameters("@P66").Value = TextA_PIN.Text.ToString()
+            DBpcm.Parameters("@P67").Value = TextA_NAME.Text.ToString()
+            DBpcm.Parameters("@P68").Value = lblA_Occupation.Text
+            DBpcm.Parameters("@P69").Value = NumbA_EARN.Text.ToString()
+            DBpcm.Parameters("@P70").Value = TextA_MOBILE.Text.ToString()
+            DBpcm.Parameters("@P71").Value = RadioRelative.SelectedItem.ToString()
+            DBpcm.Parameters("@P72").Value = lblA_CRIPPLE.Text
+            lblFM_Status.Text = DropFM_Status.SelectedValue.ToString()
+            DBpcm.Parameters("@P73").Value = lblFM_Status.Text
+            lblA_Relation.Text = DropA_Relation.SelectedValue.ToString()
+            '        A_Relation, ChkData,  UpdateTime,DATE_ReForm,Admit_Reform_Status
+            DBpcm.Parameters("@P74").Value = lblA_Relation.Text
+            Dim nPINName as String = ""
+            ' The PIN and names are trimmed here, although the name columns above are saved
+            ' untrimmed.
+            nPINName = CreateChkData(TextPIN.Text.ToString().Trim(), TextFirstName.Text.ToString().Trim(), TextLastName.Text.ToString().Trim())     '   pin => ชื่อ สกุล
+            L75.Text = nPINName.ToString()
+
+            ' This has the same Buddhist Era timestamp format as the document check, for example
+            ' "02/08/2559 16:09 05".
+            L76.Text = Me.digit2(Now.Day) & "/" & Me.digit2(Now.Month) & "/" & Me.digit2(Now.Year + 543) & " " & DateTime.Now.ToString("HH:mm ss")
+            ' Admit_Reform_Status is written as "0" here. After a successful save, the second
+            ' update sets it from DDLReForm. Because it runs later, the DDLReForm value is the one
+            ' that stays.
+            L78.Text = "0"
+            DBpcm.Parameters("@P75").Value = L75.Text.ToString()                'ChkData
+            DBpcm.Parameters("@P76").Value = L76.Text.ToString()
+            ' DATE_ReForm is written back from the label as it stands and is not regenerated on
+            ' save.
+            DBpcm.Parameters("@P77").Value = L77.Text.ToString()
+            DBpcm.Parameters("@P78").Value = L78.Text.ToString()              ' Admit_Reform_Status
+            DBpcm.Parameters("@P79").Value = TextSCH_Tumbol.Text.ToString()
+            DBpcm.Parameters("@P80").Value = DropComeInDay.Text.ToString()
+            DBpcm.Parameters("@P81").Value = TextEPREFIX.Text.ToString()
+            DBpcm.Parameters("@P82").Value = TextEFirstName.Text.ToString()
+            DBpcm.Parameters("@P83").Value = TextELastName.Text.ToString()
+            ' The WHERE key is the original PIN, not the edited TextPIN value in @P5.
+            DBpcm.Parameters("@P84").Value = P4PIN
+            Dim nNumbUpd As Integer
+            nNumbUpd = mycon.Execute(DBpcm)
+            ' Only -1 counts as a failure. In that case the PassX update is not attempted.
+            If nNumbUpd = -1 Then
+                Message(Me.Page, "ไม่สามารถบันทึกใบสมัครของ  [" + DropPrefix.Text.ToString() + _
+                                 TextFirstName.Text.ToString() + "  " + _
+                                 TextLastName.Text.ToString() + "]\nพบปัญหาจากข้อมูล")
+            Else
+                '    PASS X and Reformed Data
+                Dim mycon4P4P4 As freshy4dbform
+                ' This is a second connection to the same database file and password, used only
+                ' for the status update.
+                mycon4P4P4 = New freshy4dbform(Server.MapPath(P4dbName))
+                mycon4P4P4.Password = P4passwd
+                Dim PpcmP2 As OleDbCommand
+                Dim UpPassX As String
+                ' This update is keyed by Admit_Counter, while the first one used PIN. Both keys
+                ' must point to the same row for the status to land on the saved application.
+                UpPassX = "Update " & P4table & " Set PassX=@P1,Admit_Reform_Status=@P2 Where Admit_Counter=@P3"
+                PpcmP2 = mycon4P4P4.CreateCommand(UpPassX)
+                ' There is one type letter per placeholder, in order: @P1, @P2, @P3.
+                mycon4P4P4.CreateParameter(PpcmP2, "TTI")
+                '  เริ่มต้นกำหนดข้อมูล 
+                LblPassX.Text = DDLPassX.SelectedValue.ToString()
+                LblReform.Text = DDLReForm.SelectedValue.ToString()
+                PpcmP2.Parameters("@P1").Value = LblPassX.Text
+                PpcmP2.Parameters("@P2").Value = LblReform.Text
+                PpcmP2.Parameters("@P3").Value = Admit_Counter.Text.ToString()
+                Dim nNumbUpdP2 As Integer
+                nNumbUpdP2 = mycon4P4P4.Execute(PpcmP2)
+                ' A failure here shows its own message. The completion message below is still
+                ' shown after it.
+                If nNumbUpdP2 = -1 Then
+                    Message(Me.Page, "ไม่สามารถปรับสถานะการสมัคร  [" & LblPassX.Text & "-" & LblReform.Text & "]")
+                End If
+
+                Message(Me.Page, "บันทึกปรับปรุงใบสมัครชุด PreForm ของ  [" & _
+                        TextPIN.Text.ToString() + "]\n" + _
+                        DropPrefix.Text.ToString() + _
+                        TextFirstName.Text.ToString() + "  " + _
+                        TextLastName.Text.ToString() + "\nเสร็จเรียบร้อยแล้ว..")
+
+            End If
+        Else
+            Message(Me.Page, "ไม่บันทึกปรับปรุงใบสมัครชุด PreForm ของ  [" + TextPIN.Text.ToString() + "]\n" + _
+                    DropPrefix.Text.ToString() + _
+                    TextFirstName.Text.ToString() + "  " + _
+                    TextLastName.Text.ToString() + "\nตรวจสอบเสร็จเรียบร้อยแล้วบันทึกใหม่..")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Records the documents as checked but failing, with Pass9 and S_Expert_Code_5 set to "F".
+    ''' Otherwise it matches ButtonConfirm_Click.
+    ''' </summary>
+    Protected Sub ButtonNoConfirm_Click(sender As Object, e As EventArgs)
+        ' ******************************************************** พบข้อผิดพลาดที่เกิดจาก BUG ของ VB.net  ของชื่อตัวแปร PARAMETER ที่แตกต่างจาก Oracle ********************************************************
+        ' ********************************************************************************************************************************************************************************************
+        Dim mycon As freshy4dbform
+        Dim i4dbName As String = ""
+        Dim P4passwd As String = ""
+        Dim P4table As String = ""
+        Dim i4mytb As Integer
+        Dim i4tableName As String = ""
+
+        ' START ROTIN
+        i4mytb = RadioButtonMO.SelectedIndex
+        ' Index 0 selects grade 3. Any other index, including -1, selects grade 4.
+        If i4mytb = 0 Then
+            i4dbName = "~/freshydata/databases/FreshyForm3.accdb"
+            P4passwd = "<DB_PASSWORD_F3>"
+            P4table = "StudentF3"
+            i4tableName = "3"
+        Else
+            i4dbName = "~/freshydata/databases/FreshyForm4.accdb"
+            P4passwd = "<DB_PASSWORD_F4>"
+            P4table = "StudentF4"
+            i4tableName = "4"
+        End If
+        '    ****** Open mY DataBase *********
+        mycon = New freshy4dbform(Server.MapPath(i4dbName))
+        mycon.Password = P4passwd
+
+        Dim Pcmd As OleDbCommand
+        Dim UpData As String
+        UpData = "Update " & P4table & " Set Paper1_OK=@P1,Paper2_OK=@P2,Paper3_OK=@P3,Paper4_OK=@P4,Paper5_OK=@P5,Paper6_OK=@P6,Paper7_OK=@P7,Paper8_OK=@P8,Paper9_OK=@P9,Pass9=@P10,S_Expert_Code_5=@P11,UpdateTime=@P12 Where Admit_Counter=@P13"
+        Pcmd = mycon.CreateCommand(UpData)
+        ' Positional binding applies here too. The type letters must follow @P1..@P13 in SQL
+        ' order.
+        mycon.CreateParameter(Pcmd, "BBBBBBBBBTTTI")
+        '  เริ่มต้นกำหนดข้อมูล 
+
+        Pcmd.Parameters("@P1").Value = BooleanIS(RadioButtonPict1.SelectedIndex)
+        Pcmd.Parameters("@P2").Value = BooleanIS(RadioButtonPict2.SelectedIndex)
+        Pcmd.Parameters("@P3").Value = BooleanIS(RadioButtonPict3.SelectedIndex)
+        Pcmd.Parameters("@P4").Value = BooleanIS(RadioButtonPict4.SelectedIndex)
+        Pcmd.Parameters("@P5").Value = BooleanIS(RadioButtonPict5.SelectedIndex)
+        Pcmd.Parameters("@P6").Value = BooleanIS(RadioButtonPict6.SelectedIndex)
+        Pcmd.Parameters("@P7").Value = BooleanIS(RadioButtonPict7.SelectedIndex)
+        Pcmd.Parameters("@P8").Value = BooleanIS(RadioButtonPict8.SelectedIndex)
+        Pcmd.Parameters("@P9").Value = BooleanIS(RadioButtonPict9.SelectedIndex)
+        Pcmd.Parameters("@P10").Value = "F"
+        Pcmd.Parameters("@P11").Value = "F"
+        ' The year is stored in the Buddhist Era, for example 2016 becomes 2559.
+        Pcmd.Parameters("@P12").Value = digit2(Now.Day) & "/" & digit2(Now.Month) & "/" & digit2(Now.Year + 543) & " " & DateTime.Now.ToString("HH:mm ss")   '   2/08/2559 16:09 05
+        Pcmd.Parameters("@P13").Value = Admit_Counter.Text.ToString()
+        Dim nNumbUpd As Integer
+        nNumbUpd = mycon.Execute(Pcmd)
+        ' Only -1 is reported as a failure. Any other result shows the success message.
+        If nNumbUpd = -1 Then
+            Message(Me.Page, "ไม่สามารถบันทึกผลการตรวจสอบเอกสารหลักฐานนักเรียนขอสมัคร  [" + _
+                    DropPrefix.Text.ToString() + _
+                    TextFirstName.Text.ToString() + "  " + _
+                    TextLastName.Text.ToString() + "]\nตรวจสอบข้อมูล Fail")
+        Else
+            Message(Me.Page, "บันทึกผลการตรวจสอบ [ไม่ผ่าน] เอกสารหลักฐานนักเรียนขอสมัคร  [" + _
+                    DropPrefix.Text.ToString() + _
+                    TextFirstName.Text.ToString() + "  " + _
+                    TextLastName.Text.ToString() + "]\nตรวจสอบข้อมูล OK")
+        End If
+
+    End Sub
+End Class

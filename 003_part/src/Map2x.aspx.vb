@@ -1,0 +1,37 @@
+Partial Public Class _map1X
+    Inherits System.Web.UI.Page
+    Public FromLatitude As String = ""
+    Public FromLongitude As String = ""
+    Public ToLatitude As String = ""
+    Public ToLongitude As String = ""
+    Public FromToStr As String = ""
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim SCH3 As String = Request.QueryString("C")
+        Dim SCH2 As String = Request.QueryString("S")
+        Dim N1, E1 As String
+        N1 = Request.QueryString("N")
+        E1 = Request.QueryString("E")
+
+        FromLatitude = N1 : FromLongitude = E1
+        ToLatitude = N1 : ToLongitude = E1
+        FromToStr = Server.HtmlEncode(SCH2) & "<br/>" & Server.HtmlEncode(SCH3)
+        Label1.Text = Server.HtmlEncode("แผนที่ตั้ง  " & SCH2 & "  " & SCH3)
+        Label2.Text = Server.HtmlEncode("[" & N1 & "," & E1 & "]")
+
+        SchoolName.Value = SCH2
+        SchoolCode.Value = SCH3
+
+    End Sub
+    Public Function cutnullstring(ByVal ystr As String) As String
+        Dim xstr As String = "-"
+        If IsDBNull(ystr) = False Then xstr = ystr.ToString.Trim
+        cutnullstring = xstr
+    End Function
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        If hlatitude.Value.ToString <> "" And hlongitude.Value.ToString <> "" Then
+
+            Response.Redirect("MapToHome.aspx?C=" & "เส้นทางจากที่นี่ไป&S=" & SchoolName.Value.ToString & "&R=" & SchoolCode.Value.ToString & "&N1=" & hlatitude.Value.ToString & "&E1=" & hlongitude.Value.ToString & "&N2=" & ToLatitude & "&E2=" & ToLongitude)
+
+        End If
+    End Sub
+End Class
