@@ -52,8 +52,8 @@ Partial Class _AdminF1
     End Sub
 
     Private Function IsInFolder(ByVal filePath As String, ByVal virtualFolder As String) As Boolean
-        Dim baseDir As String = Path.GetFullPath(Server.MapPath(virtualFolder)).TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar)
-        Dim fileDir As String = Path.GetDirectoryName(Path.GetFullPath(filePath))
+        Dim baseDir As String = System.IO.Path.GetFullPath(Server.MapPath(virtualFolder)).TrimEnd(System.IO.Path.DirectorySeparatorChar, System.IO.Path.AltDirectorySeparatorChar)
+        Dim fileDir As String = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(filePath))
         Return String.Equals(fileDir, baseDir, StringComparison.OrdinalIgnoreCase)
     End Function
 

@@ -730,4 +730,17 @@ Partial Public Class _AdminF3
     '''</remarks>
     Protected WithEvents lblUpload5 As Global.System.Web.UI.WebControls.Label
 
+    Protected WithEvents docUpload4 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents docUpload5 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents docUpload6 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents docUpload7 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents docUpload8 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents docUpload9 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents ImageButton4 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton5 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton6 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton7 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton8 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton9 As Global.System.Web.UI.WebControls.ImageButton
+
 End Class

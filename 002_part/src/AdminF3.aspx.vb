@@ -688,4 +688,16 @@ Partial Class _AdminF3
 
     End Sub
 
+    ''' <summary>
+    ''' Shows the document images 1-9 and the photo of the PIN.
+    ''' </summary>
+    Protected Sub ReloadImage(ByVal txtPIN As String)
+        ShowStudentImages(Server, txtPIN, StudImage, New ImageButton() {ImageButton1, ImageButton2, ImageButton3, ImageButton4, ImageButton5, ImageButton6, ImageButton7, ImageButton8, ImageButton9})
+    End Sub
+
+    Private Sub Message(ByVal p As System.Web.UI.Page, ByVal str As String)
+        Dim s As String = "<script language=javascript> alert(""" + str + """) </script>"
+        p.Response.Write(s)
+    End Sub
+
 End Class

@@ -761,4 +761,63 @@ Partial Public Class ReFormMO1Upd
     '''</remarks>
     Protected WithEvents TextBHospital As Global.System.Web.UI.WebControls.TextBox
 
+    Protected WithEvents TextF_PIN As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextM_PIN As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextF_NAME As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextM_NAME As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents DropF_Occupation As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblF_Occupation As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents DropM_Occupation As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblM_Occupation As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents NumbF_EARN As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents NumbM_EARN As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextF_MOBILE As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextM_MOBILE As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents DropF_CRIPPLE As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblF_CRIPPLE As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents DropM_CRIPPLE As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblM_CRIPPLE As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents DropFM_Status As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblFM_Status As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents RadioRelative As Global.System.Web.UI.WebControls.RadioButtonList
+    Protected WithEvents DropA_Relation As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblA_Relation As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents TextA_PIN As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents NumbA_EARN As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextA_NAME As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextA_MOBILE As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents DropA_Occupation As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblA_Occupation As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents DropA_CRIPPLE As Global.System.Web.UI.WebControls.DropDownList
+    Protected WithEvents lblA_CRIPPLE As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents S1 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents S2 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents L75 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents ButtonSave As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents L76 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents L77 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents ClientIP As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents ButtonCancel As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents L78 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents LblDocCheck As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload1 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload2 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload3 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents ImageButton1 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton2 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton3 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents CheckBox1 As Global.System.Web.UI.WebControls.CheckBox
+    Protected WithEvents Label12 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents CheckBox2 As Global.System.Web.UI.WebControls.CheckBox
+    Protected WithEvents Label22 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents CheckBox3 As Global.System.Web.UI.WebControls.CheckBox
+    Protected WithEvents Label32 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload4 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload5 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload6 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents ImageButton4 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton5 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents ImageButton6 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents TextAd_Date As Global.System.Web.UI.WebControls.TextBox
+
 End Class

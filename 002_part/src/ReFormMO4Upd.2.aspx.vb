@@ -28,10 +28,10 @@ Partial Public Class ReFormMO4Upd
     End Sub
 
     Private Function StudDocumentFile(ByVal pin As String, ByVal index As Integer) As String
-        Dim baseDir As String = Path.GetFullPath(Server.MapPath("~/freshydata/studdocument/")).TrimEnd(Path.DirectorySeparatorChar)
-        If pin.IndexOfAny(Path.GetInvalidFileNameChars()) >= 0 Then Return Nothing
-        Dim fullName As String = Path.GetFullPath(Path.Combine(baseDir, pin & "_" & index.ToString & ".jpg"))
-        If Not String.Equals(Path.GetDirectoryName(fullName), baseDir, StringComparison.OrdinalIgnoreCase) Then Return Nothing
+        Dim baseDir As String = System.IO.Path.GetFullPath(Server.MapPath("~/freshydata/studdocument/")).TrimEnd(System.IO.Path.DirectorySeparatorChar)
+        If pin.IndexOfAny(System.IO.Path.GetInvalidFileNameChars()) >= 0 Then Return Nothing
+        Dim fullName As String = System.IO.Path.GetFullPath(System.IO.Path.Combine(baseDir, pin & "_" & index.ToString & ".jpg"))
+        If Not String.Equals(System.IO.Path.GetDirectoryName(fullName), baseDir, StringComparison.OrdinalIgnoreCase) Then Return Nothing
         Return fullName
     End Function
 
@@ -518,5 +518,15 @@ Partial Public Class ReFormMO4Upd
         End If
         Server.Transfer("ReFormMO4N.aspx")
     End Sub
+
+    Function digit2(ByVal n2 As Integer) As String
+
+        If n2 < 10 Then
+            digit2 = "0" & n2.ToString
+        Else
+            digit2 = n2.ToString
+        End If
+
+    End Function
 
 End Class

@@ -423,4 +423,330 @@ Partial Public Class _AdminF1
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Fills the form from the StudentF3 or StudentF4 row of the PIN, in the FreshyForm database that
+    ''' RadioButtonMO picks, selecting in the lists that RadioButtonMO_SelectedIndexChanged loaded.
+    ''' Saving is turned on at the end, once the whole record is shown.
+    ''' </summary>
+    Protected Sub ReloadData(ByVal txtPIN As String)
+        Dim myDatabaseNAME As String
+        Dim myDatabasePassword As String
+        Dim myDatabaseTABLE As String
+        Dim StudLevels As String
+        If RadioButtonMO.SelectedIndex = 0 Then
+            myDatabaseNAME = "~/freshydata/databases/FreshyForm3.accdb"
+            myDatabasePassword = "YOUR_FORM3_DB_PASSWORD"
+            myDatabaseTABLE = "StudentF3"
+            StudLevels = "3"
+        Else
+            myDatabaseNAME = "~/freshydata/databases/FreshyForm4.accdb"
+            myDatabasePassword = "YOUR_FORM4_DB_PASSWORD"
+            myDatabaseTABLE = "StudentF4"
+            StudLevels = "4"
+        End If
+        Dim FreshyDB As New freshy4dbform(Server.MapPath(myDatabaseNAME))
+        FreshyDB.Password = myDatabasePassword
+        Dim cmd As OleDbCommand = FreshyDB.CreateCommand("select * from " & myDatabaseTABLE & " WHERE PIN = @P1")
+        FreshyDB.CreateParameter(cmd, "T")
+        cmd.Parameters("@P1").Value = txtPIN
+        Dim rd2 As OleDbDataReader = cmd.ExecuteReader(CommandBehavior.SingleRow)
+        If Not rd2.Read() Then
+            rd2.Close()
+            FreshyDB.CloseDB()
+            Exit Sub
+        End If
+
+        TextPIN.Text = rd2("PIN").ToString
+        TextPIN0.Text = rd2("PIN").ToString
+        TextBirthDay.Text = rd2("BirthDay").ToString
+        L77.Text = rd2("DATE_ReForm").ToString
+        TextAd_Date.Text = SwapDate(rd2("DATE_ReForm").ToString)
+        TextFirstName.Text = rd2("FirstName").ToString
+        TextLastName.Text = rd2("LastName").ToString
+        TextNICKNAME.Text = rd2("NICKNAME").ToString
+        TextEPREFIX.Text = rd2("EPREFIX").ToString
+        TextEFirstName.Text = rd2("EFirstName").ToString
+        TextELastName.Text = rd2("ELastName").ToString
+        RadioButtonList1.SelectedIndex = rd2("Sex") - 1
+        NumbWeight.Text = rd2("WEIGHT").ToString
+        NumbHeight.Text = rd2("HEIGHT").ToString
+        TextTalent.Text = rd2("Talent").ToString
+        TextMobile.Text = rd2("Mobile").ToString
+        TextE_Mail.Text = rd2("E_Mail").ToString
+        TextSCH_NAME.Text = rd2("ExSCH_NAME").ToString
+        TextSCH_Amphur.Text = rd2("ExSCH_AMPHUR").ToString
+        TextSCH_Province.Text = rd2("ExSCH_PROVINCE").ToString
+        TextSCH_Tumbol.Text = rd2("ExSCH_Tumbol").ToString
+        TextExEDBE.Text = rd2("ExEDBE").ToString
+        TextHome_ID.Text = rd2("Home_ID").ToString
+        TextP_HOME.Text = rd2("P_HOME").ToString
+        TextP_VILLAGE.Text = rd2("p_village").ToString
+        TextP_NO.Text = rd2("P_NO").ToString
+        TextP_GROUP.Text = rd2("P_GROUP").ToString
+        TextSoi.Text = rd2("P_SOI").ToString
+        TextStreet.Text = rd2("P_STREET").ToString
+        TextP_TUMBOL.Text = rd2("P_TUMBOL").ToString
+        TextP_AMPHUR.Text = rd2("P_AMPHUR").ToString
+        TextP_PROVINC.Text = rd2("P_PROVINCE").ToString
+        TextP_ZIP.Text = rd2("P_ZIP").ToString
+        TextP_PHONE.Text = rd2("P_PHONE").ToString
+        TextLatitude.Text = rd2("Latitude").ToString
+        TextLongitude.Text = rd2("Longitude").ToString
+        RadioButtonList2.SelectedIndex = rd2("Adservice") - 1
+        NumbS_HM_FAR.Text = rd2("S_HM_FAR").ToString
+        NumbS_HM_TravelFee.Text = rd2("S_HM_TravelFee").ToString
+        NumbS_HM_TravelTime.Text = rd2("S_HM_TravelTime").ToString
+        TextBTambol.Text = rd2("BTAMBOL").ToString
+        TextBAmphur.Text = rd2("BAMPHUR").ToString
+        TextBProvince.Text = rd2("BPROVINCE").ToString
+        TextBHospital.Text = rd2("BHOSPITAL").ToString
+        NumbHome_Related.Text = rd2("Home_Related").ToString
+        NumbSchool_Related.Text = rd2("School_Related").ToString
+        TextF_PIN.Text = rd2("F_PIN").ToString
+        TextF_NAME.Text = rd2("F_NAME").ToString
+        NumbF_EARN.Text = rd2("F_EARN").ToString
+        TextF_MOBILE.Text = rd2("F_Mobile").ToString
+        TextM_PIN.Text = rd2("M_PIN").ToString
+        TextM_NAME.Text = rd2("M_NAME").ToString
+        NumbM_EARN.Text = rd2("M_EARN").ToString
+        TextM_MOBILE.Text = rd2("M_Mobile").ToString
+        TextA_PIN.Text = rd2("A_PIN").ToString
+        TextA_NAME.Text = rd2("A_NAME").ToString
+        NumbA_EARN.Text = rd2("A_EARN").ToString
+        TextA_MOBILE.Text = rd2("A_Mobile").ToString
+        If rd2("A_Relative").ToString = "บิดา" Then
+            RadioRelative.SelectedIndex = 0
+        ElseIf rd2("A_Relative").ToString = "มารดา" Then
+            RadioRelative.SelectedIndex = 1
+        Else
+            RadioRelative.SelectedIndex = 2
+        End If
+
+        Admit_Counter.Text = rd2("Admit_Counter").ToString
+        AdDATE.Text = rd2("AdDATE").ToString
+        Admit_Reform_Status.Text = "[" & rd2("Admit_Reform_Status").ToString & "]"
+        ClientIP.Text = "[" & rd2("ClientIP").ToString & "]"
+        lblComeInDay.Text = rd2("ComeInDay").ToString
+
+        DropAdType.SelectedIndex = DropAdType.Items.IndexOf(DropAdType.Items.FindByValue(rd2("AdType").ToString))
+        DropProgram.SelectedIndex = DropProgram.Items.IndexOf(DropProgram.Items.FindByValue(rd2("Program_Code").ToString))
+        DropPrefix.SelectedIndex = DropPrefix.Items.IndexOf(DropPrefix.Items.FindByText(rd2("Prefix").ToString))
+        DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(rd2("Religion")))
+        DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(rd2("Race")))
+        DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(rd2("Nationality")))
+        DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(rd2("Talent_Code")))
+        DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(rd2("House_Code")))
+        DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(rd2("TRAVELBY")))
+        DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(rd2("Cripple")))
+        DropBlood.SelectedIndex = DropBlood.Items.IndexOf(DropBlood.Items.FindByText(rd2("blood_group").ToString))
+        DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(rd2("F_Cripple")))
+        DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(rd2("M_Cripple")))
+        DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(rd2("A_Cripple")))
+        DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(rd2("FM_Status")))
+        DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(rd2("A_Relation")))
+        DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(rd2("F_Occupation")))
+        DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(rd2("M_Occupation")))
+        DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(rd2("A_Occupation")))
+
+        ' Item 0 of each document list is "passed", as ButtonConfirm_Click reads it back.
+        Dim Pict As RadioButtonList() = {RadioButtonPict1, RadioButtonPict2, RadioButtonPict3, RadioButtonPict4, RadioButtonPict5, RadioButtonPict6, RadioButtonPict7, RadioButtonPict8, RadioButtonPict9}
+        For i As Integer = 1 To 9
+            If rd2("Paper" & i.ToString & "_OK") Then
+                Pict(i - 1).SelectedIndex = 0
+            Else
+                Pict(i - 1).SelectedIndex = 1
+            End If
+        Next
+        CheckBox99.Checked = rd2("Admit_Web")
+        Label99.Text = rd2("UpdateTime").ToString.Trim
+        If rd2("Admit_Web") Then
+            LabelXY.Text = "[ยืนยันแล้ว]"
+        Else
+            LabelXY.Text = "[ไม่ยืนยัน]"
+        End If
+        If rd2("Pass9").ToString.Trim = "T" Then
+            LblDocCheck.Text = "ผลการตรวจเอกสารหลักฐาน [ผ่าน]"
+        ElseIf rd2("Pass9").ToString.Trim = "F" Then
+            LblDocCheck.Text = "ผลการตรวจเอกสารหลักฐาน [ไม่ผ่าน]"
+        Else
+            LblDocCheck.Text = "[รอการตรวจเอกสารหลักฐาน]"
+        End If
+
+        Dim Passx2 As String = rd2("PassX").ToString
+        DDLPassX.SelectedIndex = DDLPassX.Items.IndexOf(DDLPassX.Items.FindByValue(Passx2))
+        DDLReForm.SelectedIndex = DDLReForm.Items.IndexOf(DDLReForm.Items.FindByValue(rd2("Admit_Reform_Status").ToString))
+        Select Case Passx2
+            Case "0"
+                S1.Text = "รอสมัครจริง"
+                S2.Text = rd2("Pass0").ToString
+            Case "1"
+                S1.Text = "สมัครผ่านจุด 1[Scan]"
+                S2.Text = rd2("Pass1").ToString
+            Case "2"
+                S1.Text = "สมัครผ่านจุด 2"
+                S2.Text = rd2("Pass2").ToString
+            Case "3"
+                S1.Text = "สมัครผ่านจุด 3"
+                S2.Text = rd2("Pass3").ToString
+            Case "4"
+                S1.Text = "สมัครผ่านจุด 4"
+                S2.Text = rd2("Pass4").ToString
+            Case "5"
+                S1.Text = "สมัคเสร็จเรียบร้อยแล้ว"
+                S2.Text = rd2("Pass5").ToString
+            Case Else
+                S1.Text = "?"
+                S2.Text = "รอการตรวจสอบ"
+        End Select
+        Dim ComeInDay As String = rd2("ComeInDay").ToString
+        Dim AdType As String = rd2("AdType").ToString
+        rd2.Close()
+
+        ' The record's own check-in day first, then the days of its type that still have room.
+        DropComeInDay.Items.Clear()
+        DropComeInDay.Items.Add(ComeInDay)
+        Dim dayCmd As OleDbCommand = FreshyDB.CreateCommand("select ComeInDay from CheckIN Where AdType = @P1 and xLevel = @P2 and ChildPerDay >= ChildCheckIN order by dCounter")
+        FreshyDB.CreateParameter(dayCmd, "TT")
+        dayCmd.Parameters("@P1").Value = AdType
+        dayCmd.Parameters("@P2").Value = StudLevels
+        Dim DR2 As OleDbDataReader = dayCmd.ExecuteReader()
+        Do While DR2.Read = True
+            If DR2(0) <> ComeInDay Then
+                DropComeInDay.Items.Add(DR2(0))
+            End If
+        Loop
+        DR2.Close()
+        FreshyDB.CloseDB()
+        DropComeInDay.Text = ComeInDay
+
+        ShowStudentImages(Server, TextPIN.Text, StudImage, New ImageButton() {ImageButton1, ImageButton2, ImageButton3, ImageButton4, ImageButton5, ImageButton6, ImageButton7, ImageButton8, ImageButton9})
+
+        TextKey.Text = ""
+        ButtonSave.Enabled = True
+        ButtonSave2.Enabled = True
+    End Sub
+
+    Function digit2(ByVal n2 As Integer) As String
+
+        If n2 < 10 Then
+            digit2 = "0" & n2.ToString
+        Else
+            digit2 = n2.ToString
+        End If
+
+    End Function
+
+    ''' <summary>
+    ''' Checks fields in order and stops at the first gap: that control gets focus, one message is
+    ''' shown and False is returned. Only one problem is reported per click.
+    ''' </summary>
+    Function CheckBlankData() As Boolean
+        Dim xReturn As Boolean = True
+        ' Only the length is checked, so any 13 characters pass.
+        If TextPIN.Text.Length <> 13 Then
+            TextPIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนนักเรียน 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropAdType.SelectedValue.ToString = "99" Or DropAdType.SelectedValue.ToString = "" Then
+            DropAdType.Focus()
+            Message(Me.Page, "เลือกประเภทการคัดเลือก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropProgram.Text.ToString = "" Then
+            DropProgram.Focus()
+            Message(Me.Page, "เลือกแผนการเรียน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropPrefix.Text.ToString = "" Or DropPrefix.SelectedItem.ToString = "ไม่ระบุ" Then
+            DropPrefix.Focus()
+            Message(Me.Page, "เลือกคำนำหน้า ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextFirstName.Text.ToString = "" Then
+            TextFirstName.Focus()
+            Message(Me.Page, "กรอกชื่อตัว ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextLastName.Text.ToString = "" Then
+            TextLastName.Focus()
+            Message(Me.Page, "กรอกนามสกุล ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf "[" & RadioButtonList1.SelectedValue.ToString & "]" = "[]" Then
+            RadioButtonList1.Focus()
+            Message(Me.Page, "ระบุเพศ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropReligion.SelectedValue.ToString = "99" Then
+            DropReligion.Focus()
+            Message(Me.Page, "ไม่ระบุศาสนา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropRace.SelectedValue.ToString = "99" Then
+            DropRace.Focus()
+            Message(Me.Page, "ไม่ระบุเชื้อชาติ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropNationality.SelectedValue.ToString = "99" Then
+            DropNationality.Focus()
+            Message(Me.Page, "ไม่ระบุสัญชาติ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropBlood.Text.ToString = "ไม่ระบุ" Then
+            DropBlood.Focus()
+            Message(Me.Page, "ไม่ระบุหมู่โลหิต ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextSCH_NAME.Text.ToString = "" Then
+            TextSCH_NAME.Focus()
+            Message(Me.Page, "กรอกจบจากโรงเรียน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextSCH_Amphur.Text.ToString = "" Then
+            TextSCH_Amphur.Focus()
+            Message(Me.Page, "กรอกจบจากอำเภอ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextSCH_Province.Text.ToString = "" Then
+            TextSCH_Province.Focus()
+            Message(Me.Page, "กรอกจบจากจังหวัด ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextExEDBE.Text.ToString = "" Or Not TextExEDBE.Text.Length = 4 Then
+            TextExEDBE.Focus()
+            Message(Me.Page, "กรอกจบปีการศึกษา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextHome_ID.Text.Length > 11 Then
+            TextHome_ID.Focus()
+            Message(Me.Page, "กรอกเลขรหัสประจำบ้าน 11 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextP_TUMBOL.Text.ToString = "" Or TextP_AMPHUR.Text.ToString = "" Or TextP_PROVINC.Text.ToString = "" Then
+            TextP_TUMBOL.Focus()
+            Message(Me.Page, "กรอกข้อมูลที่อยู่ตำบล อำเภอ หรือจังหวัด ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf "[" & RadioButtonList2.SelectedValue.ToString & "]" = "[]" Then
+            RadioButtonList2.Focus()
+            Message(Me.Page, "ระบุเขตบริการของโรงเรียน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextF_PIN.Text.Length > 13 Then
+            TextF_PIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนบิดา 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextF_NAME.Text.ToString = "" Then
+            TextF_NAME.Focus()
+            Message(Me.Page, "กรอกชื่อ-สกุลบิดา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextM_PIN.Text.Length > 13 Then
+            TextM_PIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนมารดา 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextM_NAME.Text.ToString = "" Then
+            TextM_NAME.Focus()
+            Message(Me.Page, "กรอกชื่อ-สกุลมารดา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf "[" & RadioRelative.SelectedValue.ToString & "]" = "[]" Then
+            RadioRelative.Focus()
+            Message(Me.Page, "ระบุผู้ปกครองนักเรียนปัจจุบัน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextA_PIN.Text.Length > 13 Then
+            TextA_PIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนผู้ปกครอง 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextA_NAME.Text.ToString = "" Then
+            TextA_NAME.Focus()
+            Message(Me.Page, "กรอกชื่อ-สกุลผู้ปกครอง ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        End If
+        Return xReturn
+    End Function
+
+
 End Class

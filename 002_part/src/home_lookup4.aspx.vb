@@ -691,4 +691,19 @@ Partial Public Class ReFormMO1Upd
 
     End Function
 
+    Function SwapDate(ByVal sDate As String) As String
+        Dim sDateEng As String
+        sDateEng = sDate.Substring(8, 2) + "/" + sDate.Substring(5, 2) + "/" + sDate.Substring(0, 4)
+        Return sDateEng
+    End Function
+
+    Private Sub Message(ByVal p As Page, ByVal str As String)
+        Dim parts As String() = str.Split(New String() {"\n"}, StringSplitOptions.None)
+        For i As Integer = 0 To parts.Length - 1
+            parts(i) = System.Web.HttpUtility.JavaScriptStringEncode(parts(i))
+        Next
+        Dim script As String = "<script language=javascript> alert(""" + String.Join("\n", parts) + """) </script>"
+        p.Response.Write(script)
+    End Sub
+
 End Class
