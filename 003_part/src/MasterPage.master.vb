@@ -202,7 +202,7 @@ Partial Public Class MasterPage
     End Sub
 
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
-        Server.Transfer("ReformMo1.aspx")
+        Server.Transfer("ReFormMO1.aspx")
     End Sub
 
 
