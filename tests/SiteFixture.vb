@@ -82,6 +82,26 @@ Public Class SiteFixture
         Return b
     End Function
 
+    ''' <summary>
+    ''' Inserts a complete application (every code valid, ChkData matching) into a table of a served
+    ''' database, then applies the "column = value" assignments given, and returns its Admit_Counter.
+    ''' </summary>
+    Public Function AddApplicant(ByVal database As String, ByVal table As String, ByVal pin As String, ByVal firstName As String, ByVal lastName As String, Optional ByVal changes As String = "") As String
+        Sql(database, "insert into " & table & " (PIN, BIRTHDAY, PREFIX, FIRSTNAME, LASTNAME, NICKNAME, EPREFIX, EFIRSTNAME, ELASTNAME, AdType, Program_Code, PROGRAM, Blood_Group, Talent, Mobile, E_Mail, ExSCH_NAME, ExSCH_TUMBOL, ExSCH_AMPHUR, ExSCH_PROVINCE, ExEDBE, SEX, RELIGION, Race, Nationality, CRIPPLE, Talent_Code, Weight, Height, Home_ID, P_HOME, p_village, P_NO, P_GROUP, P_TUMBOL, P_AMPHUR, P_PROVINCE, P_ZIP, P_PHONE, Latitude, Longitude, AdService, TRAVELBY, S_HM_FAR, S_HM_TravelFee, S_HM_TravelTime, BTAMBOL, BAMPHUR, BPROVINCE, BHOSPITAL, Home_Related, School_Related, House_Code, F_PIN, F_NAME, F_Occupation, F_EARN, F_Mobile, F_Cripple, M_PIN, M_NAME, M_Occupation, M_EARN, M_Mobile, M_Cripple, A_PIN, A_NAME, A_Occupation, A_EARN, A_Mobile, A_Relative, A_Cripple, FM_Status, A_Relation, ChkData, DATE_ReForm, ComeInDay) values " &
+            "('" & pin & "', '01/05/2557', 'เด็กชาย', '" & firstName & "', '" & lastName & "', 'ต้น', 'Master', 'Ton', 'Dee', '01', '01', 'ห้องเรียนทั่วไป', 'A', 'ร้องเพลง', '0812345678', 'ton@mail.example', 'บ้านหนองใหญ่', 'ในเมือง', 'เมืองขอนแก่น', 'ขอนแก่น', '2568', 1, 1, 1, 1, 1, 2, 45, 150, '40000000001', 'บ้านดี', 'หนองใหญ่', '12', '3', 'ในเมือง', 'เมืองขอนแก่น', 'ขอนแก่น', '40000', '043111111', '16.45', '102.81', 1, 2, 3.5, 20, 15, 'ในเมือง', 'เมืองขอนแก่น', 'ขอนแก่น', 'ศรีนครินทร์', 2, 1, 1, '3400000000011', 'นายพ่อ ดี', 3, 15000, '0811111111', 1, '3400000000022', 'นางแม่ ดี', 2, 12000, '0822222222', 1, '3400000000011', 'นายพ่อ ดี', 3, 15000, '0811111111', 'บิดา', 1, 1, 1, '" & ChkData(pin, firstName, lastName) & "', '2026-12-01', '20/03/2570')")
+        If changes <> "" Then Sql(database, "update " & table & " set " & changes & " where PIN = '" & pin & "'")
+        Return Sql(database, "select max(rowid) from " & table & " where PIN = '" & pin & "'")
+    End Function
+
+    ''' <summary>The check value the pages keep in ChkData for a PIN and names.</summary>
+    Public Shared Function ChkData(ByVal pin As String, ByVal firstName As String, ByVal lastName As String) As String
+        Dim check As Long = 0
+        For Each c As Char In pin & "|" & firstName & "|" & lastName
+            check = (check * 31 + AscW(c)) Mod 1000000007
+        Next
+        Return check.ToString
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each pidFile As String In Directory.GetFiles(Path.Combine(Root, "run"), "*.pid")
             Try

@@ -1,0 +1,6 @@
+<%@ Page Language="C#" MasterPageFile="~/Maskerpage0.master" AutoEventWireup="false" Inherits="ReFormMoXPdf" %>
+<%@ Register Assembly="CrystalDecisions" Namespace="CrystalDecisions.Web" TagPrefix="CR" %>
+<asp:Content ContentPlaceHolderID="ContentPlaceHolder1" runat="server">
+    <CR:CrystalReportViewer ID="CrystalReportViewer1" runat="server" />
+    <asp:Button ID="ButtonCancel" runat="server" Text="กลับ" />
+</asp:Content>
