@@ -1,0 +1,42 @@
+Imports System.Data.OleDb
+
+''' <summary>
+''' The M.1 applicant's sign-in: the StudentF3 row of the PIN and birth date opens its form in
+''' ReFormMO1Upd.aspx, which finds the row again by the Admit_Counter kept in Session("RecoCounter").
+''' </summary>
+Partial Public Class ReFormMO1
+    Inherits System.Web.UI.Page
+
+    Protected WithEvents TextPIN As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents TextBirthDay As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents Button1 As Global.System.Web.UI.WebControls.Button
+
+    Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Dim db As New freshy4dbform(Server.MapPath("~/freshydata/databases/FreshyForm3.accdb"))
+        db.Password = "YOUR_FORM_DB_PASSWORD"
+        Dim cmd As OleDbCommand = db.CreateCommand("select Admit_Counter from StudentF3 Where PIN = @P1 and BIRTHDAY = @P2")
+        db.CreateParameter(cmd, "TT")
+        cmd.Parameters("@P1").Value = TextPIN.Text.Trim
+        cmd.Parameters("@P2").Value = TextBirthDay.Text.Trim
+        Dim dr As OleDbDataReader = cmd.ExecuteReader(CommandBehavior.SingleRow)
+        Dim found As Boolean = dr.Read()
+        If found Then Session("RecoCounter") = dr(0).ToString
+        dr.Close()
+        db.CloseDB()
+        If found Then
+            Server.Transfer("ReFormMO1Upd.aspx")
+        Else
+            Message(Me.Page, "ยังไม่พบระเบียนข้อมูลการสมัครนักเรียนหมายเลขประชาชน " & TextPIN.Text & " วันเดือนปีเกิด " & TextBirthDay.Text & "\nโปรดตรวจสอบการรับสมัครหรือรอการอัพเดตข้อมูลจากทางโรงเรียน ?")
+        End If
+    End Sub
+
+    Private Sub Message(ByVal p As Page, ByVal str As String)
+        Dim parts As String() = str.Split(New String() {"\n"}, StringSplitOptions.None)
+        For i As Integer = 0 To parts.Length - 1
+            parts(i) = System.Web.HttpUtility.JavaScriptStringEncode(parts(i))
+        Next
+        Dim script As String = "<script language=javascript> alert(""" + String.Join("\n", parts) + """) </script>"
+        p.Response.Write(script)
+    End Sub
+
+End Class
