@@ -1,5 +1,3 @@
-Imports System.Web.UI.WebControls
-
 ''' <summary>
 ''' What the applicant and staff pages share: the check value stored with each application, and
 ''' the applicant's photo and document scans.

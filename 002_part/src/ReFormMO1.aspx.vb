@@ -1,5 +1,3 @@
-Imports System.Data.OleDb
-
 ''' <summary>
 ''' The M.1 applicant's sign-in: the StudentF3 row of the PIN and birth date opens its form in
 ''' ReFormMO1Upd.aspx, which finds the row again by the Admit_Counter kept in Session("RecoCounter").

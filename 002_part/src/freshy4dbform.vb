@@ -1,5 +1,3 @@
-Imports System.Data.OleDb
-
 ''' <summary>
 ''' One Access database file, opened on first use and kept open until CloseDB; a later call opens it
 ''' again. The pages build their SQL and parameters through it.
