@@ -30,7 +30,7 @@ Partial Public Class _map1X
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         If hlatitude.Value.ToString <> "" And hlongitude.Value.ToString <> "" Then
 
-            Response.Redirect("MapToHome.aspx?C=" & "เส้นทางจากที่นี่ไป&S=" & SchoolName.Value.ToString & "&R=" & SchoolCode.Value.ToString & "&N1=" & hlatitude.Value.ToString & "&E1=" & hlongitude.Value.ToString & "&N2=" & ToLatitude & "&E2=" & ToLongitude)
+            Response.Redirect("maptohome.aspx?C=" & "เส้นทางจากที่นี่ไป&S=" & SchoolName.Value.ToString & "&R=" & SchoolCode.Value.ToString & "&N1=" & hlatitude.Value.ToString & "&E1=" & hlongitude.Value.ToString & "&N2=" & ToLatitude & "&E2=" & ToLongitude)
 
         End If
     End Sub

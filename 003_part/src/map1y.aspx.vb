@@ -36,6 +36,8 @@ Public Class _map1y
             ToLongitude = Me_E2.Value
             Label1.Text = "เส้นทางจากโรงเรียน [A] ไปบ้าน " & Server.HtmlEncode(Me_FromToStr.Value) & " [B] " & Server.HtmlEncode(C)
         Else
+            FromLatitude = Me_N1.Value
+            FromLongitude = Me_E1.Value
             ToLatitude = Me_N2.Value
             ToLongitude = Me_E2.Value
             FromToStr = Server.HtmlEncode(Me_FromToStr.Value)
