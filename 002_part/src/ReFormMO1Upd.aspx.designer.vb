@@ -819,5 +819,17 @@ Partial Public Class ReFormMO1Upd
     Protected WithEvents ImageButton5 As Global.System.Web.UI.WebControls.ImageButton
     Protected WithEvents ImageButton6 As Global.System.Web.UI.WebControls.ImageButton
     Protected WithEvents TextAd_Date As Global.System.Web.UI.WebControls.TextBox
+    Protected WithEvents docUpload1 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents btnUpload1 As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents docUpload2 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents btnUpload2 As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents docUpload3 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents btnUpload3 As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents docUpload4 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents btnUpload4 As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents docUpload5 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents btnUpload5 As Global.System.Web.UI.WebControls.Button
+    Protected WithEvents docUpload6 As Global.System.Web.UI.WebControls.FileUpload
+    Protected WithEvents btnUpload6 As Global.System.Web.UI.WebControls.Button
 
 End Class

@@ -413,4 +413,175 @@ Partial Class ReFormMO1Upd
         Server.Transfer("ReFormMO1.aspx")
     End Sub
 
+    Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Dim msg As String = SaveUpload(Server, FileUpload1, TextPIN.Text, StudImage) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+        Dim vPIN As String = TextPIN.Text.ToString
+        Dim vBirthDay As String = TextBirthDay.Text.ToString
+        If vPIN = "" Or vBirthDay = "" Or vPIN.Length <> 13 Then
+            Message(Me.Page, "บันทึกหมายเลขประชาชนหรือวันเดือนปีเกิดไม่ถูกต้อง...\nตรวจสอบข้อมูลใหม่ ?")
+            Exit Sub
+        End If
+        Dim ObjConnection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Server.MapPath(FormDataBase) & ";Jet OLEDB:Database Password=" & FormPassword & ";Persist Security Info=False")
+        Dim OLEDBCommand As New OleDbCommand("select PIN,PREFIX,FIRSTNAME,LASTNAME,Admit_Reform_Status,DATE_ReForm,DATE_Admit,Admit_ID from " & FormTable & " Where PIN = ? and BIRTHDAY = ?", ObjConnection)
+        OLEDBCommand.Parameters.AddWithValue("@PIN", vPIN)
+        OLEDBCommand.Parameters.AddWithValue("@BIRTHDAY", vBirthDay)
+        ObjConnection.Open()
+        Dim OLEDBReader As OleDbDataReader = OLEDBCommand.ExecuteReader(CommandBehavior.SingleRow)
+        If OLEDBReader.Read Then
+            Session.Item("ssPIN") = OLEDBReader(0).ToString
+            Session.Item("ssLevel") = "3"
+            OLEDBReader.Close()
+            ObjConnection.Close()
+            Server.Transfer("ReFormMoXPdf.aspx")
+        Else
+            OLEDBReader.Close()
+            ObjConnection.Close()
+            Message(Me.Page, "ยังไม่พบระเบียนข้อมูลการสมัครนักเรียนหมายเลขประชาชน " & vPIN & " วันเดือนปีเกิด " & vBirthDay & "\nโปรดตรวจสอบการรับสมัครหรือรอการอัพเดตข้อมูลจากทางโรงเรียน ?")
+        End If
+    End Sub
+
+    Protected Sub MapToHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MapToHome.Click
+        Dim vN1, vE1 As String
+        If Not TextLatitude.Text.Trim Is Nothing And Not TextLongitude.Text.Trim Is Nothing Then
+            Dim ObjConnection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Server.MapPath(MoDataBase) & ";Jet OLEDB:Database Password=" & MoPassword & ";Persist Security Info=False")
+            Dim ObjDataAdapter As New OleDbDataAdapter("SELECT top 1 [SCH_ID], [SCH_NAME], [AREA_ID], [SCH_PROVINCE], [Latitude], [Longitude] FROM [School] ORDER BY [SCH_ID]", ObjConnection)
+            Dim ObjDataSet As New DataSet
+            ObjDataAdapter.Fill(ObjDataSet, "School")
+            Dim objDr As DataRow = ObjDataSet.Tables("School").Rows(0)
+            vN1 = CStr(objDr.Item("Latitude"))
+            vE1 = CStr(objDr.Item("Longitude"))
+            ObjDataSet.Clear()
+            ObjConnection.Close()
+            Response.Redirect("maptohome.aspx?C=" & TextPIN.Text.Trim & "&S=" & TextFirstName.Text.Trim & "&R=" & TextLastName.Text.Trim & _
+                    "&N1=" & vN1 & "&E1=" & vE1 & "&N2=" & TextLatitude.Text.Trim & "&E2=" & TextLongitude.Text.Trim)
+        End If
+    End Sub
+
+    Protected Sub btnUpload1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload1, TextPIN.Text, ImageButton1, 1) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton1_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload1.Text, TextFirstName.Text, TextLastName.Text, ImageButton1.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload2, TextPIN.Text, ImageButton2, 2) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton2_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload2.Text, TextFirstName.Text, TextLastName.Text, ImageButton2.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload3, TextPIN.Text, ImageButton3, 3) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton3_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload3.Text, TextFirstName.Text, TextLastName.Text, ImageButton3.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload4, TextPIN.Text, ImageButton4, 4) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton4_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload4.Text, TextFirstName.Text, TextLastName.Text, ImageButton4.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload5, TextPIN.Text, ImageButton5, 5) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton5_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload5.Text, TextFirstName.Text, TextLastName.Text, ImageButton5.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload6, TextPIN.Text, ImageButton6, 6) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton6_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload6.Text, TextFirstName.Text, TextLastName.Text, ImageButton6.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload7, TextPIN.Text, ImageButton7, 7) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton7_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload7.Text, TextFirstName.Text, TextLastName.Text, ImageButton7.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload8, TextPIN.Text, ImageButton8, 8) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton8_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload8.Text, TextFirstName.Text, TextLastName.Text, ImageButton8.ImageUrl)
+    End Sub
+
+    Protected Sub btnUpload9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim msg As String = SaveUpload(Server, docUpload9, TextPIN.Text, ImageButton9, 9) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    Protected Sub ImageButton9_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload9.Text, TextFirstName.Text, TextLastName.Text, ImageButton9.ImageUrl)
+    End Sub
+
+    Protected Sub ButtonMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Server.Transfer("ReFormMO1.aspx")
+    End Sub
+
+    Protected Sub ButtonConfirm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If SaveAdmitWeb(True) = -1 Then
+            Message(Me.Page, "ไม่สามารถบันทึกยืนยันส่งเอกสารหลักฐานครบและขอสมัครจริง  [" _
+                & DropPrefix.Text.ToString + TextFirstName.Text.ToString + "  " + TextLastName.Text.ToString + "]" + "\nตรวจสอบข้อมูล")
+        Else
+            Message(Me.Page, "ยืนยันส่งเอกสารหลักฐานครบและขอสมัครจริง  [" _
+                            & TextPIN.Text.ToString + "]" + "\n" _
+                            & DropPrefix.Text.ToString + TextFirstName.Text.ToString + "  " + TextLastName.Text.ToString + "\nคณะกรรมการจะตรวจสอบข้อมูลและหลักฐานการสมัครของนักเรียน" _
+                            & "\nติดตามผลการตรวจสอบได้จาก[ตรวจสอบรายช่ือ] และ [พิมพ์บัตรเข้าสอบ]" _
+                            & "\n***คำเตือน:การสมัครเข้าสิ้นสุดเมื่อสามารถพิมพ์บัตรเข้าสอบได้***")
+        End If
+        Server.Transfer("ReFormMO1.aspx")
+    End Sub
+
+    Protected Sub ButtonNoConfirm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If SaveAdmitWeb(False) = -1 Then
+            Message(Me.Page, "ไม่สามารถยกเลิกยืนยันส่งเอกสารหลักฐานครบและขอสมัครจริง  [" _
+                & DropPrefix.Text.ToString + TextFirstName.Text.ToString + "  " + TextLastName.Text.ToString + "]" + "\nตรวจสอบข้อมูล")
+        Else
+            Message(Me.Page, "ยกเลิกยืนยันส่งเอกสารหลักฐานครบและขอสมัครจริง" + "\n[" _
+                            & TextPIN.Text.ToString + "]" + "\n" _
+                            & DropPrefix.Text.ToString + TextFirstName.Text.ToString + "  " + TextLastName.Text.ToString + "]" _
+                            & "\n***เรียบร้อยแล้ว ท่านสามารถกลับยืนยันใหม่ได้อีกก่อนการสมัครจะสิ้นสุดลง***")
+        End If
+        Server.Transfer("ReFormMO1.aspx")
+    End Sub
+
+    ''' <summary>
+    ''' Stores the online confirmation (Admit_Web) with the time and the client's address, as the
+    ''' confirm buttons of ReFormMO4Upd do; gives the rows written, or -1.
+    ''' </summary>
+    Private Function SaveAdmitWeb(ByVal admit As Boolean) As Integer
+        Dim clientIp As String = "xxx.xxx.xxx.xxx"
+        clientIp = Request.ServerVariables("HTTP_X_FORWARDED_FOR")
+        If clientIp = "" Then
+            clientIp = Request.ServerVariables("REMOTE_ADDR")
+        End If
+        Dim db As New freshy4dbform(Server.MapPath(FormDataBase))
+        db.Password = FormPassword
+        Dim cmd As OleDbCommand = db.CreateCommand("Update " & FormTable & " Set Admit_Web=@P1,UpdateTime=@P2,ClientIP=@P3 Where Admit_Counter=@P4")
+        db.CreateParameter(cmd, "BTTI")
+        cmd.Parameters("@P1").Value = admit
+        cmd.Parameters("@P2").Value = (digit2(Now.Day) + "/" + digit2(Now.Month) + "/" + digit2(Now.Year + 543) + " " + Date.Now.ToString("HH:mm ss"))
+        cmd.Parameters("@P3").Value = clientIp
+        cmd.Parameters("@P4").Value = Admit_Counter.Text.ToString
+        Return db.Execute(cmd)
+    End Function
+
 End Class
