@@ -505,7 +505,6 @@ Partial Public Class ReFormMO1Upd
 
             Dim conn2 As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & gDataBase & ";Jet OLEDB:Database Password=YOUR_DB_PASSWORD;Persist Security Info=False")
 
-            DropComeInDay.Items.Add(ComeInDay)
             Try
                 conn2.Open()
 
