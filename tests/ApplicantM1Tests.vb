@@ -125,7 +125,7 @@ Public Class ApplicantM1Tests
         Assert.Contains("freshydata/studdocument/1500000000011_1.jpg""", Tag(b, "ImageButton1"))
         b.Click("ImageButton1")
         Assert.Equal(HttpStatusCode.Found, b.Status)
-        b.Open(b.Location.Substring(b.Location.IndexOf("FreshyPhotoC.aspx")))
+        b.Follow()
         Assert.Equal("สำเนาทะเบียนบ้านนักเรียน ของสมชาย ใจดี", b.Text("LabelH"))
         Assert.Contains("freshydata/studdocument/1500000000011_1.jpg""", Tag(b, "ImageI"))
     End Sub

@@ -28,7 +28,7 @@ Public Class Browser
 
     ''' <summary>Opens the page a redirect points to.</summary>
     Public Function Follow() As String
-        Return Open(Location.Substring(Location.LastIndexOf("/"c) + 1))
+        Return Open(Regex.Replace(Location, "^(https?://[^/]+)?/", ""))
     End Function
 
     Private Function Answer(ByVal response As HttpResponseMessage) As String
