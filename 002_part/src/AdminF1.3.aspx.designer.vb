@@ -742,5 +742,9 @@ Partial Public Class _AdminF3
     Protected WithEvents ImageButton7 As Global.System.Web.UI.WebControls.ImageButton
     Protected WithEvents ImageButton8 As Global.System.Web.UI.WebControls.ImageButton
     Protected WithEvents ImageButton9 As Global.System.Web.UI.WebControls.ImageButton
+    Protected WithEvents lblUpload6 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload7 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload8 As Global.System.Web.UI.WebControls.Label
+    Protected WithEvents lblUpload9 As Global.System.Web.UI.WebControls.Label
 
 End Class

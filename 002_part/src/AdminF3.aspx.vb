@@ -689,6 +689,451 @@ Partial Class _AdminF3
     End Sub
 
     ''' <summary>
+    ''' As AdminF1's: past the year check, the first request needs the fUser cookie of the AdminF
+    ''' sign-in, whose level picks RadioButtonMO and loads the lists; without it, back to AdminF.aspx.
+    ''' </summary>
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim year_i As Integer = Now.Year
+        If year_i <= 2027 Then
+            ActiveYear = year_i.ToString
+        Else
+            ActiveYear = "2027"
+        End If
+        If Now.Year.ToString <> ActiveYear Then
+            Server.Transfer("Default.aspx")
+        End If
+        If Not Page.IsPostBack Then
+            If Request.Cookies("fUser") Is Nothing Then
+                Response.Redirect("AdminF.aspx")
+            Else
+                RadioButtonMO.SelectedIndex = Request.Cookies("fUser")("ck_MO")
+                RadioButtonMO_SelectedIndexChanged(sender, e)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' As _AdminF1's: the PINs of xStudent3 or xStudent4 and every code list, all from the yearly
+    ''' database, then the document names of SchoolList3.txt or SchoolList4.txt.
+    ''' </summary>
+    Protected Sub RadioButtonMO_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RadioButtonMO.SelectedIndexChanged
+        Dim myTable As String
+        Dim StudLevels As String
+        TextPIN0.Text = ""
+        Select Case RadioButtonMO.SelectedIndex
+            Case 0
+                myTable = "xStudent3"
+                StudLevels = "3"
+            Case Else
+                myTable = "xStudent4"
+                StudLevels = "4"
+        End Select
+        TableAct.Text = "Table " & myTable & " of " & System.IO.Path.GetFileName(FreshDataBase)
+
+        Dim dbForm As New freshy4dbform(Me.Server.MapPath(FreshDataBase))
+        dbForm.Password = FreshPassword
+        BindList(dbForm, DropPIN, "select PIN from " & myTable & "  order by PIN", "PIN", "PIN")
+        BindList(dbForm, DropAdType, "select AdType,DesCription from CodeType Where xLevel = '" & StudLevels & "' and xStatus = '1' order by AdType", "DesCription", "AdType")
+        BindList(dbForm, DropProgram, "select Code,DesCription from CodeProgram" & StudLevels & " Where Status = '1' order by Code", "DesCription", "Code")
+        BindList(dbForm, DropPrefix, "select PrefixCode,Prefix from CodePrefix Where xStatus = '1' order by PrefixCode", "Prefix", "Prefix")
+        BindList(dbForm, DropReligion, "select ReligionCode,txtreligion from CodeReligion Where xStatus = '1' order by ReligionCode", "txtreligion", "ReligionCode")
+        BindList(dbForm, DropRace, "select RaceCode,txtrace from CodeRace Where xStatus = '1' order by RaceCode", "txtrace", "RaceCode")
+        BindList(dbForm, DropNationality, "select NationalityCode,txtnationality from CodeNationality Where xStatus = '1' order by NationalityCode", "txtnationality", "NationalityCode")
+        BindList(dbForm, DropTalent, "select TalentItemCode,txtTalentItem from CodeTalentItem Where xStatus = '1' order by TalentItemCode", "txtTalentItem", "TalentItemCode")
+        BindList(dbForm, DropHouseCode, "select House_Code,txtHouse from CodeHouse Where xStatus = '1' order by House_Code", "txtHouse", "House_Code")
+        BindList(dbForm, DropTRAVELBY, "select TRAVELBY,txtTRAVELBY from CodeTravelBy Where xStatus = '1' order by TRAVELBY", "txtTRAVELBY", "TRAVELBY")
+        BindList(dbForm, DropBlood, "select Blood_Code,blood_group from CodeBlood Where xStatus = '1' order by Blood_Code", "blood_group", "blood_group")
+        BindList(dbForm, DropFM_Status, "select FM_StatusCode,txtfm_status from CodeFM_STatus Where xStatus = '1' order by FM_StatusCode", "txtfm_status", "FM_StatusCode")
+        BindList(dbForm, DropA_Relation, "select RelationCode,txtRelation from CodeRelative Where xStatus = '1' order by RelationCode", "txtRelation", "RelationCode")
+        For Each cripple As DropDownList In New DropDownList() {DropCRIPPLE, DropF_CRIPPLE, DropM_CRIPPLE, DropA_CRIPPLE}
+            BindList(dbForm, cripple, "select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Description", "Cripple")
+        Next
+        For Each occupation As DropDownList In New DropDownList() {DropF_Occupation, DropM_Occupation, DropA_Occupation}
+            BindList(dbForm, occupation, "select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "txtOccupation", "OccupationCode")
+        Next
+        dbForm.CloseDB()
+
+        DropPIN.Enabled = True
+        SearchName.Enabled = True
+        SearchPIN.Enabled = True
+
+        ' Up to nine lines name the documents; labels past the file's end keep their text.
+        Dim myLines As String() = System.IO.File.ReadAllLines(Server.MapPath("~/freshydata/studdocument/" & "SchoolList" & StudLevels & ".txt"))
+        Dim lblUpload As Label() = {lblUpload1, lblUpload2, lblUpload3, lblUpload4, lblUpload5, lblUpload6, lblUpload7, lblUpload8, lblUpload9}
+        For i As Integer = 0 To Math.Min(myLines.Length, 9) - 1
+            lblUpload(i).Text = myLines(i)
+        Next
+    End Sub
+
+    Private Sub BindList(ByVal db As freshy4dbform, ByVal list As DropDownList, ByVal sql As String, ByVal textField As String, ByVal valueField As String)
+        list.Items.Clear()
+        list.DataSource = db.GetDataTable(sql, "Table1")
+        list.DataTextField = textField
+        list.DataValueField = valueField
+        list.DataBind()
+        list.SelectedIndex = -1
+    End Sub
+
+    Protected Sub DropPIN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DropPIN.SelectedIndexChanged
+        Dim Pin As String = DropPIN.SelectedValue.ToString()
+        ReloadData(Pin)
+    End Sub
+
+    ''' <summary>
+    ''' Stores the edited record as _AdminF1.ButtonSave_Click stores its own, into the xStudent3 or
+    ''' xStudent4 row of the ID in tID, with its room, ordinal and NA. The check-in day and the reform
+    ''' status are neither shown nor edited here, so they stay as they are.
+    ''' </summary>
+    Protected Sub ButtonSave_Click(sender As Object, e As EventArgs) Handles ButtonSave.Click, ButtonSave2.Click
+        Dim IP As String = "xxx.xxx.xxx.xxx"
+        IP = Request.ServerVariables("HTTP_X_FORWARDED_FOR")
+        If (IP = "") Then
+            IP = Request.ServerVariables("REMOTE_ADDR")
+        End If
+        Dim P4ID As String = tID.Text.ToString().Trim()
+        Dim P4table As String
+        If RadioButtonMO.SelectedIndex = 0 Then
+            P4table = "xStudent3"
+        Else
+            P4table = "xStudent4"
+        End If
+        If CheckBlankData() And Not (P4ID = "") Then
+
+            Dim UCaption As String = ""
+            Dim mycon As freshy4dbform = New freshy4dbform(Server.MapPath(FreshDataBase))
+            mycon.Password = FreshPassword
+
+            Dim UpData As String
+            UpData = "Update " & P4table & " Set FIRSTNAME=@P1,LASTNAME=@P2,NICKNAME=@P3,EnglishNAME=@P4,PIN=@P5,BIRTHDAY=@P6,AdType=@P7,Program_Code=@P8,PROGRAM=@P9,PREFIX=@P10,Blood_Group=@P11,Talent=@P12,Mobile=@P13,E_Mail=@P14," & _
+                                             "ExSCH_NAME=@P15,ExSCH_AMPHUR=@P16,ExSCH_PROVINCE=@P17,ExEDBE=@P18,ClientIP=@P19,SEX=@P20,RELIGION=@P21,Race=@P22,Nationality=@P23,CRIPPLE=@P24,Talent_Code=@P25,Weight=@P26,Height=@P27,Home_ID=@P28,P_HOME=@P29,p_village=@P30,P_NO=@P31,P_GROUP=@P32,P_SOI=@P33,P_STREET=@P34,P_TUMBOL=@P35,P_AMPHUR=@P36," & _
+                                             "P_PROVINCE=@P37,P_ZIP=@P38,P_PHONE=@P39,Latitude=@P40,Longitude=@P41,AdService=@P42,TRAVELBY=@P43,S_HM_FAR=@P44,S_HM_TravelFee=@P45,S_HM_TravelTime=@P46," & _
+                                             "BTAMBOL=@P47,BAMPHUR=@P48,BPROVINCE=@P49,BHOSPITAL=@P50,Home_Related=@P51,School_Related=@P52,House_Code=@P53,F_PIN=@P54,F_NAME=@P55,F_Occupation=@P56,F_EARN=@P57,F_Mobile=@P58,F_Cripple=@P59,M_PIN=@P60,M_NAME=@P61,M_Occupation=@P62,M_EARN=@P63,M_Mobile=@P64,M_Cripple=@P65,A_PIN=@P66,A_NAME=@P67,A_Occupation=@P68,A_EARN=@P69,A_Mobile=@P70,A_Relative=@P71,A_Cripple=@P72," & _
+                                             "FM_Status=@P73,A_Relation=@P74,ChkData=@P75,UpdateTime=@P76,DATE_ReForm=@P77,ExSCH_TUMBOL=@P78,EPREFIX=@P79,EFIRSTNAME=@P80,ELASTNAME=@P81,ROOM=@P82,Ordinal=@P83,NA=@P84 Where ID=@P85"
+            Dim DBpcm As OleDbCommand
+            DBpcm = mycon.CreateCommand(UpData)
+            mycon.CreateParameter(DBpcm, "TTTTTTTTTTTTTTTTTTTIIIIIISSTTTTTTTTTTTTTTIISSSTTTTIIITTISTITTISTITTISTTIIITTTTTTTIIII")  ' 85
+            UCaption = TextEPREFIX.Text.ToString() + TextEFirstName.Text.ToString() + "  " + TextELastName.Text.ToString()
+            DBpcm.Parameters("@P1").Value = TextFirstName.Text.ToString()
+            DBpcm.Parameters("@P2").Value = TextLastName.Text.ToString()
+            DBpcm.Parameters("@P3").Value = TextNICKNAME.Text.ToString()
+            DBpcm.Parameters("@P4").Value = UCaption
+            DBpcm.Parameters("@P5").Value = TextPIN.Text.ToString()
+            DBpcm.Parameters("@P6").Value = TextBirthDay.Text.ToString()
+            LblAdType.Text = DropAdType.SelectedValue.ToString()
+            DBpcm.Parameters("@P7").Value = LblAdType.Text
+            lblProgram.Text = DropProgram.SelectedValue.ToString()
+            lblPrograms.Text = DropProgram.SelectedItem.ToString()
+            DBpcm.Parameters("@P8").Value = lblProgram.Text
+            DBpcm.Parameters("@P9").Value = lblPrograms.Text
+            lblPrefix.Text = DropPrefix.Text.ToString()
+            DBpcm.Parameters("@P10").Value = lblPrefix.Text
+            DBpcm.Parameters("@P11").Value = DropBlood.SelectedItem.ToString()
+            DBpcm.Parameters("@P12").Value = TextTalent.Text.ToString()
+            DBpcm.Parameters("@P13").Value = TextMobile.Text.ToString()
+            DBpcm.Parameters("@P14").Value = TextE_Mail.Text.ToString()
+            DBpcm.Parameters("@P15").Value = TextSCH_NAME.Text.ToString()
+            DBpcm.Parameters("@P16").Value = TextSCH_Amphur.Text.ToString()
+            DBpcm.Parameters("@P17").Value = TextSCH_Province.Text.ToString()
+            DBpcm.Parameters("@P18").Value = TextExEDBE.Text.ToString()
+            DBpcm.Parameters("@P19").Value = IP
+            lblSex.Text = RadioButtonList1.SelectedValue.ToString()
+            DBpcm.Parameters("@P20").Value = lblSex.Text
+            lblReligion.Text = DropReligion.SelectedValue.ToString()
+            lblRace.Text = DropRace.SelectedValue.ToString()
+            lblNationality.Text = DropNationality.SelectedValue.ToString()
+            lblCRIPPLE.Text = DropCRIPPLE.SelectedValue.ToString()
+            lblTalent.Text = DropTalent.SelectedValue.ToString()
+            DBpcm.Parameters("@P21").Value = lblReligion.Text
+            DBpcm.Parameters("@P22").Value = lblRace.Text
+            DBpcm.Parameters("@P23").Value = lblNationality.Text
+            DBpcm.Parameters("@P24").Value = lblCRIPPLE.Text
+            DBpcm.Parameters("@P25").Value = lblTalent.Text
+            DBpcm.Parameters("@P26").Value = NumbWeight.Text.ToString()
+            DBpcm.Parameters("@P27").Value = NumbHeight.Text.ToString()
+            DBpcm.Parameters("@P28").Value = TextHome_ID.Text.ToString()
+            DBpcm.Parameters("@P29").Value = TextP_HOME.Text.ToString()
+            DBpcm.Parameters("@P30").Value = TextP_VILLAGE.Text.ToString()
+            DBpcm.Parameters("@P31").Value = TextP_NO.Text.ToString()
+            DBpcm.Parameters("@P32").Value = TextP_GROUP.Text.ToString()
+            DBpcm.Parameters("@P33").Value = TextSoi.Text.ToString()
+            DBpcm.Parameters("@P34").Value = TextStreet.Text.ToString()
+            DBpcm.Parameters("@P35").Value = TextP_TUMBOL.Text.ToString()
+            DBpcm.Parameters("@P36").Value = TextP_AMPHUR.Text.ToString()
+            DBpcm.Parameters("@P37").Value = TextP_PROVINC.Text.ToString()
+            DBpcm.Parameters("@P38").Value = TextP_ZIP.Text.ToString()
+            DBpcm.Parameters("@P39").Value = TextP_PHONE.Text.ToString()
+            DBpcm.Parameters("@P40").Value = TextLatitude.Text.ToString()
+            DBpcm.Parameters("@P41").Value = TextLongitude.Text.ToString()
+            lblAdservice.Text = RadioButtonList2.SelectedValue.ToString()
+            DBpcm.Parameters("@P42").Value = lblAdservice.Text
+            lblTRAVELBY.Text = DropTRAVELBY.SelectedValue.ToString()
+            DBpcm.Parameters("@P43").Value = lblTRAVELBY.Text
+            DBpcm.Parameters("@P44").Value = NumbS_HM_FAR.Text.ToString()
+            DBpcm.Parameters("@P45").Value = NumbS_HM_TravelFee.Text.ToString()
+            DBpcm.Parameters("@P46").Value = NumbS_HM_TravelTime.Text.ToString()
+            DBpcm.Parameters("@P47").Value = TextBTambol.Text.ToString()
+            DBpcm.Parameters("@P48").Value = TextBAmphur.Text.ToString()
+            DBpcm.Parameters("@P49").Value = TextBProvince.Text.ToString()
+            DBpcm.Parameters("@P50").Value = TextBHospital.Text.ToString()
+            DBpcm.Parameters("@P51").Value = NumbHome_Related.Text.ToString()
+            DBpcm.Parameters("@P52").Value = NumbSchool_Related.Text.ToString()
+            lblHouseCode.Text = DropHouseCode.SelectedValue.ToString()
+            DBpcm.Parameters("@P53").Value = lblHouseCode.Text
+            lblF_Occupation.Text = DropF_Occupation.SelectedValue.ToString()
+            lblF_CRIPPLE.Text = DropF_CRIPPLE.SelectedValue.ToString()
+            DBpcm.Parameters("@P54").Value = TextF_PIN.Text.ToString()
+            DBpcm.Parameters("@P55").Value = TextF_NAME.Text.ToString()
+            DBpcm.Parameters("@P56").Value = lblF_Occupation.Text
+            DBpcm.Parameters("@P57").Value = NumbF_EARN.Text.ToString()
+            DBpcm.Parameters("@P58").Value = TextF_MOBILE.Text.ToString()
+            DBpcm.Parameters("@P59").Value = lblF_CRIPPLE.Text
+            lblM_Occupation.Text = DropM_Occupation.SelectedValue.ToString()
+            lblM_CRIPPLE.Text = DropM_CRIPPLE.SelectedValue.ToString()
+            DBpcm.Parameters("@P60").Value = TextM_PIN.Text.ToString()
+            DBpcm.Parameters("@P61").Value = TextM_NAME.Text.ToString()
+            DBpcm.Parameters("@P62").Value = lblM_Occupation.Text
+            DBpcm.Parameters("@P63").Value = NumbM_EARN.Text.ToString()
+            DBpcm.Parameters("@P64").Value = TextM_MOBILE.Text.ToString()
+            DBpcm.Parameters("@P65").Value = lblM_CRIPPLE.Text
+            lblA_Occupation.Text = DropA_Occupation.SelectedValue.ToString()
+            lblA_CRIPPLE.Text = DropA_CRIPPLE.SelectedValue.ToString()
+            DBpcm.Parameters("@P66").Value = TextA_PIN.Text.ToString()
+            DBpcm.Parameters("@P67").Value = TextA_NAME.Text.ToString()
+            DBpcm.Parameters("@P68").Value = lblA_Occupation.Text
+            DBpcm.Parameters("@P69").Value = NumbA_EARN.Text.ToString()
+            DBpcm.Parameters("@P70").Value = TextA_MOBILE.Text.ToString()
+            DBpcm.Parameters("@P71").Value = RadioRelative.SelectedItem.ToString()
+            DBpcm.Parameters("@P72").Value = lblA_CRIPPLE.Text
+            lblFM_Status.Text = DropFM_Status.SelectedValue.ToString()
+            DBpcm.Parameters("@P73").Value = lblFM_Status.Text
+            lblA_Relation.Text = DropA_Relation.SelectedValue.ToString()
+            DBpcm.Parameters("@P74").Value = lblA_Relation.Text
+            L75.Text = CreateChkData(TextPIN.Text.ToString().Trim(), TextFirstName.Text.ToString().Trim(), TextLastName.Text.ToString().Trim())
+            L76.Text = Now.Day.ToString("00") & "/" & Now.Month.ToString("00") & "/" & (Now.Year + 543).ToString & " " & DateTime.Now.ToString("HH:mm ss")
+            DBpcm.Parameters("@P75").Value = L75.Text.ToString()
+            DBpcm.Parameters("@P76").Value = L76.Text.ToString()
+            DBpcm.Parameters("@P77").Value = L77.Text.ToString()
+            DBpcm.Parameters("@P78").Value = TextSCH_Tumbol.Text.ToString()
+            DBpcm.Parameters("@P79").Value = TextEPREFIX.Text.ToString()
+            DBpcm.Parameters("@P80").Value = TextEFirstName.Text.ToString()
+            DBpcm.Parameters("@P81").Value = TextELastName.Text.ToString()
+            DBpcm.Parameters("@P82").Value = nROOM.Text.ToString()
+            DBpcm.Parameters("@P83").Value = nORDINAL.Text.ToString()
+            DBpcm.Parameters("@P84").Value = RadioButtonGoHome.SelectedValue.ToString()
+            DBpcm.Parameters("@P85").Value = P4ID
+            Dim nNumbUpd As Integer
+            nNumbUpd = mycon.Execute(DBpcm)
+            mycon.CloseDB()
+            If nNumbUpd = -1 Then
+                Message(Me.Page, "ไม่สามารถบันทึกข้อมูลนักเรียนของ  [" + DropPrefix.Text.ToString() + _
+                                 TextFirstName.Text.ToString() + "  " + _
+                                 TextLastName.Text.ToString() + "]\nพบปัญหาจากข้อมูล")
+            Else
+                Message(Me.Page, "บันทึกปรับปรุงข้อมูลนักเรียนของ  [" & _
+                        TextPIN.Text.ToString() + "]\n" + _
+                        DropPrefix.Text.ToString() + _
+                        TextFirstName.Text.ToString() + "  " + _
+                        TextLastName.Text.ToString() + "\nเสร็จเรียบร้อยแล้ว..")
+            End If
+        Else
+            Message(Me.Page, "ไม่บันทึกปรับปรุงข้อมูลนักเรียนของ  [" + TextPIN.Text.ToString() + "]\n" + _
+                    DropPrefix.Text.ToString() + _
+                    TextFirstName.Text.ToString() + "  " + _
+                    TextLastName.Text.ToString() + "\nตรวจสอบเสร็จเรียบร้อยแล้วบันทึกใหม่..")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' As _AdminF1's: the first gap gets the focus and its message, and nothing is saved.
+    ''' </summary>
+    Function CheckBlankData() As Boolean
+        Dim xReturn As Boolean = True
+        ' Only the length is checked, so any 13 characters pass.
+        If TextPIN.Text.Length <> 13 Then
+            TextPIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนนักเรียน 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropAdType.SelectedValue.ToString = "99" Or DropAdType.SelectedValue.ToString = "" Then
+            DropAdType.Focus()
+            Message(Me.Page, "เลือกประเภทการคัดเลือก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropProgram.Text.ToString = "" Then
+            DropProgram.Focus()
+            Message(Me.Page, "เลือกแผนการเรียน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropPrefix.Text.ToString = "" Or DropPrefix.SelectedItem.ToString = "ไม่ระบุ" Then
+            DropPrefix.Focus()
+            Message(Me.Page, "เลือกคำนำหน้า ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextFirstName.Text.ToString = "" Then
+            TextFirstName.Focus()
+            Message(Me.Page, "กรอกชื่อตัว ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextLastName.Text.ToString = "" Then
+            TextLastName.Focus()
+            Message(Me.Page, "กรอกนามสกุล ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf "[" & RadioButtonList1.SelectedValue.ToString & "]" = "[]" Then
+            RadioButtonList1.Focus()
+            Message(Me.Page, "ระบุเพศ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropReligion.SelectedValue.ToString = "99" Then
+            DropReligion.Focus()
+            Message(Me.Page, "ไม่ระบุศาสนา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropRace.SelectedValue.ToString = "99" Then
+            DropRace.Focus()
+            Message(Me.Page, "ไม่ระบุเชื้อชาติ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropNationality.SelectedValue.ToString = "99" Then
+            DropNationality.Focus()
+            Message(Me.Page, "ไม่ระบุสัญชาติ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf DropBlood.Text.ToString = "ไม่ระบุ" Then
+            DropBlood.Focus()
+            Message(Me.Page, "ไม่ระบุหมู่โลหิต ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextSCH_NAME.Text.ToString = "" Then
+            TextSCH_NAME.Focus()
+            Message(Me.Page, "กรอกจบจากโรงเรียน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextSCH_Amphur.Text.ToString = "" Then
+            TextSCH_Amphur.Focus()
+            Message(Me.Page, "กรอกจบจากอำเภอ ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextSCH_Province.Text.ToString = "" Then
+            TextSCH_Province.Focus()
+            Message(Me.Page, "กรอกจบจากจังหวัด ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextExEDBE.Text.ToString = "" Or Not TextExEDBE.Text.Length = 4 Then
+            TextExEDBE.Focus()
+            Message(Me.Page, "กรอกจบปีการศึกษา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextHome_ID.Text.Length > 11 Then
+            TextHome_ID.Focus()
+            Message(Me.Page, "กรอกเลขรหัสประจำบ้าน 11 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextP_TUMBOL.Text.ToString = "" Or TextP_AMPHUR.Text.ToString = "" Or TextP_PROVINC.Text.ToString = "" Then
+            TextP_TUMBOL.Focus()
+            Message(Me.Page, "กรอกข้อมูลที่อยู่ตำบล อำเภอ หรือจังหวัด ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf "[" & RadioButtonList2.SelectedValue.ToString & "]" = "[]" Then
+            RadioButtonList2.Focus()
+            Message(Me.Page, "ระบุเขตบริการของโรงเรียน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextF_PIN.Text.Length > 13 Then
+            TextF_PIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนบิดา 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextF_NAME.Text.ToString = "" Then
+            TextF_NAME.Focus()
+            Message(Me.Page, "กรอกชื่อ-สกุลบิดา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextM_PIN.Text.Length > 13 Then
+            TextM_PIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนมารดา 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextM_NAME.Text.ToString = "" Then
+            TextM_NAME.Focus()
+            Message(Me.Page, "กรอกชื่อ-สกุลมารดา ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf "[" & RadioRelative.SelectedValue.ToString & "]" = "[]" Then
+            RadioRelative.Focus()
+            Message(Me.Page, "ระบุผู้ปกครองนักเรียนปัจจุบัน ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextA_PIN.Text.Length > 13 Then
+            TextA_PIN.Focus()
+            Message(Me.Page, "กรอกเลขประชาชนผู้ปกครอง 13 หลัก ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        ElseIf TextA_NAME.Text.ToString = "" Then
+            TextA_NAME.Focus()
+            Message(Me.Page, "กรอกชื่อ-สกุลผู้ปกครอง ?\nข้อมูลไม่สมบูรณ์...ยังไม่บันทึก")
+            Return False
+        End If
+        Return xReturn
+    End Function
+
+    ''' <summary>
+    ''' The home map of the students of the room in nROOM, of the level chosen (L 1 for ม.1, 4 for ม.4).
+    ''' </summary>
+    Protected Sub MapToRoom_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MapToRoom.Click
+        Response.Redirect("maptogroup.aspx?L=" + MapLevel() + "&R=" + nROOM.Text.Trim + "&T=")
+    End Sub
+
+    ''' <summary>
+    ''' The home map of the students of the level chosen who live in the tumbol in TextP_TUMBOL, any room.
+    ''' </summary>
+    Protected Sub MapToTumbol_Click(ByVal sender As Object, ByVal e As EventArgs) Handles MapToTumbol.Click
+        Response.Redirect("maptogroup.aspx?L=" + MapLevel() + "&R=0&T=" + TextP_TUMBOL.Text.Trim)
+    End Sub
+
+    Private Function MapLevel() As String
+        If RadioButtonMO.SelectedIndex = 0 Then
+            Return "1"
+        End If
+        Return "4"
+    End Function
+
+    ''' <summary>
+    ''' As _AdminF1's Button2, with the Y form of the Student3 or Student4 row.
+    ''' </summary>
+    Protected Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
+        Dim str_level As String = ""
+        If RadioButtonMO.SelectedIndex = 0 Then
+            str_level = "3"
+        Else
+            str_level = "4"
+        End If
+        Session("ssPIN") = TextPIN0.Text
+        Session("ssLevel") = str_level
+        Server.Transfer("ReFormMoYPdf.aspx")
+    End Sub
+
+    Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
+        Dim msg As String = SaveUpload(Server, FileUpload1, TextPIN.Text, StudImage) : If msg IsNot Nothing Then Message(Me.Page, msg)
+    End Sub
+
+    ''' <summary>
+    ''' Each document button opens its image in FreshyPhotoC.aspx under the document's name.
+    ''' </summary>
+    Protected Sub ImageButton_Click(ByVal sender As Object, ByVal e As ImageClickEventArgs) Handles ImageButton1.Click, ImageButton2.Click, ImageButton3.Click, ImageButton4.Click, ImageButton5.Click, ImageButton6.Click, ImageButton7.Click, ImageButton8.Click, ImageButton9.Click
+        Dim n As Integer = Array.IndexOf(New ImageButton() {ImageButton1, ImageButton2, ImageButton3, ImageButton4, ImageButton5, ImageButton6, ImageButton7, ImageButton8, ImageButton9}, sender)
+        Dim lblUpload As Label() = {lblUpload1, lblUpload2, lblUpload3, lblUpload4, lblUpload5, lblUpload6, lblUpload7, lblUpload8, lblUpload9}
+        OpenDocument(Response, lblUpload(n).Text, TextFirstName.Text, TextLastName.Text, CType(sender, ImageButton).ImageUrl)
+    End Sub
+
+
+    ''' <summary>
+    ''' As ReFormMO1Upd's: the father (1) or mother (2) fills the guardian fields.
+    ''' </summary>
+    Protected Sub RadioRelative_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RadioRelative.SelectedIndexChanged
+        If RadioRelative.SelectedValue = 1 Then
+            TextA_PIN.Text = TextF_PIN.Text
+            TextA_NAME.Text = TextF_NAME.Text
+            DropA_Occupation.SelectedIndex = DropF_Occupation.SelectedIndex
+            NumbA_EARN.Text = NumbF_EARN.Text
+            TextA_MOBILE.Text = TextF_MOBILE.Text
+            DropA_CRIPPLE.SelectedIndex = DropF_CRIPPLE.SelectedIndex
+            DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(1))
+        ElseIf RadioRelative.SelectedValue = 2 Then
+            TextA_PIN.Text = TextM_PIN.Text
+            TextA_NAME.Text = TextM_NAME.Text
+            DropA_Occupation.SelectedIndex = DropM_Occupation.SelectedIndex
+            NumbA_EARN.Text = NumbM_EARN.Text
+            TextA_MOBILE.Text = TextM_MOBILE.Text
+            DropA_CRIPPLE.SelectedIndex = DropM_CRIPPLE.SelectedIndex
+            DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(2))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Leaves the record unsaved for a fresh page.
+    ''' </summary>
+    Protected Sub ButtonCancel_Click(sender As Object, e As EventArgs) Handles ButtonCancel.Click, ButtonCancel2.Click
+        Server.Transfer("AdminF3.aspx", False)
+    End Sub
+
+    ''' <summary>
     ''' Shows the document images 1-9 and the photo of the PIN.
     ''' </summary>
     Protected Sub ReloadImage(ByVal txtPIN As String)
