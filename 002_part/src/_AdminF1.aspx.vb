@@ -5,6 +5,34 @@ Partial Public Class _AdminF1
 
 
     ''' <summary>
+    ''' The year check of every page; on the first request the staff sign-in cookie that AdminF
+    ''' writes gives the level, type and program, and the level's lists are loaded. Without the
+    ''' cookie the user is sent to AdminF.aspx to sign in.
+    ''' </summary>
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Dim year_i As Integer = Now.Year
+        If year_i <= 2027 Then
+            ActiveYear = year_i.ToString
+        Else
+            ActiveYear = "2027"
+        End If
+        If Now.Year.ToString <> ActiveYear Then
+            Server.Transfer("Default.aspx")
+        End If
+
+        If Not Page.IsPostBack Then
+            If Request.Cookies("fUser") Is Nothing Then
+                Response.Redirect("AdminF.aspx")
+            End If
+            XMO.Value = Request.Cookies("fUser")("ck_MO")
+            XType.Value = Request.Cookies("fUser")("ck_Type")
+            XProgram.Value = Request.Cookies("fUser")("ck_Program")
+            RadioButtonMO.SelectedIndex = XMO.Value
+            RadioButtonMO_SelectedIndexChanged(sender, e)
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Records the documents as checked and passing. It sets Pass9 and S_Expert_Code_5 to "T".
     ''' Apart from those two values and the message, it is the same as ButtonNoConfirm_Click, so
     ''' keep the two in step.
@@ -95,6 +123,14 @@ Partial Public Class _AdminF1
         End If
         Return xchk
     End Function
+    Protected Sub DropPINA_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DropPINA.SelectedIndexChanged
+        Dim Pin As String = DropPINA.SelectedValue.ToString()
+        ReloadData(Pin)
+    End Sub
+    Protected Sub DropPINB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DropPINB.SelectedIndexChanged
+        Dim Pin As String = DropPINB.SelectedValue.ToString()
+        ReloadData(Pin)
+    End Sub
     Protected Sub DropPINX_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DropPINX.SelectedIndexChanged
         Dim Pin As String = DropPINX.SelectedValue.ToString()
         ReloadData(Pin)
@@ -310,32 +346,7 @@ Partial Public Class _AdminF1
                                  TextLastName.Text.ToString() + "]\nพบปัญหาจากข้อมูล")
             Else
                 '    PASS X and Reformed Data
-                Dim mycon4P4P4 As freshy4dbform
-                ' This is a second connection to the same database file and password, used only
-                ' for the status update.
-                mycon4P4P4 = New freshy4dbform(Server.MapPath(P4dbName))
-                mycon4P4P4.Password = P4passwd
-                Dim PpcmP2 As OleDbCommand
-                Dim UpPassX As String
-                ' This update is keyed by Admit_Counter, while the first one used PIN. Both keys
-                ' must point to the same row for the status to land on the saved application.
-                UpPassX = "Update " & P4table & " Set PassX=@P1,Admit_Reform_Status=@P2 Where Admit_Counter=@P3"
-                PpcmP2 = mycon4P4P4.CreateCommand(UpPassX)
-                ' There is one type letter per placeholder, in order: @P1, @P2, @P3.
-                mycon4P4P4.CreateParameter(PpcmP2, "TTI")
-                '  เริ่มต้นกำหนดข้อมูล 
-                LblPassX.Text = DDLPassX.SelectedValue.ToString()
-                LblReform.Text = DDLReForm.SelectedValue.ToString()
-                PpcmP2.Parameters("@P1").Value = LblPassX.Text
-                PpcmP2.Parameters("@P2").Value = LblReform.Text
-                PpcmP2.Parameters("@P3").Value = Admit_Counter.Text.ToString()
-                Dim nNumbUpdP2 As Integer
-                nNumbUpdP2 = mycon4P4P4.Execute(PpcmP2)
-                ' A failure here shows its own message. The completion message below is still
-                ' shown after it.
-                If nNumbUpdP2 = -1 Then
-                    Message(Me.Page, "ไม่สามารถปรับสถานะการสมัคร  [" & LblPassX.Text & "-" & LblReform.Text & "]")
-                End If
+                SavePassX(P4dbName, P4passwd, P4table)
 
                 Message(Me.Page, "บันทึกปรับปรุงใบสมัครชุด PreForm ของ  [" & _
                         TextPIN.Text.ToString() + "]\n" + _
@@ -349,6 +360,57 @@ Partial Public Class _AdminF1
                     DropPrefix.Text.ToString() + _
                     TextFirstName.Text.ToString() + "  " + _
                     TextLastName.Text.ToString() + "\nตรวจสอบเสร็จเรียบร้อยแล้วบันทึกใหม่..")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The status update of ButtonSave_Click, also ButtonSaveX's only work: PassX and
+    ''' Admit_Reform_Status from DDLPassX and DDLReForm on the row of Admit_Counter. Gives False,
+    ''' after its message, when the update fails.
+    ''' </summary>
+    Private Function SavePassX(ByVal P4dbName As String, ByVal P4passwd As String, ByVal P4table As String) As Boolean
+        Dim mycon4P4P4 As freshy4dbform
+        ' This is a second connection to the same database file and password, used only
+        ' for the status update.
+        mycon4P4P4 = New freshy4dbform(Server.MapPath(P4dbName))
+        mycon4P4P4.Password = P4passwd
+        Dim PpcmP2 As OleDbCommand
+        Dim UpPassX As String
+        ' This update is keyed by Admit_Counter, while the first one used PIN. Both keys
+        ' must point to the same row for the status to land on the saved application.
+        UpPassX = "Update " & P4table & " Set PassX=@P1,Admit_Reform_Status=@P2 Where Admit_Counter=@P3"
+        PpcmP2 = mycon4P4P4.CreateCommand(UpPassX)
+        ' There is one type letter per placeholder, in order: @P1, @P2, @P3.
+        mycon4P4P4.CreateParameter(PpcmP2, "TTI")
+        '  เริ่มต้นกำหนดข้อมูล 
+        LblPassX.Text = DDLPassX.SelectedValue.ToString()
+        LblReform.Text = DDLReForm.SelectedValue.ToString()
+        PpcmP2.Parameters("@P1").Value = LblPassX.Text
+        PpcmP2.Parameters("@P2").Value = LblReform.Text
+        PpcmP2.Parameters("@P3").Value = Admit_Counter.Text.ToString()
+        Dim nNumbUpdP2 As Integer
+        nNumbUpdP2 = mycon4P4P4.Execute(PpcmP2)
+        ' A failure here shows its own message; the caller's completion message is still
+        ' shown after it.
+        If nNumbUpdP2 = -1 Then
+            Message(Me.Page, "ไม่สามารถปรับสถานะการสมัคร  [" & LblPassX.Text & "-" & LblReform.Text & "]")
+        End If
+        Return nNumbUpdP2 <> -1
+    End Function
+
+    ''' <summary>
+    ''' Sets only PassX and the reform status of the application shown, in the level XMO picks, as
+    ''' ButtonSave_Click does after its save.
+    ''' </summary>
+    Protected Sub ButtonSaveX_Click(sender As Object, e As EventArgs) Handles ButtonSaveX.Click
+        Dim Saved As Boolean
+        If XMO.Value = "0" Then
+            Saved = SavePassX("~/freshydata/databases/FreshyForm3.accdb", "<DB_PASSWORD_F3>", "StudentF3")
+        Else
+            Saved = SavePassX("~/freshydata/databases/FreshyForm4.accdb", "<DB_PASSWORD_F4>", "StudentF4")
+        End If
+        If Saved Then
+            Message(Me.Page, "ปรับสถานะการสมัคร  [" & LblPassX.Text & "-" & LblReform.Text & "] ของ  [" & TextPIN.Text & "]\nเสร็จเรียบร้อยแล้ว..")
         End If
     End Sub
 
@@ -748,5 +810,71 @@ Partial Public Class _AdminF1
         Return xReturn
     End Function
 
+
+    Protected Sub ImageButton1_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload1.Text, TextFirstName.Text, TextLastName.Text, ImageButton1.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton2_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload2.Text, TextFirstName.Text, TextLastName.Text, ImageButton2.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton3_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload3.Text, TextFirstName.Text, TextLastName.Text, ImageButton3.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton4_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload4.Text, TextFirstName.Text, TextLastName.Text, ImageButton4.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton5_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload5.Text, TextFirstName.Text, TextLastName.Text, ImageButton5.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton6_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload6.Text, TextFirstName.Text, TextLastName.Text, ImageButton6.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton7_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload7.Text, TextFirstName.Text, TextLastName.Text, ImageButton7.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton8_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload8.Text, TextFirstName.Text, TextLastName.Text, ImageButton8.ImageUrl)
+    End Sub
+
+    Protected Sub ImageButton9_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
+        OpenDocument(Response, lblUpload9.Text, TextFirstName.Text, TextLastName.Text, ImageButton9.ImageUrl)
+    End Sub
+
+    ''' <summary>
+    ''' Fills the guardian fields from the father (1) or mother (2), as ReFormMO1Upd does.
+    ''' </summary>
+    Protected Sub RadioRelative_SelectedIndexChanged(sender As Object, e As EventArgs)
+        If RadioRelative.SelectedValue = 1 Then
+            TextA_PIN.Text = TextF_PIN.Text
+            TextA_NAME.Text = TextF_NAME.Text
+            DropA_Occupation.SelectedIndex = DropF_Occupation.SelectedIndex
+            NumbA_EARN.Text = NumbF_EARN.Text
+            TextA_MOBILE.Text = TextF_MOBILE.Text
+            DropA_CRIPPLE.SelectedIndex = DropF_CRIPPLE.SelectedIndex
+            DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(1))
+        ElseIf RadioRelative.SelectedValue = 2 Then
+            TextA_PIN.Text = TextM_PIN.Text
+            TextA_NAME.Text = TextM_NAME.Text
+            DropA_Occupation.SelectedIndex = DropM_Occupation.SelectedIndex
+            NumbA_EARN.Text = NumbM_EARN.Text
+            TextA_MOBILE.Text = TextM_MOBILE.Text
+            DropA_CRIPPLE.SelectedIndex = DropM_CRIPPLE.SelectedIndex
+            DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(2))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' ButtonCancel and ButtonCancel2 leave the record unsaved: a fresh AdminF1.aspx.
+    ''' </summary>
+    Protected Sub ButtonCancel_Click(sender As Object, e As EventArgs)
+        Response.Redirect("AdminF1.aspx")
+    End Sub
 
 End Class
