@@ -76,18 +76,19 @@ Public Class AdminF1Tests
         New String() {"02", "01", "0", "0", ""}, New String() {"02", "01", "0", "1", "T"}}
 
     <Theory>
-    <InlineData("2", "02", "01")>
-    <InlineData("3", "", "")>
-    <InlineData("4", "02", "")>
-    <InlineData("5", "", "01")>
-    Public Sub CheckCutOutFillsTheFourPinListsByTheSignedInTypeAndProgram(ByVal block As String, ByVal type As String, ByVal program As String)
+    <InlineData("2", "02", "01", 0)>
+    <InlineData("3", "", "", 0)>
+    <InlineData("4", "02", "", 0)>
+    <InlineData("5", "", "01", 0)>
+    <InlineData("6", "", "", 1)>
+    Public Sub CheckCutOutFillsTheFourPinListsByTheSignedInTypeAndProgram(ByVal block As String, ByVal type As String, ByVal program As String, ByVal level As Integer)
         Dim pins As New List(Of String)
         For i As Integer = 0 To 5
             Dim r As String() = CutRows(i)
             pins.Add("1700000" & block & "0000" & (9 - i).ToString)
-            Add(0, pins(i), "AdType = '" & r(0) & "', Program_Code = '" & r(1) & "', PassX = '" & r(2) & "', Admit_Web = " & r(3) & ", Pass9 = '" & r(4) & "'")
+            Add(level, pins(i), "AdType = '" & r(0) & "', Program_Code = '" & r(1) & "', PassX = '" & r(2) & "', Admit_Web = " & r(3) & ", Pass9 = '" & r(4) & "'")
         Next
-        Dim b As Browser = Opened(0, type, program)
+        Dim b As Browser = Opened(level, type, program)
         For Each cut As Boolean In {True, False}
             b.Change("CheckCutOut", If(cut, "on", Nothing))
             Dim listed As List(Of Integer) = Enumerable.Range(0, 6).Where(Function(i) (type = "" OrElse CutRows(i)(0) = type) AndAlso (program = "" OrElse CutRows(i)(1) = program) AndAlso Not (cut AndAlso CutRows(i)(2) = "5")).ToList

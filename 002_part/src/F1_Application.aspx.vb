@@ -83,14 +83,14 @@ Partial Public Class _AdminF1
 
         End If
 
-        M9 = " (Admit_Web = True) and (PIN Not IN (SELECT PIN FROM studentf3 WHERE ((Pass9)='T') OR ((S_Expert_Code_5)='T'))) "
+        M9 = " (Admit_Web = True) and (PIN Not IN (SELECT PIN FROM " & FreshyTable & " WHERE ((Pass9)='T') OR ((S_Expert_Code_5)='T'))) "
 
         If CheckCutOut.Checked = True Then
             If (XType.Value = "") Then
                 If (XProgram.Value = "") Then
                     strSQLy = "select PIN from " & FreshyTable & " where Admit_Web = True  and PASSX <> '5'  order by Admit_Counter"
 
-                    strSqlx = "SELECT PIN,Admit_Web,PASSX,Pass9,S_Expert_Code_5 FROM studentf3 WHERE (PASSX <> '5') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSqlx = "SELECT PIN,Admit_Web,PASSX,Pass9,S_Expert_Code_5 FROM " & FreshyTable & " WHERE (PASSX <> '5') and " + M9 + " ORDER BY Admit_Counter;"
 
                 Else
                     strSQLy = "select PIN from " & FreshyTable & " where Program_Code = '" + strProgram + "'  and Admit_Web = True  and PASSX <> '5' order by Admit_Counter"
