@@ -8,11 +8,14 @@ Partial Public Class ReFormMO1
     Protected WithEvents TextPIN As Global.System.Web.UI.WebControls.TextBox
     Protected WithEvents TextBirthDay As Global.System.Web.UI.WebControls.TextBox
     Protected WithEvents Button1 As Global.System.Web.UI.WebControls.Button
+    Protected FormDataBase As String = "~/freshydata/databases/FreshyForm3.accdb"
+    Protected FormTable As String = "StudentF3"
+    Protected NextPage As String = "ReFormMO1Upd.aspx"
 
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
-        Dim db As New freshy4dbform(Server.MapPath("~/freshydata/databases/FreshyForm3.accdb"))
+        Dim db As New freshy4dbform(Server.MapPath(FormDataBase))
         db.Password = "YOUR_FORM_DB_PASSWORD"
-        Dim cmd As OleDbCommand = db.CreateCommand("select Admit_Counter from StudentF3 Where PIN = @P1 and BIRTHDAY = @P2")
+        Dim cmd As OleDbCommand = db.CreateCommand("select Admit_Counter from " & FormTable & " Where PIN = @P1 and BIRTHDAY = @P2")
         db.CreateParameter(cmd, "TT")
         cmd.Parameters("@P1").Value = TextPIN.Text.Trim
         cmd.Parameters("@P2").Value = TextBirthDay.Text.Trim
@@ -22,7 +25,7 @@ Partial Public Class ReFormMO1
         dr.Close()
         db.CloseDB()
         If found Then
-            Server.Transfer("ReFormMO1Upd.aspx")
+            Server.Transfer(NextPage)
         Else
             Message(Me.Page, "ยังไม่พบระเบียนข้อมูลการสมัครนักเรียนหมายเลขประชาชน " & TextPIN.Text & " วันเดือนปีเกิด " & TextBirthDay.Text & "\nโปรดตรวจสอบการรับสมัครหรือรอการอัพเดตข้อมูลจากทางโรงเรียน ?")
         End If

@@ -245,7 +245,7 @@ Partial Public Class MasterPage
     End Sub
 
     Protected Sub Button2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button2.Click
-        Server.Transfer("ReformMo4N.aspx")
+        Server.Transfer("ReFormMO4N.aspx")
     End Sub
 
 
