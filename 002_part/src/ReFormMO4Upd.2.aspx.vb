@@ -80,13 +80,13 @@ Partial Public Class ReFormMO4Upd
             ' otherwise, read the relevant row of the MS Access database table 
             pos = 1
             If pos = 1 Then
-                Session.Item("vPIN") = OLEDBReader(0).ToString  ' บัตรประชาชน
-                Session.Item("vMO") = "4"
+                Session.Item("ssPIN") = OLEDBReader(0).ToString  ' บัตรประชาชน
+                Session.Item("ssLevel") = "4"
                 OLEDBReader.Close()
                 ObjConnection.Close()
-                Server.Transfer("NewFormPdf4.aspx")
-                Session.Remove("vPIN")
-                Session.Remove("vMO")
+                Server.Transfer("ReFormMoXPdf.aspx")
+                Session.Remove("ssPIN")
+                Session.Remove("ssLevel")
             End If
         Else
             OLEDBReader.Close()
@@ -380,7 +380,7 @@ Partial Public Class ReFormMO4Upd
     End Sub
 
     Protected Sub ButtonMain_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Server.Transfer("ReformMo4N.aspx")
+        Server.Transfer("ReFormMO4N.aspx")
     End Sub
 
     '-------------- Image Button Click - Enlarge ----------
