@@ -106,10 +106,10 @@ Public Class ApplicantM4Tests
     End Sub
 
     <Fact>
-    Public Sub DocumentButtonOpensTheViewer()
+    Public Sub DocumentButtonOpensTheViewerWithTheM4Caption()
         Dim b As Browser = OpenForm("1600000000013")
-        b.Click("ImageButton2")
-        Assert.EndsWith("FreshyPhotoC.aspx?H=สำเนาทะเบียนบ้านบิดา ของสมชาย ใจดี&I=~/freshydata/studdocument/uploadjpg.jpg", b.Location)
+        b.Click("ImageButton5")
+        Assert.EndsWith("FreshyPhotoC.aspx?H=หลักฐานการศึกษา ม.3 (ปพ.1) ของสมชาย ใจดี&I=~/freshydata/studdocument/uploadjpg.jpg", b.Location)
     End Sub
 
     <Fact>

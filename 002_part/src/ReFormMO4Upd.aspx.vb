@@ -489,10 +489,10 @@ Partial Public Class ReFormMO4Upd
             Dim AllowRead As Boolean = True
             Dim stline As String
 
-            ' SchoolList3.txt supplies up to nine caption lines, one per document in order. If it
+            ' SchoolList4.txt supplies up to nine caption lines, one per document in order. If it
             ' has fewer lines, the remaining labels keep their markup text. Opening with
             ' FileMode.Open throws if the file is missing.
-            myFile = Server.MapPath("~/freshydata/studdocument/SchoolList3.txt")
+            myFile = Server.MapPath("~/freshydata/studdocument/SchoolList4.txt")
             AllowRead = True
             mydoc = New FileStream(myFile, FileMode.Open)
             DOC = New System.IO.StreamReader(mydoc)
