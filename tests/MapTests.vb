@@ -14,7 +14,7 @@ Public Class MapTests
         b.Open("Default.aspx")
         b.Click("SchoolMap")
         Assert.EndsWith("maptoschool.aspx?C=ขอนแก่น&S=หนองใหญ่วิทยา&N=16.4322&E=102.8236", b.Location)
-        b.Follow()
+        Assert.Contains("<meta charset=""utf-8""/>", b.Follow())
         Assert.Equal("แผนที่ตั้ง  หนองใหญ่วิทยา  ขอนแก่น", b.Text("Label1"))
         Assert.Equal("[16.4322,102.8236]", b.Text("Label2"))
         Assert.Equal("16.4322 102.8236", b.Text("lat") & " " & b.Text("lng"))
@@ -22,7 +22,7 @@ Public Class MapTests
         Assert.Null(b.Location)
         b.Click("Button2", {"hlatitude", "16.40"}, {"hlongitude", "102.80"})
         Assert.EndsWith("maptohome.aspx?C=เส้นทางจากที่นี่ไป&S=หนองใหญ่วิทยา&R=ขอนแก่น&N1=16.40&E1=102.80&N2=16.4322&E2=102.8236", b.Location)
-        b.Follow()
+        Assert.Contains("<meta charset=""utf-8""/>", b.Follow())
         Assert.Equal("เส้นทางจากโรงเรียน [A] ไปบ้าน หนองใหญ่วิทยา ขอนแก่น [B] เส้นทางจากที่นี่ไป", b.Text("Label1"))
         Assert.Equal("16.40,102.80 16.4322,102.8236", b.Text("from") & " " & b.Text("to"))
         b.Change("hdistance", "3.2")
@@ -54,6 +54,7 @@ Public Class MapTests
             Next
         Next
         Dim html As String = New Browser(Site.BaseUrl).Open(page & "?L=" & level & "&R=" & room & "&T=" & tumbol)
+        Assert.Contains("<meta charset=""utf-8""/>", html)
         Dim rows As List(Of String) = (From m As Match In Regex.Matches(html, "<tr><td>(.*?)</td><td>(.*?)</td><td>(.*?)</td><td>.*?</td><td>(.*?)</td></tr>")
                                        Select m.Groups(1).Value.Split(" "c)(0) & " " & m.Groups(2).Value & " " & m.Groups(3).Value & " " & m.Groups(4).Value).ToList
         Assert.Matches("^หนองใหญ่วิทยา\S* 16\.4322 102\.8236 T$", rows(0))
