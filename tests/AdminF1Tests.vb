@@ -102,6 +102,20 @@ Public Class AdminF1Tests
         Next
     End Sub
 
+    <Fact>
+    Public Sub AfterSwitchingToM4TheListsAndTheSaveFollowM4()
+        Add(0, "1700000001301", "Admit_Counter = 91301")
+        Add(1, "1700000001302", "Admit_Counter = 91301")
+        Dim b As Browser = Opened(0)
+        b.Change("RadioButtonMO", "4")
+        Assert.Contains("1700000001302", Options(b, "DropPINB"))
+        Assert.DoesNotContain("1700000001301", Options(b, "DropPINB"))
+        b.Click("SearchPIN", {"TextPIN0", "1700000001302"})
+        b.Click("ButtonSave", {"TextFirstName", "ใหม่"}, {"DDLPassX", "3"})
+        Assert.Equal("ใหม่|3", Column(1, "1700000001302", "FIRSTNAME, PassX"))
+        Assert.Equal("ชื่อ1301|0", Column(0, "1700000001301", "FIRSTNAME, PassX"))
+    End Sub
+
     <Theory>
     <InlineData("SearchPIN", "1700000000301", "", "", Nothing)>
     <InlineData("SearchName", "", "ชื่อ0301", "สกุล", Nothing)>

@@ -83,6 +83,7 @@ Partial Public Class _AdminF1
                 TableAct.Text = "Table StudentF4 of FreshyForm4.accdb"
 
         End Select
+        XMO.Value = RadioButtonMO.SelectedIndex.ToString
 
         Dim sqlText As String
 
@@ -118,6 +119,7 @@ Partial Public Class _AdminF1
         ' The per-level database is closed before the yearly one is opened, so only one Access
         ' connection is held at a time.
         db1.CloseDB()
+        CheckCutOut_CheckedChanged(sender, e)
 
         dbForm = New freshy4dbform(Me.Server.MapPath(mydb1Path))
         dbForm.Password = myPassword

@@ -166,8 +166,8 @@ Partial Public Class _AdminF1
         Dim P4table As String = ""
         Dim i4tableName As String = ""
 
-        ' Here the grade comes from the XMO hidden value, not RadioButtonMO. "0" selects grade 3,
-        ' and anything else selects grade 4.
+        ' Here the grade comes from the XMO hidden value, which follows RadioButtonMO. "0" selects
+        ' grade 3, and anything else selects grade 4.
         If XMO.Value = "0" Then
             P4dbName = "~/freshydata/databases/FreshyForm3.accdb"
             P4passwd = "<DB_PASSWORD_F3>"
