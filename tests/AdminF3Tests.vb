@@ -72,15 +72,26 @@ Public Class AdminF3Tests
     <Fact>
     Public Sub ChoosingAPinLoadsTheStudentForSaving()
         Site.AddApplicant(Site.YearDb, "xStudent3", "1800000000020", "ก่อน", "ในรายการ")
-        Site.AddApplicant(Site.YearDb, "xStudent3", "1800000000021", "เลือก", "จากรายการ")
+        Site.AddApplicant(Site.YearDb, "xStudent3", "1000000000021", "เลือก", "จากรายการ")
         Dim b As Browser = Site.SignedIn("Button9", 0)
         b.Follow()
         Assert.Contains("disabled", Text.RegularExpressions.Regex.Match(b.Html, "<input[^>]*ButtonSave""[^>]*>").Value)
-        b.Change("DropPIN", "1800000000021")
+        b.Change("DropPIN", "1000000000021")
         Assert.Equal("เลือก", b.Value("TextFirstName"))
         Assert.Equal("นายพ่อ ดี", b.Value("TextF_NAME"))
         Assert.Equal("เด็กชาย", b.Value("DropPrefix"))
         Assert.DoesNotContain("disabled", Text.RegularExpressions.Regex.Match(b.Html, "<input[^>]*ButtonSave""[^>]*>").Value)
+    End Sub
+
+    <Fact>
+    Public Sub SwitchingTheLevelDropsTheLoadedStudentSoSaveChangesNoRow()
+        Site.AddApplicant(Site.YearDb, "xStudent3", "1800000000101", "ย้าย", "ระดับ", "ID = 90101")
+        Site.AddApplicant(Site.YearDb, "xStudent4", "1800000000102", "อื่น", "ระดับสี่", "ID = 90101")
+        Dim b As Browser = Loaded(0, "1800000000101")
+        b.Change("RadioButtonMO", "4")
+        Assert.Equal("", b.Value("tID"))
+        b.Click("ButtonSave", {"TextFirstName", "ใหม่"})
+        Assert.Equal("อื่น|ย้าย", Site.Sql(Site.YearDb, "select a.FIRSTNAME, b.FIRSTNAME from xStudent4 a, xStudent3 b where a.ID = 90101 and b.ID = 90101"))
     End Sub
 
     <Theory>

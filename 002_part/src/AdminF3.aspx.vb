@@ -713,13 +713,17 @@ Partial Class _AdminF3
     End Sub
 
     ''' <summary>
-    ''' As _AdminF1's: the PINs of xStudent3 or xStudent4 and every code list, all from the yearly
-    ''' database, then the document names of SchoolList3.txt or SchoolList4.txt.
+    ''' As _AdminF1's: drops the loaded student (no ID, save off), then the PINs of xStudent3 or
+    ''' xStudent4 after an empty entry and every code list, all from the yearly database, then
+    ''' the document names of SchoolList3.txt or SchoolList4.txt.
     ''' </summary>
     Protected Sub RadioButtonMO_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RadioButtonMO.SelectedIndexChanged
         Dim myTable As String
         Dim StudLevels As String
         TextPIN0.Text = ""
+        tID.Text = ""
+        ButtonSave.Enabled = False
+        ButtonSave2.Enabled = False
         Select Case RadioButtonMO.SelectedIndex
             Case 0
                 myTable = "xStudent3"
@@ -733,6 +737,7 @@ Partial Class _AdminF3
         Dim dbForm As New freshy4dbform(Me.Server.MapPath(FreshDataBase))
         dbForm.Password = FreshPassword
         BindList(dbForm, DropPIN, "select PIN from " & myTable & "  order by PIN", "PIN", "PIN")
+        DropPIN.Items.Insert(0, "")
         BindList(dbForm, DropAdType, "select AdType,DesCription from CodeType Where xLevel = '" & StudLevels & "' and xStatus = '1' order by AdType", "DesCription", "AdType")
         BindList(dbForm, DropProgram, "select Code,DesCription from CodeProgram" & StudLevels & " Where Status = '1' order by Code", "DesCription", "Code")
         BindList(dbForm, DropPrefix, "select PrefixCode,Prefix from CodePrefix Where xStatus = '1' order by PrefixCode", "Prefix", "Prefix")
@@ -776,7 +781,7 @@ Partial Class _AdminF3
 
     Protected Sub DropPIN_SelectedIndexChanged(sender As Object, e As EventArgs) Handles DropPIN.SelectedIndexChanged
         Dim Pin As String = DropPIN.SelectedValue.ToString()
-        ReloadData(Pin)
+        If Pin <> "" Then ReloadData(Pin)
     End Sub
 
     ''' <summary>
