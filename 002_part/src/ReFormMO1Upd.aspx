@@ -8,7 +8,7 @@
        <asp:Button ID="ButtonCancel" runat="server" Text="ยกเลิก" OnClick="ButtonCancel_Click" />
        <asp:Button ID="Button2" runat="server" Text="พิมพ์ใบสมัคร" />
        <asp:Button ID="ButtonMain" runat="server" Text="หน้าหลัก" OnClick="ButtonMain_Click" /></p>
-    <p>ใบสมัครที่ <asp:TextBox ID="Admit_Counter" runat="server" />
+    <p>ใบสมัครที่ <asp:TextBox ID="Admit_Counter" runat="server" ReadOnly="true" />
        วันที่สมัคร <asp:TextBox ID="AdDATE" runat="server" />
        วันที่แก้ไข <asp:TextBox ID="TextAd_Date" runat="server" />
        สถานะ <asp:Label ID="Admit_Reform_Status" runat="server" /> IP <asp:Label ID="ClientIP" runat="server" /></p>

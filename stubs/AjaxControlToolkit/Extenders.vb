@@ -1,6 +1,6 @@
 ' Stand-in for AjaxControlToolkit (not served by NuGet): the four extenders the pages declare, as
-' plain server controls that keep their settings and render nothing; the browser-side behaviour
-' (spin buttons, suggestions, confirm prompt, pinned panel) is left out.
+' plain server controls that keep their settings and render nothing; of the browser-side behaviour
+' only the confirm prompt is kept (spin buttons, suggestions and the pinned panel are left out).
 Namespace AjaxControlToolkit
 
     Public Class ExtenderStub
@@ -24,6 +24,17 @@ Namespace AjaxControlToolkit
     Public Class ConfirmButtonExtender
         Inherits ExtenderStub
         Public Property ConfirmText As String
+
+        ''' <summary>While enabled, a click on the target asks confirm(ConfirmText); Cancel stops its postback.</summary>
+        Protected Overrides Sub OnPreRender(ByVal e As System.EventArgs)
+            MyBase.OnPreRender(e)
+            Dim target As System.Web.UI.Control = NamingContainer.FindControl(TargetControlID)
+            If Enabled AndAlso target IsNot Nothing Then
+                Page.ClientScript.RegisterStartupScript(GetType(ConfirmButtonExtender), ClientID,
+                    "document.getElementById('" & target.ClientID & "').addEventListener('click', function (e) { if (!confirm(" &
+                    System.Web.HttpUtility.JavaScriptStringEncode(ConfirmText, True) & ")) e.preventDefault(); });", True)
+            End If
+        End Sub
     End Class
 
 End Namespace
