@@ -120,7 +120,7 @@ Public Class AdminF1Tests
     <InlineData("SearchPIN", "1700000000301", "", "", Nothing)>
     <InlineData("SearchName", "", "ชื่อ0301", "สกุล", Nothing)>
     <InlineData("SearchPIN", "1700000000399", "", "", "ไม่พบนักเรียนหมายเลขประชาชน 1700000000399\nตรวจสอบเลขประชาชนใหม่ ?")>
-    <InlineData("SearchName", "", "ชื่อ0399", "สกุล", "ไม่พบนักเรียนชื่อสกุล ชื่อ0399  สกุล\nตรวจสอบเลขประชาชนใหม่ ?")>
+    <InlineData("SearchName", "", "O""Neil", "สกุล", "ไม่พบนักเรียนชื่อสกุล O\""Neil  สกุล\nตรวจสอบเลขประชาชนใหม่ ?")>
     Public Sub SearchByPinOrNameFillsTheFormOrSaysNotFound(ByVal button As String, ByVal pin As String, ByVal first As String, ByVal last As String, ByVal message As String)
         Add(0, "1700000000301")
         Dim b As Browser = Opened(0)

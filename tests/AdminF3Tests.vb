@@ -51,7 +51,7 @@ Public Class AdminF3Tests
     <InlineData("SearchName", "", "ค้นหา", "ด้วยชื่อ")>
     Public Sub SearchByPinOrNameLoadsTheStudent(ByVal button As String, ByVal pin As String, ByVal first As String, ByVal last As String)
         Dim row As String = "180000000001" & If(pin = "", "2", "1")
-        Dim id As String = Site.AddApplicant(Site.YearDb, "xStudent4", row, "ค้นหา" & If(pin = "", "", "ด้วยเลข"), "ด้วยชื่อ", "ROOM = 2, Ordinal = 7, NA = 1")
+        Dim id As String = Site.AddApplicant(Site.YearDb, "xStudent4", row, "ค้นหา" & If(pin = "", "", "ด้วยเลข"), "ด้วยชื่อ", "ROOM = 2, Ordinal = 7, NA = 1, RELIGION = NULL, F_Occupation = NULL")
         Dim b As Browser = Site.SignedIn("Button9", 1)
         b.Follow()
         b.Click(button, {"TextPIN0", pin}, {"TextFirstName0", first}, {"TextLastName0", last})

@@ -106,6 +106,15 @@ Public Class ApplicantM4Tests
     End Sub
 
     <Fact>
+    Public Sub UploadIsNamedByTheSignedInPinNotThePinBox()
+        Site.AddApplicant(Db, "StudentF4", "1600000000021", "สมหญิง", "ใจงาม", Row)
+        Dim b As Browser = OpenForm("1600000000020")
+        b.Upload("btnUpload1", "docUpload1", "scan.jpg", "image/jpeg", {&HFF, &HD8, &HFF, &HD9}, {"TextPIN", "1600000000021"})
+        Assert.True(File.Exists(Path.Combine(Site.Root, "freshydata", "studdocument", "1600000000020_1.jpg")))
+        Assert.False(File.Exists(Path.Combine(Site.Root, "freshydata", "studdocument", "1600000000021_1.jpg")))
+    End Sub
+
+    <Fact>
     Public Sub DocumentButtonOpensTheViewerWithTheM4Caption()
         Dim b As Browser = OpenForm("1600000000013")
         b.Click("ImageButton5")

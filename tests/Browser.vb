@@ -107,11 +107,11 @@ Public Class Browser
     End Function
 
     ''' <summary>Posts the form back as a click on an upload button, with one file in a FileUpload.</summary>
-    Public Function Upload(ByVal button As String, ByVal fileControl As String, ByVal fileName As String, ByVal contentType As String, ByVal data As Byte()) As String
+    Public Function Upload(ByVal button As String, ByVal fileControl As String, ByVal fileName As String, ByVal contentType As String, ByVal data As Byte(), ByVal ParamArray changes As String()()) As String
         Dim extra As New List(Of KeyValuePair(Of String, String)) From {New KeyValuePair(Of String, String)(FieldName(button), "upload")}
         Dim file As New ByteArrayContent(data)
         file.Headers.ContentType = New Headers.MediaTypeHeaderValue(contentType)
-        Return Post(extra, Tuple.Create(FieldName(fileControl), fileName, file))
+        Return Post(extra, Tuple.Create(FieldName(fileControl), fileName, file), changes)
     End Function
 
     Private Function Post(ByVal extra As List(Of KeyValuePair(Of String, String)), ByVal file As Tuple(Of String, String, ByteArrayContent), ByVal ParamArray changes As String()()) As String

@@ -17,6 +17,7 @@ Public Class StaffSignInTests
         Assert.Equal("ck_SchoolCode=1040100001&ck_MO=1&ck_Type=02&ck_Program=01", cookie.Value)
         b = Site.SignedIn("Button9", 0)
         Assert.EndsWith("AdminF3.aspx", b.Location)
+        Assert.DoesNotContain("pass1234", New Browser(Site.BaseUrl).Open("FreshyCode.Txt"))
     End Sub
 
     <Theory>

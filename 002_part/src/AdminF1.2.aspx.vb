@@ -47,7 +47,11 @@ Partial Class _AdminF1
     End Function
 
     Private Sub Message(ByVal p As System.Web.UI.Page, ByVal str As String)
-        Dim s As String = "<script language=javascript> alert(""" + str + """) </script>"
+        Dim parts As String() = str.Split(New String() {"\n"}, StringSplitOptions.None)
+        For i As Integer = 0 To parts.Length - 1
+            parts(i) = System.Web.HttpUtility.JavaScriptStringEncode(parts(i))
+        Next
+        Dim s As String = "<script language=javascript> alert(""" + String.Join("\n", parts) + """) </script>"
         p.Response.Write(s)
     End Sub
 
@@ -104,9 +108,9 @@ Partial Class _AdminF1
             dbData.Clear()
             dbCon_water.Close()
 
-            Response.Redirect("maptohome.aspx?C=" + TextPIN.Text.Trim + "&S=" + TextFirstName.Text.Trim + "&R=" + TextLastName.Text.Trim _
+            Response.Redirect("maptohome.aspx?C=" + Server.UrlEncode(TextPIN.Text.Trim) + "&S=" + Server.UrlEncode(TextFirstName.Text.Trim) + "&R=" + Server.UrlEncode(TextLastName.Text.Trim) _
                                 + "&N1=" + ds_latitude + "&E1=" + ds_longitude _
-                                + "&N2=" + TextLatitude.Text.Trim + "&E2=" + TextLongitude.Text.Trim)
+                                + "&N2=" + Server.UrlEncode(TextLatitude.Text.Trim) + "&E2=" + Server.UrlEncode(TextLongitude.Text.Trim))
         End If
     End Sub
 

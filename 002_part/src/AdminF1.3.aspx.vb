@@ -328,10 +328,9 @@ Partial Public Class _AdminF1
         myDocument = Server.MapPath("~/freshydata/studdocument/" & "SchoolList" & StudLevels & ".txt")
 
         Eof = True
-        ' This FileStream overload asks for read and write access and shares only reading, so the
-        ' worker account needs write permission on the file, and a second request opening it at
-        ' the same moment can get an IOException.
-        upStudDocFile = New FileStream(myDocument, FileMode.Open)
+        ' The file is opened for reading only and shared for reading, so requests may read it at
+        ' the same moment and the worker account needs no write permission on it.
+        upStudDocFile = New FileStream(myDocument, FileMode.Open, FileAccess.Read, FileShare.Read)
         sr = New StreamReader(upStudDocFile)
         ' At most nine lines are shown and any further lines are ignored. When the file is
         ' shorter, the labels for the missing lines are not cleared and keep whatever text they

@@ -53,7 +53,7 @@ Partial Class _AdminF3
         dbConnection.Close() : dbConnection = Nothing
         ' N1/E1 carry the school point and N2/E2 the applicant's home. Redirect ends the request,
         ' so code placed after this line never runs.
-        Response.Redirect("maptohome.aspx?C=" + TextPIN.Text.Trim + "&S=" + TextFirstName.Text.Trim + "&R=" + TextLastName.Text.Trim + "&N1=" + sLatit1 + "&E1=" + sLongt1 + "&N2=" + TextLatitude.Text.Trim + "&E2=" + TextLongitude.Text.Trim)
+        Response.Redirect("maptohome.aspx?C=" + Server.UrlEncode(TextPIN.Text.Trim) + "&S=" + Server.UrlEncode(TextFirstName.Text.Trim) + "&R=" + Server.UrlEncode(TextLastName.Text.Trim) + "&N1=" + sLatit1 + "&E1=" + sLongt1 + "&N2=" + Server.UrlEncode(TextLatitude.Text.Trim) + "&E2=" + Server.UrlEncode(TextLongitude.Text.Trim))
     End Sub
 
     ''' <summary>
@@ -626,10 +626,10 @@ Partial Class _AdminF3
         ' from the previous record.
         If DR.Item("A_Relative").ToString = "บิดา" Then
             RadioRelative.SelectedIndex = 0
-            DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(DR.Item("F_Cripple")))
+            DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(DR.Item("F_Cripple").ToString))
         ElseIf DR.Item("A_Relative").ToString = "มารดา" Then
             RadioRelative.SelectedIndex = 1
-            DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(DR.Item("M_Cripple")))
+            DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(DR.Item("M_Cripple").ToString))
         Else
             RadioRelative.SelectedIndex = 2
         End If
@@ -646,27 +646,26 @@ Partial Class _AdminF3
         ' Prefix and blood group are matched on the item's text; the other lists match on the
         ' item's value.
         DropPrefix.SelectedIndex = DropPrefix.Items.IndexOf(DropPrefix.Items.FindByText(DR.Item("Prefix").ToString))
-        ' These lines pass the raw field rather than calling .ToString. A Null there cannot
-        ' convert to the String that FindByValue takes, unlike the .ToString calls above.
-        DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(DR.Item("Religion")))
-        DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(DR.Item("Race")))
-        DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(DR.Item("Nationality")))
-        DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(DR.Item("Talent_Code")))
-        DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(DR.Item("House_Code")))
-        DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(DR.Item("TRAVELBY")))
-        DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(DR.Item("Cripple")))
+        ' An empty (Null) code gives "", which matches no item and clears the selection.
+        DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(DR.Item("Religion").ToString))
+        DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(DR.Item("Race").ToString))
+        DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(DR.Item("Nationality").ToString))
+        DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(DR.Item("Talent_Code").ToString))
+        DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(DR.Item("House_Code").ToString))
+        DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(DR.Item("TRAVELBY").ToString))
+        DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(DR.Item("Cripple").ToString))
 
         DropBlood.SelectedIndex = DropBlood.Items.IndexOf(DropBlood.Items.FindByText(DR.Item("blood_group").ToString))
 
-        DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(DR.Item("F_Cripple")))
-        DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(DR.Item("M_Cripple")))
+        DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(DR.Item("F_Cripple").ToString))
+        DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(DR.Item("M_Cripple").ToString))
 
-        DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(DR.Item("FM_Status")))
-        DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(DR.Item("A_Relation")))
+        DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(DR.Item("FM_Status").ToString))
+        DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(DR.Item("A_Relation").ToString))
 
-        DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(DR.Item("F_Occupation")))
-        DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(DR.Item("M_Occupation")))
-        DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(DR.Item("A_Occupation")))
+        DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(DR.Item("F_Occupation").ToString))
+        DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(DR.Item("M_Occupation").ToString))
+        DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(DR.Item("A_Occupation").ToString))
 
         tID.Text = DR.Item("ID")
         nROOM.Text = DR.Item("ROOM").ToString
@@ -1146,7 +1145,11 @@ Partial Class _AdminF3
     End Sub
 
     Private Sub Message(ByVal p As System.Web.UI.Page, ByVal str As String)
-        Dim s As String = "<script language=javascript> alert(""" + str + """) </script>"
+        Dim parts As String() = str.Split(New String() {"\n"}, StringSplitOptions.None)
+        For i As Integer = 0 To parts.Length - 1
+            parts(i) = System.Web.HttpUtility.JavaScriptStringEncode(parts(i))
+        Next
+        Dim s As String = "<script language=javascript> alert(""" + String.Join("\n", parts) + """) </script>"
         p.Response.Write(s)
     End Sub
 

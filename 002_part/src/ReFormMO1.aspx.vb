@@ -1,6 +1,7 @@
 ''' <summary>
 ''' The M.1 applicant's sign-in: the StudentF3 row of the PIN and birth date opens its form in
-''' ReFormMO1Upd.aspx, which finds the row again by the Admit_Counter kept in Session("RecoCounter").
+''' ReFormMO1Upd.aspx, which finds the row again by the Admit_Counter kept in Session("RecoCounter");
+''' its uploads are named by the PIN signed in with, kept in Session("RecoPIN").
 ''' </summary>
 Partial Public Class ReFormMO1
     Inherits System.Web.UI.Page
@@ -22,6 +23,7 @@ Partial Public Class ReFormMO1
         Dim dr As OleDbDataReader = cmd.ExecuteReader(CommandBehavior.SingleRow)
         Dim found As Boolean = dr.Read()
         If found Then Session("RecoCounter") = dr(0).ToString
+        If found Then Session("RecoPIN") = TextPIN.Text.Trim
         dr.Close()
         db.CloseDB()
         If found Then

@@ -414,7 +414,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
-        Dim msg As String = SaveUpload(Server, FileUpload1, TextPIN.Text, StudImage) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, FileUpload1, Session("RecoPIN"), StudImage) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -455,13 +455,13 @@ Partial Class ReFormMO1Upd
             vE1 = CStr(objDr.Item("Longitude"))
             ObjDataSet.Clear()
             ObjConnection.Close()
-            Response.Redirect("maptohome.aspx?C=" & TextPIN.Text.Trim & "&S=" & TextFirstName.Text.Trim & "&R=" & TextLastName.Text.Trim & _
-                    "&N1=" & vN1 & "&E1=" & vE1 & "&N2=" & TextLatitude.Text.Trim & "&E2=" & TextLongitude.Text.Trim)
+            Response.Redirect("maptohome.aspx?C=" & Server.UrlEncode(TextPIN.Text.Trim) & "&S=" & Server.UrlEncode(TextFirstName.Text.Trim) & "&R=" & Server.UrlEncode(TextLastName.Text.Trim) & _
+                    "&N1=" & vN1 & "&E1=" & vE1 & "&N2=" & Server.UrlEncode(TextLatitude.Text.Trim) & "&E2=" & Server.UrlEncode(TextLongitude.Text.Trim))
         End If
     End Sub
 
     Protected Sub btnUpload1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload1, TextPIN.Text, ImageButton1, 1) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload1, Session("RecoPIN"), ImageButton1, 1) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton1_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -469,7 +469,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload2, TextPIN.Text, ImageButton2, 2) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload2, Session("RecoPIN"), ImageButton2, 2) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton2_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -477,7 +477,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload3, TextPIN.Text, ImageButton3, 3) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload3, Session("RecoPIN"), ImageButton3, 3) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton3_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -485,7 +485,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload4, TextPIN.Text, ImageButton4, 4) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload4, Session("RecoPIN"), ImageButton4, 4) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton4_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -493,7 +493,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload5, TextPIN.Text, ImageButton5, 5) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload5, Session("RecoPIN"), ImageButton5, 5) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton5_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -501,7 +501,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload6, TextPIN.Text, ImageButton6, 6) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload6, Session("RecoPIN"), ImageButton6, 6) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton6_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -509,7 +509,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload7, TextPIN.Text, ImageButton7, 7) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload7, Session("RecoPIN"), ImageButton7, 7) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton7_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -517,7 +517,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload8, TextPIN.Text, ImageButton8, 8) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload8, Session("RecoPIN"), ImageButton8, 8) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton8_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
@@ -525,7 +525,7 @@ Partial Class ReFormMO1Upd
     End Sub
 
     Protected Sub btnUpload9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim msg As String = SaveUpload(Server, docUpload9, TextPIN.Text, ImageButton9, 9) : If msg IsNot Nothing Then Message(Me.Page, msg)
+        Dim msg As String = SaveUpload(Server, docUpload9, Session("RecoPIN"), ImageButton9, 9) : If msg IsNot Nothing Then Message(Me.Page, msg)
     End Sub
 
     Protected Sub ImageButton9_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)

@@ -108,7 +108,7 @@ Partial Public Class ReFormMO4Upd
         Dim objDr As System.Data.DataRow
         Dim vN2, vE2, vN1, vE1 As String
 
-        If Not TextLatitude.Text.Trim Is Nothing And Not TextLongitude.Text.Trim Is Nothing Then
+        If TextLatitude.Text.Trim <> "" And TextLongitude.Text.Trim <> "" Then
 
             dbName = Server.MapPath(dbTable)
 
@@ -127,12 +127,12 @@ Partial Public Class ReFormMO4Upd
 
             Response.Redirect( _
                     "maptohome.aspx?" & _
-                    "C=" & TextPIN.Text.Trim & _
-                    "&S=" & TextFirstName.Text.Trim & _
-                    "&R=" & TextLastName.Text.Trim & _
+                    "C=" & Server.UrlEncode(TextPIN.Text.Trim) & _
+                    "&S=" & Server.UrlEncode(TextFirstName.Text.Trim) & _
+                    "&R=" & Server.UrlEncode(TextLastName.Text.Trim) & _
                     "&N1=" & vN1 & "&E1=" & vE1 & _
-                    "&N2=" & TextLatitude.Text.Trim & _
-                    "&E2=" & TextLongitude.Text.Trim)
+                    "&N2=" & Server.UrlEncode(TextLatitude.Text.Trim) & _
+                    "&E2=" & Server.UrlEncode(TextLongitude.Text.Trim))
         End If
     End Sub
 
@@ -140,7 +140,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload1.HasFile And docUpload1.PostedFile.FileName.Length > 3 AndAlso docUpload1.PostedFile.FileName.Substring(docUpload1.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload1.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 1)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 1)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -152,7 +152,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload1.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_1.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_1.jpg"
                     ImageButton1.ImageUrl = xxx
                 Else
                     ImageButton1.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -167,7 +167,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload2.HasFile And docUpload2.PostedFile.FileName.Length > 3 AndAlso docUpload2.PostedFile.FileName.Substring(docUpload2.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload2.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 2)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 2)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -179,7 +179,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload2.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_2.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_2.jpg"
                     ImageButton2.ImageUrl = xxx
                 Else
                     ImageButton2.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -194,7 +194,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload3.HasFile And docUpload3.PostedFile.FileName.Length > 3 AndAlso docUpload3.PostedFile.FileName.Substring(docUpload3.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload3.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 3)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 3)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -206,7 +206,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload3.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_3.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_3.jpg"
                     ImageButton3.ImageUrl = xxx
                 Else
                     ImageButton3.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -221,7 +221,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload4.HasFile And docUpload4.PostedFile.FileName.Length > 3 AndAlso docUpload4.PostedFile.FileName.Substring(docUpload4.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload4.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 4)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 4)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -233,7 +233,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload4.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_4.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_4.jpg"
                     ImageButton4.ImageUrl = xxx
                 Else
                     ImageButton4.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -248,7 +248,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload5.HasFile And docUpload5.PostedFile.FileName.Length > 3 AndAlso docUpload5.PostedFile.FileName.Substring(docUpload5.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload5.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 5)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 5)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -260,7 +260,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload5.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_5.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_5.jpg"
                     ImageButton5.ImageUrl = xxx
                 Else
                     ImageButton5.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -275,7 +275,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload6.HasFile And docUpload6.PostedFile.FileName.Length > 3 AndAlso docUpload6.PostedFile.FileName.Substring(docUpload6.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload6.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 6)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 6)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -287,7 +287,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload6.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_6.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_6.jpg"
                     ImageButton6.ImageUrl = xxx
                 Else
                     ImageButton6.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -302,7 +302,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload7.HasFile And docUpload7.PostedFile.FileName.Length > 3 AndAlso docUpload7.PostedFile.FileName.Substring(docUpload7.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload7.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 7)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 7)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -314,7 +314,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload7.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_7.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_7.jpg"
                     ImageButton7.ImageUrl = xxx
                 Else
                     ImageButton7.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -329,7 +329,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload8.HasFile And docUpload8.PostedFile.FileName.Length > 3 AndAlso docUpload8.PostedFile.FileName.Substring(docUpload8.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload8.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 8)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 8)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -341,7 +341,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload8.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_8.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_8.jpg"
                     ImageButton8.ImageUrl = xxx
                 Else
                     ImageButton8.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
@@ -356,7 +356,7 @@ Partial Public Class ReFormMO4Upd
         If docUpload9.HasFile And docUpload9.PostedFile.FileName.Length > 3 AndAlso docUpload9.PostedFile.FileName.Substring(docUpload9.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             Dim ifilename As String = docUpload9.PostedFile.FileName
             Dim imageFile As String = ""
-            imageFile = StudDocumentFile(TextPIN.Text, 9)
+            imageFile = StudDocumentFile(Session("RecoPIN") & "", 9)
             If imageFile Is Nothing Then
                 Exit Sub
             End If
@@ -368,7 +368,7 @@ Partial Public Class ReFormMO4Upd
                 docUpload9.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
                     Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & TextPIN.Text & "_9.jpg"
+                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_9.jpg"
                     ImageButton9.ImageUrl = xxx
                 Else
                     ImageButton9.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"

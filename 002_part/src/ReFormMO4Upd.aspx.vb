@@ -34,7 +34,8 @@ Partial Public Class ReFormMO4Upd
 
         If Not Page.IsPostBack Then
             ' The record key comes from the session, not the query string. If no matching row
-            ' exists, the else branch leaves both save buttons disabled.
+            ' exists, or the session has no key (bound as Null), the else branch leaves both save
+            ' buttons disabled.
             Dim QueryCounter As String = Session("RecoCounter")
             Dim ImageFile As String
             Dim conn As OleDbConnection
@@ -70,7 +71,7 @@ Partial Public Class ReFormMO4Upd
             conn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & SourceDataBase & ";Jet OLEDB:Database Password=" & FormPassword & ";Persist Security Info=False")
 
             Dim cmd As OleDbCommand = New OleDbCommand(sqlsrc, conn)
-            cmd.Parameters.AddWithValue("@Admit_Counter", QueryCounter)
+            cmd.Parameters.AddWithValue("@Admit_Counter", If(QueryCounter, CObj(DBNull.Value)))
             Dim dtr As OleDbDataReader
             conn.Open()
             ' SingleRow means only the first row with this counter is read.
@@ -257,43 +258,43 @@ Partial Public Class ReFormMO4Upd
                 DropReligion.DataTextField = "txtreligion"
                 DropReligion.DataValueField = "ReligionCode"
                 DropReligion.DataBind()
-                DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(dtr("Religion")))
+                DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(dtr("Religion").ToString))
                 dtu = freshyform.GetDataTable("select RaceCode,txtrace from CodeRace Where xStatus = '1' order by RaceCode", "Table1")
                 DropRace.DataSource = dtu
                 DropRace.DataTextField = "txtrace"
                 DropRace.DataValueField = "RaceCode"
                 DropRace.DataBind()
-                DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(dtr("Race")))
+                DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(dtr("Race").ToString))
                 dtv = freshyform.GetDataTable("select NationalityCode,txtnationality from CodeNationality Where xStatus = '1' order by NationalityCode", "Table1")
                 DropNationality.DataSource = dtv
                 DropNationality.DataTextField = "txtnationality"
                 DropNationality.DataValueField = "NationalityCode"
                 DropNationality.DataBind()
-                DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(dtr("Nationality")))
+                DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(dtr("Nationality").ToString))
                 dtw = freshyform.GetDataTable("select TalentItemCode,txtTalentItem from CodeTalentItem Where xStatus = '1' order by TalentItemCode", "Table1")
                 DropTalent.DataSource = dtw
                 DropTalent.DataTextField = "txtTalentItem"
                 DropTalent.DataValueField = "TalentItemCode"
                 DropTalent.DataBind()
-                DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(dtr("Talent_Code")))
+                DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(dtr("Talent_Code").ToString))
                 dtx = freshyform.GetDataTable("select House_Code,txtHouse from CodeHouse Where xStatus = '1' order by House_Code", "Table1")
                 DropHouseCode.DataSource = dtx
                 DropHouseCode.DataTextField = "txtHouse"
                 DropHouseCode.DataValueField = "House_Code"
                 DropHouseCode.DataBind()
-                DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(dtr("House_Code")))
+                DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(dtr("House_Code").ToString))
                 dtj = freshyform.GetDataTable("select TRAVELBY,txtTRAVELBY from CodeTravelBy Where xStatus = '1' order by TRAVELBY", "Table1")
                 DropTRAVELBY.DataSource = dtj
                 DropTRAVELBY.DataTextField = "txtTRAVELBY"
                 DropTRAVELBY.DataValueField = "TRAVELBY"
                 DropTRAVELBY.DataBind()
-                DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(dtr("TRAVELBY")))
+                DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(dtr("TRAVELBY").ToString))
                 dtb = freshyform.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
                 DropCRIPPLE.DataSource = dtb
                 DropCRIPPLE.DataTextField = "Description"
                 DropCRIPPLE.DataValueField = "Cripple"
                 DropCRIPPLE.DataBind()
-                DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(dtr("Cripple")))
+                DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(dtr("Cripple").ToString))
                 dtc = freshyform.GetDataTable("select Blood_Code,blood_group from CodeBlood Where xStatus = '1' order by Blood_Code", "Table1")
                 DropBlood.DataSource = dtc
                 DropBlood.DataTextField = "blood_group"
@@ -308,49 +309,49 @@ Partial Public Class ReFormMO4Upd
                 DropF_CRIPPLE.DataTextField = "Description"
                 DropF_CRIPPLE.DataValueField = "Cripple"
                 DropF_CRIPPLE.DataBind()
-                DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(dtr("F_Cripple")))
+                DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(dtr("F_Cripple").ToString))
                 dte = freshyform.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
                 DropM_CRIPPLE.DataSource = dte
                 DropM_CRIPPLE.DataTextField = "Description"
                 DropM_CRIPPLE.DataValueField = "Cripple"
                 DropM_CRIPPLE.DataBind()
-                DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(dtr("M_Cripple")))
+                DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(dtr("M_Cripple").ToString))
                 dtf = freshyform.GetDataTable("select FM_StatusCode,txtfm_status from CodeFM_STatus Where xStatus = '1' order by FM_StatusCode", "Table1")
                 DropFM_Status.DataSource = dtf
                 DropFM_Status.DataTextField = "txtfm_status"
                 DropFM_Status.DataValueField = "FM_StatusCode"
                 DropFM_Status.DataBind()
-                DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(dtr("FM_Status")))
+                DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(dtr("FM_Status").ToString))
                 dtg = freshyform.GetDataTable("select RelationCode,txtRelation from CodeRelative Where xStatus = '1' order by RelationCode", "Table1")
                 DropA_Relation.DataSource = dtg
                 DropA_Relation.DataTextField = "txtRelation"
                 DropA_Relation.DataValueField = "RelationCode"
                 DropA_Relation.DataBind()
-                DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(dtr("A_Relation")))
+                DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(dtr("A_Relation").ToString))
                 dth = freshyform.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
                 DropF_Occupation.DataSource = dth
                 DropF_Occupation.DataTextField = "txtOccupation"
                 DropF_Occupation.DataValueField = "OccupationCode"
                 DropF_Occupation.DataBind()
-                DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(dtr("F_Occupation")))
+                DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(dtr("F_Occupation").ToString))
                 dti = freshyform.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
                 DropM_Occupation.DataSource = dti
                 DropM_Occupation.DataTextField = "txtOccupation"
                 DropM_Occupation.DataValueField = "OccupationCode"
                 DropM_Occupation.DataBind()
-                DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(dtr("M_Occupation")))
+                DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(dtr("M_Occupation").ToString))
                 dtj = freshyform.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
                 DropA_Occupation.DataSource = dtj
                 DropA_Occupation.DataTextField = "txtOccupation"
                 DropA_Occupation.DataValueField = "OccupationCode"
                 DropA_Occupation.DataBind()
-                DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(dtr("A_Occupation")))
+                DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(dtr("A_Occupation").ToString))
                 dtd = freshyform.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
                 DropA_CRIPPLE.DataSource = dtd
                 DropA_CRIPPLE.DataTextField = "Description"
                 DropA_CRIPPLE.DataValueField = "Cripple"
                 DropA_CRIPPLE.DataBind()
-                DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(dtr("A_Cripple")))
+                DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(dtr("A_Cripple").ToString))
 
                 ' Photo lookup order is studphoto/PIN.jpg, then studdocument/PIN.jpg, then the
                 ' shared studphoto.jpg placeholder. The PIN used is the one just read from this
@@ -477,6 +478,8 @@ Partial Public Class ReFormMO4Upd
 
             Catch ex As Exception
 
+            Finally
+                conn.Close()
             End Try
 
             ' This reselects the stored day by value. That value always exists because it was
@@ -494,7 +497,7 @@ Partial Public Class ReFormMO4Upd
             ' FileMode.Open throws if the file is missing.
             myFile = Server.MapPath("~/freshydata/studdocument/SchoolList4.txt")
             AllowRead = True
-            mydoc = New FileStream(myFile, FileMode.Open)
+            mydoc = New FileStream(myFile, FileMode.Open, FileAccess.Read, FileShare.Read)
             DOC = New System.IO.StreamReader(mydoc)
             stline = DOC.ReadLine
             If Not stline Is Nothing Then

@@ -97,9 +97,8 @@ Partial Public Class _AdminF1
         Pcmd.Parameters("@P13").Value = Admit_Counter.Text.ToString()
         Dim nNumbUpd As Integer
         nNumbUpd = mycon.Execute(Pcmd)
-        ' Only -1 is treated as a failure. Any other result, zero included, shows the success
-        ' message.
-        If nNumbUpd = -1 Then
+        ' -1 (an error) or 0 (no row has that Admit_Counter) is a failure.
+        If nNumbUpd < 1 Then
             Message(Me.Page, "ไม่สามารถบันทึกผลการตรวจสอบเอกสารหลักฐานนักเรียนขอสมัคร  [" + _
                     DropPrefix.Text.ToString() + _
                     TextFirstName.Text.ToString() + "  " + _
@@ -471,8 +470,8 @@ Partial Public Class _AdminF1
         Pcmd.Parameters("@P13").Value = Admit_Counter.Text.ToString()
         Dim nNumbUpd As Integer
         nNumbUpd = mycon.Execute(Pcmd)
-        ' Only -1 is reported as a failure. Any other result shows the success message.
-        If nNumbUpd = -1 Then
+        ' -1 (an error) or 0 (no row has that Admit_Counter) is reported as a failure.
+        If nNumbUpd < 1 Then
             Message(Me.Page, "ไม่สามารถบันทึกผลการตรวจสอบเอกสารหลักฐานนักเรียนขอสมัคร  [" + _
                     DropPrefix.Text.ToString() + _
                     TextFirstName.Text.ToString() + "  " + _
@@ -594,22 +593,22 @@ Partial Public Class _AdminF1
         DropAdType.SelectedIndex = DropAdType.Items.IndexOf(DropAdType.Items.FindByValue(rd2("AdType").ToString))
         DropProgram.SelectedIndex = DropProgram.Items.IndexOf(DropProgram.Items.FindByValue(rd2("Program_Code").ToString))
         DropPrefix.SelectedIndex = DropPrefix.Items.IndexOf(DropPrefix.Items.FindByText(rd2("Prefix").ToString))
-        DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(rd2("Religion")))
-        DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(rd2("Race")))
-        DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(rd2("Nationality")))
-        DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(rd2("Talent_Code")))
-        DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(rd2("House_Code")))
-        DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(rd2("TRAVELBY")))
-        DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(rd2("Cripple")))
+        DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(rd2("Religion").ToString))
+        DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(rd2("Race").ToString))
+        DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(rd2("Nationality").ToString))
+        DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(rd2("Talent_Code").ToString))
+        DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(rd2("House_Code").ToString))
+        DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(rd2("TRAVELBY").ToString))
+        DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(rd2("Cripple").ToString))
         DropBlood.SelectedIndex = DropBlood.Items.IndexOf(DropBlood.Items.FindByText(rd2("blood_group").ToString))
-        DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(rd2("F_Cripple")))
-        DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(rd2("M_Cripple")))
-        DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(rd2("A_Cripple")))
-        DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(rd2("FM_Status")))
-        DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(rd2("A_Relation")))
-        DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(rd2("F_Occupation")))
-        DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(rd2("M_Occupation")))
-        DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(rd2("A_Occupation")))
+        DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(rd2("F_Cripple").ToString))
+        DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(rd2("M_Cripple").ToString))
+        DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(rd2("A_Cripple").ToString))
+        DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(rd2("FM_Status").ToString))
+        DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(rd2("A_Relation").ToString))
+        DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(rd2("F_Occupation").ToString))
+        DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(rd2("M_Occupation").ToString))
+        DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(rd2("A_Occupation").ToString))
 
         ' Item 0 of each document list is "passed", as ButtonConfirm_Click reads it back.
         Dim Pict As RadioButtonList() = {RadioButtonPict1, RadioButtonPict2, RadioButtonPict3, RadioButtonPict4, RadioButtonPict5, RadioButtonPict6, RadioButtonPict7, RadioButtonPict8, RadioButtonPict9}

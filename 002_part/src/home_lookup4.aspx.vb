@@ -27,8 +27,8 @@ Partial Public Class ReFormMO1Upd
         If Page.IsPostBack = False Then
             Dim gSQL As String
 
-            ' The record key comes from the session. If no row matches it, the Else branch below
-            ' leaves both save buttons disabled.
+            ' The record key comes from the session. If no row matches it, or the session has no
+            ' key (bound as Null), the Else branch below leaves both save buttons disabled.
             Dim RecoCounter As String = Session("RecoCounter")
             Dim kk As Integer
             kk = 0
@@ -60,7 +60,7 @@ Partial Public Class ReFormMO1Upd
             Dim conx As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & gDataBase & ";Jet OLEDB:Database Password=" & FormPassword & ";Persist Security Info=False"
             Dim conxx As New OleDb.OleDbConnection(conx)
             Dim cmd2 As New OleDb.OleDbCommand(gSQL, conxx)
-            cmd2.Parameters.AddWithValue("?", RecoCounter)
+            cmd2.Parameters.AddWithValue("?", If(RecoCounter, CObj(DBNull.Value)))
 
             conxx.Open()
 
@@ -277,42 +277,42 @@ Partial Public Class ReFormMO1Upd
                 DropReligion.DataTextField = "txtreligion"
                 DropReligion.DataValueField = "ReligionCode"
                 DropReligion.DataBind()
-                DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(rd2("Religion")))
+                DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(rd2("Religion").ToString))
 
                 Dim dt10 As DataTable = cmd.GetDataTable("select RaceCode,txtrace from CodeRace Where xStatus = '1' order by RaceCode", "Table1")
                 DropRace.DataSource = dt10
                 DropRace.DataTextField = "txtrace"
                 DropRace.DataValueField = "RaceCode"
                 DropRace.DataBind()
-                DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(rd2("Race")))
+                DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(rd2("Race").ToString))
 
                 Dim dt11 As DataTable = cmd.GetDataTable("select NationalityCode,txtnationality from CodeNationality Where xStatus = '1' order by NationalityCode", "Table1")
                 DropNationality.DataSource = dt11
                 DropNationality.DataTextField = "txtnationality"
                 DropNationality.DataValueField = "NationalityCode"
                 DropNationality.DataBind()
-                DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(rd2("Nationality")))
+                DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(rd2("Nationality").ToString))
 
                 Dim dt12 As DataTable = cmd.GetDataTable("select TalentItemCode,txtTalentItem from CodeTalentItem Where xStatus = '1' order by TalentItemCode", "Table1")
                 DropTalent.DataSource = dt12
                 DropTalent.DataTextField = "txtTalentItem"
                 DropTalent.DataValueField = "TalentItemCode"
                 DropTalent.DataBind()
-                DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(rd2("Talent_Code")))
+                DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(rd2("Talent_Code").ToString))
 
                 Dim dt5 As DataTable = cmd.GetDataTable("select House_Code,txtHouse from CodeHouse Where xStatus = '1' order by House_Code", "Table1")
                 DropHouseCode.DataSource = dt5
                 DropHouseCode.DataTextField = "txtHouse"
                 DropHouseCode.DataValueField = "House_Code"
                 DropHouseCode.DataBind()
-                DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(rd2("House_Code")))
+                DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(rd2("House_Code").ToString))
 
                 Dim dtTRAVELBY As DataTable = cmd.GetDataTable("select TRAVELBY,txtTRAVELBY from CodeTravelBy Where xStatus = '1' order by TRAVELBY", "Table1")
                 DropTRAVELBY.DataSource = dtTRAVELBY
                 DropTRAVELBY.DataTextField = "txtTRAVELBY"
                 DropTRAVELBY.DataValueField = "TRAVELBY"
                 DropTRAVELBY.DataBind()
-                DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(rd2("TRAVELBY")))
+                DropTRAVELBY.SelectedIndex = DropTRAVELBY.Items.IndexOf(DropTRAVELBY.Items.FindByValue(rd2("TRAVELBY").ToString))
 
                 ' The disability lists for the student, father, mother and guardian are each bound
                 ' to their own query result, so each dropdown has its own data source.
@@ -321,7 +321,7 @@ Partial Public Class ReFormMO1Upd
                 DropCRIPPLE.DataTextField = "Description"
                 DropCRIPPLE.DataValueField = "Cripple"
                 DropCRIPPLE.DataBind()
-                DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(rd2("Cripple")))
+                DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(rd2("Cripple").ToString))
 
 
                 Dim dt2 As DataTable = cmd.GetDataTable("select Blood_Code,blood_group from CodeBlood Where xStatus = '1' order by Blood_Code", "Table1")
@@ -340,7 +340,7 @@ Partial Public Class ReFormMO1Upd
                 DropF_CRIPPLE.DataTextField = "Description"
                 DropF_CRIPPLE.DataValueField = "Cripple"
                 DropF_CRIPPLE.DataBind()
-                DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(rd2("F_Cripple")))
+                DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(rd2("F_Cripple").ToString))
 
                 ' M_Cripple
                 Dim dt3b As DataTable = cmd.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
@@ -348,7 +348,7 @@ Partial Public Class ReFormMO1Upd
                 DropM_CRIPPLE.DataTextField = "Description"
                 DropM_CRIPPLE.DataValueField = "Cripple"
                 DropM_CRIPPLE.DataBind()
-                DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(rd2("M_Cripple")))
+                DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(rd2("M_Cripple").ToString))
 
                 '	DropFM_Status
                 Dim dt4 As DataTable = cmd.GetDataTable("select FM_StatusCode,txtfm_status from CodeFM_STatus Where xStatus = '1' order by FM_StatusCode", "Table1")
@@ -356,7 +356,7 @@ Partial Public Class ReFormMO1Upd
                 DropFM_Status.DataTextField = "txtfm_status"
                 DropFM_Status.DataValueField = "FM_StatusCode"
                 DropFM_Status.DataBind()
-                DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(rd2("FM_Status")))
+                DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(rd2("FM_Status").ToString))
 
                 'A_Relative
                 Dim dt2a As DataTable = cmd.GetDataTable("select RelationCode,txtRelation from CodeRelative Where xStatus = '1' order by RelationCode", "Table1")
@@ -365,7 +365,7 @@ Partial Public Class ReFormMO1Upd
                 DropA_Relation.DataTextField = "txtRelation"
                 DropA_Relation.DataValueField = "RelationCode"
                 DropA_Relation.DataBind()
-                DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(rd2("A_Relation")))
+                DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(rd2("A_Relation").ToString))
 
                 'F_Occupation
                 Dim dt4a As DataTable = cmd.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
@@ -374,7 +374,7 @@ Partial Public Class ReFormMO1Upd
                 DropF_Occupation.DataTextField = "txtOccupation"
                 DropF_Occupation.DataValueField = "OccupationCode"
                 DropF_Occupation.DataBind()
-                DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(rd2("F_Occupation")))
+                DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(rd2("F_Occupation").ToString))
 
                 'M_Occupation
                 Dim dt4b As DataTable = cmd.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
@@ -383,7 +383,7 @@ Partial Public Class ReFormMO1Upd
                 DropM_Occupation.DataTextField = "txtOccupation"
                 DropM_Occupation.DataValueField = "OccupationCode"
                 DropM_Occupation.DataBind()
-                DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(rd2("M_Occupation")))
+                DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(rd2("M_Occupation").ToString))
 
                 'A_Occupation
                 Dim dt4c As DataTable = cmd.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
@@ -392,7 +392,7 @@ Partial Public Class ReFormMO1Upd
                 DropA_Occupation.DataTextField = "txtOccupation"
                 DropA_Occupation.DataValueField = "OccupationCode"
                 DropA_Occupation.DataBind()
-                DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(rd2("A_Occupation")))
+                DropA_Occupation.SelectedIndex = DropA_Occupation.Items.IndexOf(DropA_Occupation.Items.FindByValue(rd2("A_Occupation").ToString))
 
                 '   DropA_CRIPPLE
 
@@ -401,7 +401,7 @@ Partial Public Class ReFormMO1Upd
                 DropA_CRIPPLE.DataTextField = "Description"
                 DropA_CRIPPLE.DataValueField = "Cripple"
                 DropA_CRIPPLE.DataBind()
-                DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(rd2("A_Cripple")))
+                DropA_CRIPPLE.SelectedIndex = DropA_CRIPPLE.Items.IndexOf(DropA_CRIPPLE.Items.FindByValue(rd2("A_Cripple").ToString))
 
                 ' The photo is searched first in studphoto, then in studdocument under the PIN. If
                 ' neither file exists, the shared studphoto.jpg is shown.
@@ -528,6 +528,8 @@ Partial Public Class ReFormMO1Upd
 
             Catch ex As Exception
 
+            Finally
+                conn2.Close()
             End Try
 
             ' Setting Text selects the item whose value equals the record's current day.
@@ -543,7 +545,7 @@ Partial Public Class ReFormMO1Upd
             Dim uploadOK As Boolean = True
             ' FileMode.Open requires the file to exist; a missing file throws here and the rest of
             ' the page setup is skipped.
-            Dim fs As New System.IO.FileStream(FileName, IO.FileMode.Open)
+            Dim fs As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             Dim sr As New System.IO.StreamReader(fs)
 
             Dim s As String
