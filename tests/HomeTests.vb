@@ -18,6 +18,16 @@ Public Class HomeTests
     End Sub
 
     <Fact>
+    Public Sub VisitorsArrivingTogetherAreAllServedAndEachCounted()
+        Dim before As Integer = Integer.Parse(File.ReadAllText(Path.Combine(Site.Root, "nCounter.txt")))
+        Using client As New Net.Http.HttpClient
+            Dim answers As Net.Http.HttpResponseMessage() = Task.WhenAll(Enumerable.Range(1, 16).Select(Function(i) client.GetAsync(Site.BaseUrl & "Default.aspx"))).Result
+            Assert.All(answers, Sub(a) Assert.Equal(Net.HttpStatusCode.OK, a.StatusCode))
+        End Using
+        Assert.Equal((before + 16).ToString, File.ReadAllText(Path.Combine(Site.Root, "nCounter.txt")))
+    End Sub
+
+    <Fact>
     Public Sub WithoutLicenceFileApplicantButtonsAreOff()
         Dim html As String = New Browser(Site.BaseUrl).Open("Default.aspx")
         Assert.Contains("alert(""3.โปรดตรวจสอบไฟล์สิทธิ์การใช้", html)

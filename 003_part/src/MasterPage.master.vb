@@ -85,34 +85,37 @@ Partial Public Class MasterPage
 
             SchDs.Clear()
             SchConn1.Close()
-            ' FileMode.Open throws if nCounter.txt does not exist, so the file must be created
-            ' before first use.
-            filestream1 = New System.IO.FileStream(ServerCounterPath, System.IO.FileMode.Open)
-            streamreader1 = New System.IO.StreamReader(filestream1)
+            ' One visit at a time: two visitors neither share the file nor lose a count.
+            SyncLock GetType(MasterPage)
+                ' FileMode.Open throws if nCounter.txt does not exist, so the file must be created
+                ' before first use.
+                filestream1 = New System.IO.FileStream(ServerCounterPath, System.IO.FileMode.Open)
+                streamreader1 = New System.IO.StreamReader(filestream1)
 
 
-            countcall = 0
-            tmp = streamreader1.ReadLine()
-            ' An empty file or an empty first line gives 1. Val turns non-numeric text into 0, so
-            ' that also gives 1. A stored "41" shows and saves 42.
-            If tmp = Nothing Then
-                countcall = 1
-            Else
-                countcall = Val(tmp) + 1
-            End If
+                countcall = 0
+                tmp = streamreader1.ReadLine()
+                ' An empty file or an empty first line gives 1. Val turns non-numeric text into 0, so
+                ' that also gives 1. A stored "41" shows and saves 42.
+                If tmp = Nothing Then
+                    countcall = 1
+                Else
+                    countcall = Val(tmp) + 1
+                End If
 
-            lblCount.Text = countcall.ToString
-            streamreader1.Close()
+                lblCount.Text = countcall.ToString
+                streamreader1.Close()
 
-            filestream1.Close()
+                filestream1.Close()
 
-            ' FileMode.Create truncates the file, so only the new number remains, written without
-            ' a line break.
-            filestream2 = New System.IO.FileStream(ServerCounterPath, System.IO.FileMode.Create)
-            streamwriter1 = New System.IO.StreamWriter(filestream2)
-            streamwriter1.Write(lblCount.Text)
-            streamwriter1.Close()
-            filestream2.Close()
+                ' FileMode.Create truncates the file, so only the new number remains, written without
+                ' a line break.
+                filestream2 = New System.IO.FileStream(ServerCounterPath, System.IO.FileMode.Create)
+                streamwriter1 = New System.IO.StreamWriter(filestream2)
+                streamwriter1.Write(lblCount.Text)
+                streamwriter1.Close()
+                filestream2.Close()
+            End SyncLock
             DoGrade = "None"
             BookMark = "None"
             Grade = "None"

@@ -20,37 +20,40 @@ Public Class _MasterF2
             Dim Dbg3 As New freshy4dbform(Server.MapPath(Me.FormDataBase))
             Dbg3.Password = "DB_PASSWORD"
             Dim DT As DataTable
-            ' Only the lowest sch_id row is read and later updated, even if the table holds
-            ' several schools.
-            DT = Dbg3.GetDataTable("select top 1 * from school order by sch_id", "Table1")
-            If DT.Rows.Count > 0 Then
-                Dim dr As DataRow
-                dr = DT.Rows(0)
-                ' nCounter must hold a number; a null value cannot be assigned to an Integer and
-                ' fails here.
-                Dim n As Integer = dr.Item("nCounter")
-                n += 1
-                Me.lblSchool.Text = "โรงเรียน" + dr.Item("SCH_NAME").ToString + _
-                     "  อำเภอ " + dr.Item("SCH_AMPHUR").ToString + _
-                     "  จังหวัด " + dr.Item("SCH_PROVINCE").ToString + _
-                     "  รหัสโรงเรียน " + dr.Item("SCH_ID").ToString
-                Me.lblCounter.Text = "[" + n.ToString + "]"
-                ' OLE DB binds parameters by position, not by name, so @P1 and @P2 must stay in
-                ' this order in the SQL.
-                Dim s As String = "update school set nCounter = @P1 where SCH_ID = @P2"
-                Dim cmd As OleDbCommand = Dbg3.CreateCommand(s)
-                Dbg3.CreateParameter(cmd, "IT")
-                cmd.Parameters("@P1").Value = n
-                cmd.Parameters("@P2").Value = dr.Item("sch_id")
-                Dim rCount As Integer = Dbg3.Execute(cmd)
-                ' -1 is taken as a failed update; the request then moves to Default.aspx and
-                ' nothing after it runs.
-                If rCount = -1 Then
-                    MsgBox("ไม่สามารถบันทึกค่าเริ่มต้น" + ControlChars.CrLf + "ติดต่อแจ้งความผิดพลาดให้โรงเรียนทราบด่วน !", MsgBoxStyle.Question, "ข่าวสารความผิดพลาด")
-                    Server.Transfer("Default.aspx")
-                    Exit Sub
+            ' One visit at a time reads and raises the count, which the masters share.
+            SyncLock GetType(freshy4dbform)
+                ' Only the lowest sch_id row is read and later updated, even if the table holds
+                ' several schools.
+                DT = Dbg3.GetDataTable("select top 1 * from school order by sch_id", "Table1")
+                If DT.Rows.Count > 0 Then
+                    Dim dr As DataRow
+                    dr = DT.Rows(0)
+                    ' nCounter must hold a number; a null value cannot be assigned to an Integer and
+                    ' fails here.
+                    Dim n As Integer = dr.Item("nCounter")
+                    n += 1
+                    Me.lblSchool.Text = "โรงเรียน" + dr.Item("SCH_NAME").ToString + _
+                         "  อำเภอ " + dr.Item("SCH_AMPHUR").ToString + _
+                         "  จังหวัด " + dr.Item("SCH_PROVINCE").ToString + _
+                         "  รหัสโรงเรียน " + dr.Item("SCH_ID").ToString
+                    Me.lblCounter.Text = "[" + n.ToString + "]"
+                    ' OLE DB binds parameters by position, not by name, so @P1 and @P2 must stay in
+                    ' this order in the SQL.
+                    Dim s As String = "update school set nCounter = @P1 where SCH_ID = @P2"
+                    Dim cmd As OleDbCommand = Dbg3.CreateCommand(s)
+                    Dbg3.CreateParameter(cmd, "IT")
+                    cmd.Parameters("@P1").Value = n
+                    cmd.Parameters("@P2").Value = dr.Item("sch_id")
+                    Dim rCount As Integer = Dbg3.Execute(cmd)
+                    ' -1 is taken as a failed update; the request then moves to Default.aspx and
+                    ' nothing after it runs.
+                    If rCount = -1 Then
+                        Response.Write("<script language=javascript> alert(""ไม่สามารถบันทึกค่าเริ่มต้น\nติดต่อแจ้งความผิดพลาดให้โรงเรียนทราบด่วน !"") </script>")
+                        Server.Transfer("Default.aspx")
+                        Exit Sub
+                    End If
                 End If
-            End If
+            End SyncLock
         End If
     End Sub
 
