@@ -24,13 +24,13 @@ Partial Public Class _map1X
     End Sub
     Public Function cutnullstring(ByVal ystr As String) As String
         Dim xstr As String = "-"
-        If IsDBNull(ystr) = False Then xstr = ystr.ToString.Trim
+        If IsDBNull(ystr) = False AndAlso ystr IsNot Nothing Then xstr = ystr.ToString.Trim
         cutnullstring = xstr
     End Function
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         If hlatitude.Value.ToString <> "" And hlongitude.Value.ToString <> "" Then
 
-            Response.Redirect("maptohome.aspx?C=" & "เส้นทางจากที่นี่ไป&S=" & SchoolName.Value.ToString & "&R=" & SchoolCode.Value.ToString & "&N1=" & hlatitude.Value.ToString & "&E1=" & hlongitude.Value.ToString & "&N2=" & ToLatitude & "&E2=" & ToLongitude)
+            Response.Redirect("maptohome.aspx?C=" & "เส้นทางจากที่นี่ไป&S=" & Server.UrlEncode(SchoolName.Value.ToString) & "&R=" & Server.UrlEncode(SchoolCode.Value.ToString) & "&N1=" & Server.UrlEncode(hlatitude.Value.ToString) & "&E1=" & Server.UrlEncode(hlongitude.Value.ToString) & "&N2=" & Server.UrlEncode(ToLatitude) & "&E2=" & Server.UrlEncode(ToLongitude))
 
         End If
     End Sub

@@ -328,7 +328,7 @@ Partial Public Class MasterPage
         SchDs.Clear()
         SchConn_queryStr.Close()
         ' C carries SCH_PROVINCE, S the trimmed name, N the latitude and E the longitude.
-        Response.Redirect("maptoschool.aspx?C=" + Aunphoe + "&S=" + SchName + "&N=" + SchLatitude + "&E=" + SchLongitude)
+        Response.Redirect("maptoschool.aspx?C=" + Server.UrlEncode(Aunphoe) + "&S=" + Server.UrlEncode(SchName) + "&N=" + Server.UrlEncode(SchLatitude) + "&E=" + Server.UrlEncode(SchLongitude))
     End Sub
 
     Function GoodDoGradeID(ByVal S_Code As String) As Boolean

@@ -10,7 +10,7 @@ Partial Class maptogroup
             Dim doRoom As String
             doRoom = Request.QueryString("R")
             Dim doTumbol As String
-            doTumbol = Request.QueryString("T").ToString.Trim
+            doTumbol = If(Request.QueryString("T"), "").Trim
             Label1.Text = "แผนที่บ้านนักเรียนชั้นมัธยมศึกษาปีที่ " & Server.HtmlEncode(doPage) & " ห้องเรียนที่ " & Server.HtmlEncode(doRoom) & " ตำบล " & Server.HtmlEncode(doTumbol)
             Dim sqlTumbol As String = doTumbol.Replace("'", "''")
             Dim sqlRoom As Integer
@@ -70,7 +70,7 @@ Partial Class maptogroup
 
             For Each TargetData As System.Data.DataRow In StusLocate.Rows
                 'Ordinal ,Latitude ,Longitude ,[P_NO], [P_GROUP], [P_SOI], [P_STREET], [P_TUMBOL], [P_AMPHUR], [P_PROVINCE]
-                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & doPage & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
+                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & System.Web.HttpUtility.JavaScriptStringEncode(doPage) & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
                                      TargetData("P_GROUP").ToString & " " & _
                                      TargetData("P_SOI").ToString & " " & _
                                      TargetData("P_STREET").ToString & " " & _
@@ -82,7 +82,7 @@ Partial Class maptogroup
             Dim BelongTo As DataTable = wFreshy.GetDataTable(sqlGetBelongTo, "Table1")
             For Each TargetData As System.Data.DataRow In BelongTo.Rows
                 'Ordinal ,Latitude ,Longitude ,[P_NO], [P_GROUP], [P_SOI], [P_STREET], [P_TUMBOL], [P_AMPHUR], [P_PROVINCE]
-                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & doPage & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
+                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & System.Web.HttpUtility.JavaScriptStringEncode(doPage) & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
                                      TargetData("P_GROUP").ToString & " " & _
                                      TargetData("P_SOI").ToString & " " & _
                                      TargetData("P_STREET").ToString & " " & _

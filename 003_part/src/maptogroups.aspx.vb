@@ -19,13 +19,14 @@ Public Class maptogroups
 
     ''' <summary>
     ''' Builds the marker list on first load only. Query values L, R and T select grade, room and
-    ''' subdistrict; R and T must be present, because Trim and ToString are called on them.
+    ''' subdistrict; R must be present, because Trim is called on it; a missing T means every
+    ''' subdistrict.
     ''' </summary>
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not IsPostBack Then
             Dim L As String = Request.QueryString("L")
             Dim R As String = Request.QueryString("R")
-            Dim Tumbol As String = Request.QueryString("T").ToString.Trim
+            Dim Tumbol As String = If(Request.QueryString("T"), "").Trim
             Me.Label1.Text = "แผนที่บ้านนักเรียนชั้นมัธยมศึกษาปีที่ " & Server.HtmlEncode(L) + _
                              "  ห้องเรียนที่ [" + Server.HtmlEncode(R.Trim) + "]  ตำบล [" + Server.HtmlEncode(Tumbol.Trim) + "]"
             ' L goes into marker text JavaScript-string-encoded, while Label1 gets the
