@@ -173,4 +173,23 @@ Public Class AdminF3Tests
         b.Change("RadioRelative", "2")
         Assert.Equal({"3400000000022", "นางแม่ ดี", "2", "2"}, {b.Value("TextA_PIN"), b.Value("TextA_NAME"), b.Value("DropA_Occupation"), b.Value("DropA_Relation")})
     End Sub
+
+    <Fact>
+    Public Sub YFormWithoutASessionShowsThePage()
+        Dim b As New Browser(Site.BaseUrl)
+        b.Open("ReFormMoYPdf.aspx")
+        Assert.Equal(HttpStatusCode.OK, b.Status)
+        Assert.Contains("ButtonCancel", b.Html)
+    End Sub
+
+    <Theory>
+    <InlineData("1800000000061", "SEX = NULL", "P5 = '1800000000061'")>
+    <InlineData("1800000000062", "E_Mail = 'o''neil@mail.example'", "P14 = 'o''neil@mail.example'")>
+    Public Sub PrintAnswersTheYFormOfARowWithNoSexOrAnApostrophe(ByVal pin As String, ByVal change As String, ByVal line As String)
+        Site.AddApplicant(Site.YearDb, "xStudent3", pin, "พิมพ์", "แบบวาย")
+        Site.AddApplicant(Site.YearDb, "Student3", pin, "พิมพ์", "แบบวาย", change)
+        Dim b As Browser = Loaded(0, pin)
+        b.Click("Button2")
+        Assert.Contains(line, b.Html)
+    End Sub
 End Class

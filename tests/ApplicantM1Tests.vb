@@ -186,4 +186,23 @@ Public Class ApplicantM1Tests
         Assert.Matches("action=""/?ReFormMO1.aspx""", b.Html)
         Assert.Equal("สมชาย", Row(pin, "FIRSTNAME"))
     End Sub
+
+    <Fact>
+    Public Sub PrintWithoutASessionShowsThePageWhoseBackButtonGoesToTheSignIn()
+        Dim b As New Browser(Site.BaseUrl)
+        b.Open("ReFormMoXPdf.aspx")
+        Assert.Equal(HttpStatusCode.OK, b.Status)
+        b.Click("ButtonCancel")
+        Assert.Contains("TextBirthDay", b.Html)
+    End Sub
+
+    <Theory>
+    <InlineData("1500000000021", "SEX = NULL", "P5 = '1500000000021'")>
+    <InlineData("1500000000022", "E_Mail = 'o''neil@mail.example'", "P14 = 'o''neil@mail.example'")>
+    Public Sub PrintAnswersTheExportOfARowWithNoSexOrAnApostrophe(ByVal pin As String, ByVal change As String, ByVal line As String)
+        Dim b As Browser = Form(pin)
+        Site.Sql(Form3, "update StudentF3 set " & change & " where PIN = '" & pin & "'")
+        b.Click("Button2")
+        Assert.Contains(line, b.Html)
+    End Sub
 End Class

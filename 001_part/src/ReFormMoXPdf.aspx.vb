@@ -17,6 +17,7 @@ Partial Class ReFormMoXPdf
     Private R1 As ReportDocument
 
     Private Sub PrintReport3_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        If R1 Is Nothing Then Exit Sub
         R1.Close()
         R1.Dispose()
         GC.Collect()
@@ -63,6 +64,10 @@ Partial Class ReFormMoXPdf
         Dim OleDoc As New freshy4dbform(Server.MapPath(Form_DataBase))
         OleDoc.Password = Form_PASS
         dt = OleDoc.GetDataTable(str, "Table1")
+        If dt.Rows.Count = 0 Then
+            OleDoc.CloseDB()
+            Exit Sub
+        End If
         If LEVEL = "4" Then
             strSQL5 = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Replace(dt.Rows(0)("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '4'"
             strSQL6 = "Select CodeProgram4.Description as Description2 from CodeProgram4 where CodeProgram4.Code = '" & Replace(dt.Rows(0)("Program_Code").ToString, "'", "''") & "'"
@@ -89,99 +94,99 @@ Partial Class ReFormMoXPdf
             R1.DataDefinition.FormulaFields("f0").Text = "'" & "แบบบันทึกข้อมูลสมัครเข้าเรียนต่อชั้นมัธยมศึกษาปีที่ 1" & "'"
         End If
 
-        R1.DataDefinition.FormulaFields("f1").Text = "'" & "โรงเรียน " & dt3.Rows(0)("SCH_NAME").ToString & "  อำเภอ " & dt3.Rows(0)("SCH_AMPHUR").ToString & "  จังหวัด " & dt3.Rows(0)("SCH_PROVINCE").ToString & "'"
-        R1.DataDefinition.FormulaFields("f12").Text = "'" & "*" & dt.Rows(0)("PIN").ToString & "*'"
+        R1.DataDefinition.FormulaFields("f1").Text = "'" & "โรงเรียน " & dt3.Rows(0)("SCH_NAME").ToString.Replace("'", "''") & "  อำเภอ " & dt3.Rows(0)("SCH_AMPHUR").ToString.Replace("'", "''") & "  จังหวัด " & dt3.Rows(0)("SCH_PROVINCE").ToString.Replace("'", "''") & "'"
+        R1.DataDefinition.FormulaFields("f12").Text = "'" & "*" & dt.Rows(0)("PIN").ToString.Replace("'", "''") & "*'"
         R1.DataDefinition.FormulaFields("f13").Text = "'" & "พิมพ์รายงานจาก Freshy64 Web App เวลา " & ShowTime() & "'"
 
         With dt.Rows(0)
-            R1.DataDefinition.FormulaFields("P75").Text = "'" & .Item("ComeInDay").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P5").Text = "'" & .Item("PIN").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P6").Text = "'" & .Item("BirthDay").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P1").Text = "'" & .Item("PREFIX").ToString() & .Item("FirstName").ToString() & "   " & .Item("LastName").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P7").Text = "'" & dt_Type.Rows(0)("Description1").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P8").Text = "'" & dt4.Rows(0)("Description2").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P21").Text = "'" & FreshDataS("CodeReligion", "ReligionCode", "txtreligion", .Item("RELIGION").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P22").Text = "'" & FreshDataS("CodeRace", "RaceCode", "txtrace", .Item("Race").ToString(), "") & "'"
+            R1.DataDefinition.FormulaFields("P75").Text = "'" & .Item("ComeInDay").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P5").Text = "'" & .Item("PIN").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P6").Text = "'" & .Item("BirthDay").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P1").Text = "'" & .Item("PREFIX").ToString().Replace("'", "''") & .Item("FirstName").ToString().Replace("'", "''") & "   " & .Item("LastName").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P7").Text = "'" & dt_Type.Rows(0)("Description1").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P8").Text = "'" & dt4.Rows(0)("Description2").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P21").Text = "'" & FreshDataS("CodeReligion", "ReligionCode", "txtreligion", .Item("RELIGION").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P22").Text = "'" & FreshDataS("CodeRace", "RaceCode", "txtrace", .Item("Race").ToString(), "").Replace("'", "''") & "'"
             Dim Psex As String
 
-            If .Item("SEX").ToString() = 1 Then
+            If .Item("SEX").ToString() = "1" Then
                 Psex = "ชาย"
             Else
                 Psex = "หญิง"
             End If
 
-            R1.DataDefinition.FormulaFields("P23").Text = "'" & FreshDataS("CodeNationality", "NationalityCode", "txtnationality", .Item("Nationality").ToString(), "") & "'"
+            R1.DataDefinition.FormulaFields("P23").Text = "'" & FreshDataS("CodeNationality", "NationalityCode", "txtnationality", .Item("Nationality").ToString(), "").Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P20").Text = "'" & Psex & "'"
-            R1.DataDefinition.FormulaFields("P3").Text = "'" & .Item("NICKNAME").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P4").Text = "'" & .Item("EnglishNAME").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P26").Text = "'" & .Item("Weight").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P27").Text = "'" & .Item("Height").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P24").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("CRIPPLE").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P11").Text = "'" & .Item("Blood_Group").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P25").Text = "'" & FreshDataS("CodeTalentItem", "TalentItemCode", "txtTalentItem", .Item("Talent_Code").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P12").Text = "'" & .Item("Talent").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P13").Text = "'" & .Item("Mobile").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P14").Text = "'" & .Item("E_Mail").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P15").Text = "'" & .Item("ExSCH_NAME").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P16").Text = "'" & .Item("ExSCH_AMPHUR").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P17").Text = "'" & .Item("ExSCH_PROVINCE").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P18").Text = "'" & .Item("ExEDBE").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P28").Text = "'" & .Item("Home_ID").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P30").Text = "'" & .Item("p_village").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P29").Text = "'" & .Item("P_HOME").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P53").Text = "'" & FreshDataS("CodeHouse", "House_Code", "txtHouse", .Item("House_Code").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P31").Text = "'" & .Item("P_NO").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P32").Text = "'" & .Item("P_GROUP").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P33").Text = "'" & .Item("P_SOI").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P34").Text = "'" & .Item("P_STREET").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P35").Text = "'" & .Item("P_TUMBOL").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P36").Text = "'" & .Item("P_AMPHUR").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P37").Text = "'" & .Item("P_PROVINCE").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P38").Text = "'" & .Item("P_ZIP").ToString() & "'"
+            R1.DataDefinition.FormulaFields("P3").Text = "'" & .Item("NICKNAME").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P4").Text = "'" & .Item("EnglishNAME").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P26").Text = "'" & .Item("Weight").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P27").Text = "'" & .Item("Height").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P24").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("CRIPPLE").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P11").Text = "'" & .Item("Blood_Group").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P25").Text = "'" & FreshDataS("CodeTalentItem", "TalentItemCode", "txtTalentItem", .Item("Talent_Code").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P12").Text = "'" & .Item("Talent").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P13").Text = "'" & .Item("Mobile").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P14").Text = "'" & .Item("E_Mail").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P15").Text = "'" & .Item("ExSCH_NAME").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P16").Text = "'" & .Item("ExSCH_AMPHUR").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P17").Text = "'" & .Item("ExSCH_PROVINCE").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P18").Text = "'" & .Item("ExEDBE").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P28").Text = "'" & .Item("Home_ID").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P30").Text = "'" & .Item("p_village").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P29").Text = "'" & .Item("P_HOME").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P53").Text = "'" & FreshDataS("CodeHouse", "House_Code", "txtHouse", .Item("House_Code").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P31").Text = "'" & .Item("P_NO").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P32").Text = "'" & .Item("P_GROUP").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P33").Text = "'" & .Item("P_SOI").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P34").Text = "'" & .Item("P_STREET").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P35").Text = "'" & .Item("P_TUMBOL").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P36").Text = "'" & .Item("P_AMPHUR").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P37").Text = "'" & .Item("P_PROVINCE").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P38").Text = "'" & .Item("P_ZIP").ToString().Replace("'", "''") & "'"
             If .Item("Adservice").ToString() = "1" Then
                 Psex = "อยู่"
             Else
                 Psex = "ไม่อยู่"
             End If
 
-            R1.DataDefinition.FormulaFields("P39").Text = "'" & .Item("P_PHONE").ToString() & "'"
+            R1.DataDefinition.FormulaFields("P39").Text = "'" & .Item("P_PHONE").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P42").Text = "'" & Psex & "'"
-            R1.DataDefinition.FormulaFields("P40").Text = "'" & .Item("Latitude").ToString() & "," & .Item("Longitude").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P44").Text = "'" & .Item("S_HM_FAR").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P43").Text = "'" & FreshDataS("CodeTRAVELBY", "TRAVELBY", "txtTRAVELBY", .Item("TRAVELBY").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P45").Text = "'" & .Item("S_HM_TravelFee").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P46").Text = "'" & .Item("S_HM_TravelTime").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P51").Text = "'" & .Item("Home_Related").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P52").Text = "'" & .Item("School_Related").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P47").Text = "'" & .Item("BTAMBOL").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P48").Text = "'" & .Item("BAMPHUR").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P49").Text = "'" & .Item("BPROVINCE").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P50").Text = "'" & .Item("BHOSPITAL").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P54").Text = "'" & .Item("F_PIN").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P55").Text = "'" & .Item("F_NAME").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P57").Text = "'" & .Item("F_EARN").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P58").Text = "'" & .Item("F_Mobile").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P59").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("F_CRIPPLE").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P56").Text = "'" & FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", .Item("F_Occupation").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P60").Text = "'" & .Item("M_PIN").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P61").Text = "'" & .Item("M_NAME").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P63").Text = "'" & .Item("M_EARN").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P64").Text = "'" & .Item("M_Mobile").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P65").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("M_CRIPPLE").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P62").Text = "'" & FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", .Item("M_Occupation").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P66").Text = "'" & .Item("A_PIN").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P67").Text = "'" & .Item("A_NAME").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P69").Text = "'" & .Item("A_EARN").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P70").Text = "'" & .Item("A_Mobile").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P71").Text = "'" & .Item("A_Relative").ToString() & "'"
-            R1.DataDefinition.FormulaFields("P72").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("A_CRIPPLE").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P68").Text = "'" & FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", .Item("A_Occupation").ToString(), "") & "'"
+            R1.DataDefinition.FormulaFields("P40").Text = "'" & .Item("Latitude").ToString().Replace("'", "''") & "," & .Item("Longitude").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P44").Text = "'" & .Item("S_HM_FAR").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P43").Text = "'" & FreshDataS("CodeTRAVELBY", "TRAVELBY", "txtTRAVELBY", .Item("TRAVELBY").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P45").Text = "'" & .Item("S_HM_TravelFee").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P46").Text = "'" & .Item("S_HM_TravelTime").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P51").Text = "'" & .Item("Home_Related").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P52").Text = "'" & .Item("School_Related").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P47").Text = "'" & .Item("BTAMBOL").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P48").Text = "'" & .Item("BAMPHUR").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P49").Text = "'" & .Item("BPROVINCE").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P50").Text = "'" & .Item("BHOSPITAL").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P54").Text = "'" & .Item("F_PIN").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P55").Text = "'" & .Item("F_NAME").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P57").Text = "'" & .Item("F_EARN").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P58").Text = "'" & .Item("F_Mobile").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P59").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("F_CRIPPLE").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P56").Text = "'" & FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", .Item("F_Occupation").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P60").Text = "'" & .Item("M_PIN").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P61").Text = "'" & .Item("M_NAME").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P63").Text = "'" & .Item("M_EARN").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P64").Text = "'" & .Item("M_Mobile").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P65").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("M_CRIPPLE").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P62").Text = "'" & FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", .Item("M_Occupation").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P66").Text = "'" & .Item("A_PIN").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P67").Text = "'" & .Item("A_NAME").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P69").Text = "'" & .Item("A_EARN").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P70").Text = "'" & .Item("A_Mobile").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P71").Text = "'" & .Item("A_Relative").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P72").Text = "'" & FreshDataS("CodeCripple", "Cripple", "Description", .Item("A_CRIPPLE").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P68").Text = "'" & FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", .Item("A_Occupation").ToString(), "").Replace("'", "''") & "'"
 
-            R1.DataDefinition.FormulaFields("P73").Text = "'" & FreshDataS("CodeFM_Status", "FM_StatusCode", "txtfm_status", .Item("FM_Status").ToString(), "") & "'"
-            R1.DataDefinition.FormulaFields("P74").Text = "'" & FreshDataS("CodeRelative", "RelationCode", "txtRelation", .Item("A_Relation").ToString(), "") & "'"
+            R1.DataDefinition.FormulaFields("P73").Text = "'" & FreshDataS("CodeFM_Status", "FM_StatusCode", "txtfm_status", .Item("FM_Status").ToString(), "").Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P74").Text = "'" & FreshDataS("CodeRelative", "RelationCode", "txtRelation", .Item("A_Relation").ToString(), "").Replace("'", "''") & "'"
             If LEVEL = "4" Then
-                R1.DataDefinition.FormulaFields("P81").Text = "'" & FreshDataS("CodeProgram" & SOC, "Code", "Description", "'" & .Item("Program_Code1").ToString() & "'", "") & "'"
-                R1.DataDefinition.FormulaFields("P82").Text = "'" & FreshDataS("CodeProgram" & SOC, "Code", "Description", "'" & .Item("Program_Code2").ToString() & "'", "") & "'"
+                R1.DataDefinition.FormulaFields("P81").Text = "'" & FreshDataS("CodeProgram" & SOC, "Code", "Description", "'" & .Item("Program_Code1").ToString() & "'", "").Replace("'", "''") & "'"
+                R1.DataDefinition.FormulaFields("P82").Text = "'" & FreshDataS("CodeProgram" & SOC, "Code", "Description", "'" & .Item("Program_Code2").ToString() & "'", "").Replace("'", "''") & "'"
             Else
                 R1.DataDefinition.FormulaFields("P81").Text = "'" & "-" & "'"
                 R1.DataDefinition.FormulaFields("P82").Text = "'" & "-" & "'"
@@ -218,13 +223,13 @@ Partial Class ReFormMoXPdf
         Response.ContentType = "Application/pdf"
         pdfPath = Server.MapPath(strExportFile)
         Response.WriteFile(pdfPath)
-        Response.End()
 
         dt = Nothing
         dt3 = Nothing
         dt2 = Nothing
         OleDoc.CloseDB()
         OleFreshy64.CloseDB()
+        Response.End()
 
     End Sub
 

@@ -22,6 +22,7 @@ Partial Class ReFormMoYPdf
     Dim R1 As ReportDocument
 
     Private Sub PrintReport3_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+        If R1 Is Nothing Then Exit Sub
         R1.Close()
         R1.Dispose()
         System.GC.Collect()
@@ -73,6 +74,10 @@ Partial Class ReFormMoYPdf
         objOleConnectionSchool.Password = Password_With_SCHOOL_DATA
 
         Dim dt As DataTable = objOleConnectionSchool.GetDataTable(sql, "Table1")
+        If dt.Rows.Count = 0 Then
+            objOleConnectionSchool.CloseDB()
+            Exit Sub
+        End If
 
         If ssLevel = "4" Then
             sqlProfiled1 = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Microsoft.VisualBasic.Strings.Replace(dt.Rows(0).Item("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '4'"
@@ -110,117 +115,117 @@ Partial Class ReFormMoYPdf
         End If
 
 
-        R1.DataDefinition.FormulaFields("f1").Text = "'โรงเรียน " & dtSchool0.Rows(0).Item("SCH_NAME").ToString & "  อำเภอ " & dtSchool0.Rows(0).Item("SCH_AMPHUR").ToString & "  จังหวัด " & dtSchool0.Rows(0).Item("SCH_PROVINCE").ToString & "'"
+        R1.DataDefinition.FormulaFields("f1").Text = "'โรงเรียน " & dtSchool0.Rows(0).Item("SCH_NAME").ToString.Replace("'", "''") & "  อำเภอ " & dtSchool0.Rows(0).Item("SCH_AMPHUR").ToString.Replace("'", "''") & "  จังหวัด " & dtSchool0.Rows(0).Item("SCH_PROVINCE").ToString.Replace("'", "''") & "'"
 
 
-        R1.DataDefinition.FormulaFields("f12").Text = "'*" & dt.Rows(0).Item("PIN").ToString & "*'"
+        R1.DataDefinition.FormulaFields("f12").Text = "'*" & dt.Rows(0).Item("PIN").ToString.Replace("'", "''") & "*'"
         R1.DataDefinition.FormulaFields("f13").Text = "'พิมพ์รายงานจาก Freshy64 Web App เวลา " + ShowTime() + "'"
 
         Dim myDR As DataRow = dt.Rows(0)
-        R1.DataDefinition.FormulaFields("P75").Text = "'" + myDR("ComeInDay").ToString + "'"
-        R1.DataDefinition.FormulaFields("P5").Text = "'" + myDR("PIN").ToString + "'"
-        R1.DataDefinition.FormulaFields("P6").Text = "'" + myDR("BirthDay").ToString + "'"
-        R1.DataDefinition.FormulaFields("P1").Text = "'" + myDR("PREFIX").ToString + myDR("FirstName").ToString + "   " + myDR("LastName").ToString + "'"
-        R1.DataDefinition.FormulaFields("P7").Text = "'" + dtProfiled1.Rows(0).Item("Description1").ToString + "'"
-        R1.DataDefinition.FormulaFields("P8").Text = "'" + dtProfiled2.Rows(0).Item("Description2").ToString + "'"
-        R1.DataDefinition.FormulaFields("P21").Text = "'" + FreshDataS("CodeReligion", "ReligionCode", "txtreligion", myDR("RELIGION").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P22").Text = "'" + FreshDataS("CodeRace", "RaceCode", "txtrace", myDR("Race").ToString, "") + "'"
+        R1.DataDefinition.FormulaFields("P75").Text = "'" + myDR("ComeInDay").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P5").Text = "'" + myDR("PIN").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P6").Text = "'" + myDR("BirthDay").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P1").Text = "'" + myDR("PREFIX").ToString.Replace("'", "''") + myDR("FirstName").ToString.Replace("'", "''") + "   " + myDR("LastName").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P7").Text = "'" + dtProfiled1.Rows(0).Item("Description1").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P8").Text = "'" + dtProfiled2.Rows(0).Item("Description2").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P21").Text = "'" + FreshDataS("CodeReligion", "ReligionCode", "txtreligion", myDR("RELIGION").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P22").Text = "'" + FreshDataS("CodeRace", "RaceCode", "txtrace", myDR("Race").ToString, "").Replace("'", "''") + "'"
         Dim sex As String
-        If CDbl(myDR("SEX").ToString) = 1 Then
+        If myDR("SEX").ToString = "1" Then
             sex = "ชาย"
         Else
             sex = "หญิง"
         End If
-        R1.DataDefinition.FormulaFields("P23").Text = "'" + FreshDataS("CodeNationality", "NationalityCode", "txtnationality", myDR("Nationality").ToString, "") + "'"
+        R1.DataDefinition.FormulaFields("P23").Text = "'" + FreshDataS("CodeNationality", "NationalityCode", "txtnationality", myDR("Nationality").ToString, "").Replace("'", "''") + "'"
         R1.DataDefinition.FormulaFields("P20").Text = "'" + sex + "'"
 
-        R1.DataDefinition.FormulaFields("P3").Text = "'" + myDR("NICKNAME").ToString + "'"
-        R1.DataDefinition.FormulaFields("P4").Text = "'" + myDR("EnglishNAME").ToString + "'"
-        R1.DataDefinition.FormulaFields("P26").Text = "'" + myDR("Weight").ToString + "'"
-        R1.DataDefinition.FormulaFields("P27").Text = "'" + myDR("Height").ToString + "'"
+        R1.DataDefinition.FormulaFields("P3").Text = "'" + myDR("NICKNAME").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P4").Text = "'" + myDR("EnglishNAME").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P26").Text = "'" + myDR("Weight").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P27").Text = "'" + myDR("Height").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P24").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("CRIPPLE").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P11").Text = "'" + myDR("Blood_Group").ToString + "'"
+        R1.DataDefinition.FormulaFields("P24").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("CRIPPLE").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P11").Text = "'" + myDR("Blood_Group").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P25").Text = "'" + FreshDataS("CodeTalentItem", "TalentItemCode", "txtTalentItem", myDR("Talent_Code").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P12").Text = "'" + myDR("Talent").ToString + "'"
-        R1.DataDefinition.FormulaFields("P13").Text = "'" + myDR("Mobile").ToString + "'"
-        R1.DataDefinition.FormulaFields("P14").Text = "'" + myDR("E_Mail").ToString + "'"
+        R1.DataDefinition.FormulaFields("P25").Text = "'" + FreshDataS("CodeTalentItem", "TalentItemCode", "txtTalentItem", myDR("Talent_Code").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P12").Text = "'" + myDR("Talent").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P13").Text = "'" + myDR("Mobile").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P14").Text = "'" + myDR("E_Mail").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P15").Text = "'" + myDR("ExSCH_NAME").ToString + "'"
-        R1.DataDefinition.FormulaFields("P16").Text = "'" + myDR("ExSCH_AMPHUR").ToString + "'"
-        R1.DataDefinition.FormulaFields("P17").Text = "'" + myDR("ExSCH_PROVINCE").ToString + "'"
-        R1.DataDefinition.FormulaFields("P18").Text = "'" + myDR("ExEDBE").ToString + "'"
+        R1.DataDefinition.FormulaFields("P15").Text = "'" + myDR("ExSCH_NAME").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P16").Text = "'" + myDR("ExSCH_AMPHUR").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P17").Text = "'" + myDR("ExSCH_PROVINCE").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P18").Text = "'" + myDR("ExEDBE").ToString.Replace("'", "''") + "'"
 
 
-        R1.DataDefinition.FormulaFields("P28").Text = "'" + myDR("Home_ID").ToString + "'"
-        R1.DataDefinition.FormulaFields("P30").Text = "'" + myDR("p_village").ToString + "'"
-        R1.DataDefinition.FormulaFields("P29").Text = "'" + myDR("P_HOME").ToString + "'"
-        R1.DataDefinition.FormulaFields("P53").Text = "'" + FreshDataS("CodeHouse", "House_Code", "txtHouse", myDR("House_Code").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P31").Text = "'" + myDR("P_NO").ToString + "'"
-        R1.DataDefinition.FormulaFields("P32").Text = "'" + myDR("P_GROUP").ToString + "'"
-        R1.DataDefinition.FormulaFields("P33").Text = "'" + myDR("P_SOI").ToString + "'"
-        R1.DataDefinition.FormulaFields("P34").Text = "'" + myDR("P_STREET").ToString + "'"
-        R1.DataDefinition.FormulaFields("P35").Text = "'" + myDR("P_TUMBOL").ToString + "'"
-        R1.DataDefinition.FormulaFields("P36").Text = "'" + myDR("P_AMPHUR").ToString + "'"
-        R1.DataDefinition.FormulaFields("P37").Text = "'" + myDR("P_PROVINCE").ToString + "'"
-        R1.DataDefinition.FormulaFields("P38").Text = "'" + myDR("P_ZIP").ToString + "'"
+        R1.DataDefinition.FormulaFields("P28").Text = "'" + myDR("Home_ID").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P30").Text = "'" + myDR("p_village").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P29").Text = "'" + myDR("P_HOME").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P53").Text = "'" + FreshDataS("CodeHouse", "House_Code", "txtHouse", myDR("House_Code").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P31").Text = "'" + myDR("P_NO").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P32").Text = "'" + myDR("P_GROUP").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P33").Text = "'" + myDR("P_SOI").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P34").Text = "'" + myDR("P_STREET").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P35").Text = "'" + myDR("P_TUMBOL").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P36").Text = "'" + myDR("P_AMPHUR").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P37").Text = "'" + myDR("P_PROVINCE").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P38").Text = "'" + myDR("P_ZIP").ToString.Replace("'", "''") + "'"
         Dim Adservice As String
         If myDR("Adservice").ToString = "1" Then
             Adservice = "อยู่"
         Else
             Adservice = "ไม่อยู่"
         End If
-        R1.DataDefinition.FormulaFields("P39").Text = "'" + myDR("P_PHONE").ToString + "'"
+        R1.DataDefinition.FormulaFields("P39").Text = "'" + myDR("P_PHONE").ToString.Replace("'", "''") + "'"
 
         R1.DataDefinition.FormulaFields("P42").Text = "'" + Adservice + "'"
 
-        R1.DataDefinition.FormulaFields("P40").Text = "'" + myDR("Latitude").ToString + "," + myDR("Longitude").ToString + "'"
+        R1.DataDefinition.FormulaFields("P40").Text = "'" + myDR("Latitude").ToString.Replace("'", "''") + "," + myDR("Longitude").ToString.Replace("'", "''") + "'"
 
 
-        R1.DataDefinition.FormulaFields("P44").Text = "'" + myDR("S_HM_FAR").ToString + "'"
-        R1.DataDefinition.FormulaFields("P43").Text = "'" + FreshDataS("CodeTRAVELBY", "TRAVELBY", "txtTRAVELBY", myDR("TRAVELBY").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P45").Text = "'" + myDR("S_HM_TravelFee").ToString + "'"
-        R1.DataDefinition.FormulaFields("P46").Text = "'" + myDR("S_HM_TravelTime").ToString + "'"
+        R1.DataDefinition.FormulaFields("P44").Text = "'" + myDR("S_HM_FAR").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P43").Text = "'" + FreshDataS("CodeTRAVELBY", "TRAVELBY", "txtTRAVELBY", myDR("TRAVELBY").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P45").Text = "'" + myDR("S_HM_TravelFee").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P46").Text = "'" + myDR("S_HM_TravelTime").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P51").Text = "'" + myDR("Home_Related").ToString + "'"
-        R1.DataDefinition.FormulaFields("P52").Text = "'" + myDR("School_Related").ToString + "'"
-        R1.DataDefinition.FormulaFields("P47").Text = "'" + myDR("BTAMBOL").ToString + "'"
-        R1.DataDefinition.FormulaFields("P48").Text = "'" + myDR("BAMPHUR").ToString + "'"
-        R1.DataDefinition.FormulaFields("P49").Text = "'" + myDR("BPROVINCE").ToString + "'"
-        R1.DataDefinition.FormulaFields("P50").Text = "'" + myDR("BHOSPITAL").ToString + "'"
+        R1.DataDefinition.FormulaFields("P51").Text = "'" + myDR("Home_Related").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P52").Text = "'" + myDR("School_Related").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P47").Text = "'" + myDR("BTAMBOL").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P48").Text = "'" + myDR("BAMPHUR").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P49").Text = "'" + myDR("BPROVINCE").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P50").Text = "'" + myDR("BHOSPITAL").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P54").Text = "'" + myDR("F_PIN").ToString + "'"
-        R1.DataDefinition.FormulaFields("P55").Text = "'" + myDR("F_NAME").ToString + "'"
-        R1.DataDefinition.FormulaFields("P57").Text = "'" + myDR("F_EARN").ToString + "'"
-        R1.DataDefinition.FormulaFields("P58").Text = "'" + myDR("F_Mobile").ToString + "'"
+        R1.DataDefinition.FormulaFields("P54").Text = "'" + myDR("F_PIN").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P55").Text = "'" + myDR("F_NAME").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P57").Text = "'" + myDR("F_EARN").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P58").Text = "'" + myDR("F_Mobile").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P59").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("F_CRIPPLE").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P56").Text = "'" + FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", myDR("F_Occupation").ToString, "") + "'"
+        R1.DataDefinition.FormulaFields("P59").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("F_CRIPPLE").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P56").Text = "'" + FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", myDR("F_Occupation").ToString, "").Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P60").Text = "'" + myDR("M_PIN").ToString + "'"
-        R1.DataDefinition.FormulaFields("P61").Text = "'" + myDR("M_NAME").ToString + "'"
-        R1.DataDefinition.FormulaFields("P63").Text = "'" + myDR("M_EARN").ToString + "'"
-        R1.DataDefinition.FormulaFields("P64").Text = "'" + myDR("M_Mobile").ToString + "'"
+        R1.DataDefinition.FormulaFields("P60").Text = "'" + myDR("M_PIN").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P61").Text = "'" + myDR("M_NAME").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P63").Text = "'" + myDR("M_EARN").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P64").Text = "'" + myDR("M_Mobile").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P65").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("M_CRIPPLE").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P62").Text = "'" + FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", myDR("M_Occupation").ToString, "") + "'"
+        R1.DataDefinition.FormulaFields("P65").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("M_CRIPPLE").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P62").Text = "'" + FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", myDR("M_Occupation").ToString, "").Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P66").Text = "'" + myDR("A_PIN").ToString + "'"
-        R1.DataDefinition.FormulaFields("P67").Text = "'" + myDR("A_NAME").ToString + "'"
-        R1.DataDefinition.FormulaFields("P69").Text = "'" + myDR("A_EARN").ToString + "'"
-        R1.DataDefinition.FormulaFields("P70").Text = "'" + myDR("A_Mobile").ToString + "'"
-        R1.DataDefinition.FormulaFields("P71").Text = "'" + myDR("A_Relative").ToString + "'"
+        R1.DataDefinition.FormulaFields("P66").Text = "'" + myDR("A_PIN").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P67").Text = "'" + myDR("A_NAME").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P69").Text = "'" + myDR("A_EARN").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P70").Text = "'" + myDR("A_Mobile").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P71").Text = "'" + myDR("A_Relative").ToString.Replace("'", "''") + "'"
 
-        R1.DataDefinition.FormulaFields("P72").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("A_CRIPPLE").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P68").Text = "'" + FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", myDR("A_Occupation").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P73").Text = "'" + FreshDataS("CodeFM_Status", "FM_StatusCode", "txtfm_status", myDR("FM_Status").ToString, "") + "'"
-        R1.DataDefinition.FormulaFields("P74").Text = "'" + FreshDataS("CodeRelative", "RelationCode", "txtRelation", myDR("A_Relation").ToString, "") + "'"
+        R1.DataDefinition.FormulaFields("P72").Text = "'" + FreshDataS("CodeCripple", "Cripple", "Description", myDR("A_CRIPPLE").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P68").Text = "'" + FreshDataS("CodeOccupation", "OccupationCode", "txtOccupation", myDR("A_Occupation").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P73").Text = "'" + FreshDataS("CodeFM_Status", "FM_StatusCode", "txtfm_status", myDR("FM_Status").ToString, "").Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P74").Text = "'" + FreshDataS("CodeRelative", "RelationCode", "txtRelation", myDR("A_Relation").ToString, "").Replace("'", "''") + "'"
 
         If ssLevel = "4" Then
             'For ม.4
-            R1.DataDefinition.FormulaFields("P81").Text = "'" + FreshDataS("CodeProgram" + ProgramType, "Code", "Description", "'" + myDR("Program_Code1").ToString + "'", "") + "'"
-            R1.DataDefinition.FormulaFields("P82").Text = "'" + FreshDataS("CodeProgram" + ProgramType, "Code", "Description", "'" + myDR("Program_Code2").ToString + "'", "") + "'"
+            R1.DataDefinition.FormulaFields("P81").Text = "'" + FreshDataS("CodeProgram" + ProgramType, "Code", "Description", "'" + myDR("Program_Code1").ToString + "'", "").Replace("'", "''") + "'"
+            R1.DataDefinition.FormulaFields("P82").Text = "'" + FreshDataS("CodeProgram" + ProgramType, "Code", "Description", "'" + myDR("Program_Code2").ToString + "'", "").Replace("'", "''") + "'"
 
         Else
             'For ม.1
@@ -229,8 +234,8 @@ Partial Class ReFormMoYPdf
 
         End If
 
-        R1.DataDefinition.FormulaFields("P77").Text = "'" + myDR("Admit_ID").ToString + "'"
-        R1.DataDefinition.FormulaFields("P78").Text = "'" + myDR("AdROOM").ToString + "'"
+        R1.DataDefinition.FormulaFields("P77").Text = "'" + myDR("Admit_ID").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P78").Text = "'" + myDR("AdROOM").ToString.Replace("'", "''") + "'"
 
 
         Dim strPicPath As String = ""
@@ -270,7 +275,6 @@ Partial Class ReFormMoYPdf
         Response.ContentType = "Application/pdf"
         Dim filePath As String = Server.MapPath(strPath)
         Response.WriteFile(filePath)
-        Response.End()
 
 
         dt = Nothing
@@ -279,6 +283,7 @@ Partial Class ReFormMoYPdf
 
         objOleConnectionSchool.CloseDB()
         objOleConnection.CloseDB()
+        Response.End()
 
 
     End Sub
