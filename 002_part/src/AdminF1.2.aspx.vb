@@ -47,12 +47,7 @@ Partial Class _AdminF1
     End Function
 
     Private Sub Message(ByVal p As System.Web.UI.Page, ByVal str As String)
-        Dim parts As String() = str.Split(New String() {"\n"}, StringSplitOptions.None)
-        For i As Integer = 0 To parts.Length - 1
-            parts(i) = System.Web.HttpUtility.JavaScriptStringEncode(parts(i))
-        Next
-        Dim s As String = "<script language=javascript> alert(""" + String.Join("\n", parts) + """) </script>"
-        p.Response.Write(s)
+        p.Response.Write(AlertScript(str))
     End Sub
 
     Private Function IsInFolder(ByVal filePath As String, ByVal virtualFolder As String) As Boolean

@@ -1,8 +1,20 @@
 ''' <summary>
-''' What the applicant and staff pages share: the check value stored with each application, and
-''' the applicant's photo and document scans.
+''' What the applicant and staff pages share: their alert script, the check value stored with each
+''' application, and the applicant's photo and document scans.
 ''' </summary>
 Public Module FreshyShared
+
+    ''' <summary>
+    ''' The script that alerts str: each line between the "\n" breaks is JavaScript-encoded, so
+    ''' text a user typed shows as typed and cannot end the string.
+    ''' </summary>
+    Public Function AlertScript(ByVal str As String) As String
+        Dim parts As String() = str.Split(New String() {"\n"}, StringSplitOptions.None)
+        For i As Integer = 0 To parts.Length - 1
+            parts(i) = System.Web.HttpUtility.JavaScriptStringEncode(parts(i))
+        Next
+        Return "<script language=javascript> alert(""" + String.Join("\n", parts) + """) </script>"
+    End Function
 
     ''' <summary>
     ''' The ChkData of an application: a check number over the PIN and the names, so a row whose PIN

@@ -699,12 +699,7 @@ Partial Public Class ReFormMO1Upd
     End Function
 
     Private Sub Message(ByVal p As Page, ByVal str As String)
-        Dim parts As String() = str.Split(New String() {"\n"}, StringSplitOptions.None)
-        For i As Integer = 0 To parts.Length - 1
-            parts(i) = System.Web.HttpUtility.JavaScriptStringEncode(parts(i))
-        Next
-        Dim script As String = "<script language=javascript> alert(""" + String.Join("\n", parts) + """) </script>"
-        p.Response.Write(script)
+        p.Response.Write(AlertScript(str))
     End Sub
 
 End Class
