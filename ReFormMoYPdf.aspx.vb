@@ -2,7 +2,6 @@ Imports System.Web.UI
 Imports System.Web.UI.WebControls
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.Shared
-Imports System.IO.File
 Imports System.IO
 Imports System.Data.OleDb
 
@@ -21,7 +20,7 @@ Partial Class ReFormMoYPdf
 
     Dim R1 As ReportDocument
 
-    Private Sub PrintReport3_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+    Private Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
         If R1 Is Nothing Then Exit Sub
         R1.Close()
         R1.Dispose()
@@ -39,71 +38,71 @@ Partial Class ReFormMoYPdf
 
         Dim sql As String = ""
 
-        Dim sql0 As String = "select top 1 SCH_NAME,SCH_AMPHUR,SCH_PROVINCE from School"
+        Dim sqlSchool As String = "select top 1 SCH_NAME,SCH_AMPHUR,SCH_PROVINCE from School"
 
-        Dim sqlSCHOOL As String = "select top 1 contact as a1,contact as a2,contact as a3,contact as a4,contact as b1,contact as b2,contact as b3,contact as b4,contact as c1,contact as c2,contact as c3,contact as c4 from School"
+        Dim sqlContact As String = "select top 1 contact as a1,contact as a2,contact as a3,contact as a4,contact as b1,contact as b2,contact as b3,contact as b4,contact as c1,contact as c2,contact as c3,contact as c4 from School"
 
-        Dim CityPath As String = "~/freshydata/databases/freshy" & (Now.Year + 543).ToString & ".accdb"
+        Dim DataBasePath As String = "~/freshydata/databases/freshy" & (Now.Year + 543).ToString & ".accdb"
         Dim Password As String = "<DB_PASSWORD_PREFIX>" & (Now.Year + 543).ToString
 
-        Dim sqlProfiled1, sqlProfiled2 As String
+        Dim sqlType, sqlProgram As String
 
-        Dim objOleConnection As freshy4dbform
+        Dim OleFreshy As freshy4dbform
 
-        objOleConnection = New freshy4dbform(Server.MapPath(CityPath))
-        objOleConnection.Password = Password
+        OleFreshy = New freshy4dbform(Server.MapPath(DataBasePath))
+        OleFreshy.Password = Password
 
-        Dim CityPath_With_SCHOOL_DATA As String = CityPath
+        Dim DataBasePath_With_SCHOOL_DATA As String = DataBasePath
         Dim Password_With_SCHOOL_DATA As String = "<SCHOOL_DB_PASSWORD>"
         Dim Table_School_Data As String = "Student4"
 
         If ssLevel = "4" Then
-            CityPath_With_SCHOOL_DATA = CityPath
+            DataBasePath_With_SCHOOL_DATA = DataBasePath
             Password_With_SCHOOL_DATA = Password
             Table_School_Data = "Student4"
         Else
-            CityPath_With_SCHOOL_DATA = CityPath
+            DataBasePath_With_SCHOOL_DATA = DataBasePath
             Password_With_SCHOOL_DATA = Password
             Table_School_Data = "Student3"
         End If
 
-        sql = "SELECT * from " & Table_School_Data & " WHERE PIN = '" & Microsoft.VisualBasic.Strings.Replace(ssPIN, "'", "''") & "';"
+        sql = "SELECT * from " & Table_School_Data & " WHERE PIN = '" & Replace(ssPIN, "'", "''") & "';"
 
-        Dim objOleConnectionSchool As freshy4dbform
-        objOleConnectionSchool = New freshy4dbform(Server.MapPath(CityPath_With_SCHOOL_DATA))
-        objOleConnectionSchool.Password = Password_With_SCHOOL_DATA
+        Dim OleStudent As freshy4dbform
+        OleStudent = New freshy4dbform(Server.MapPath(DataBasePath_With_SCHOOL_DATA))
+        OleStudent.Password = Password_With_SCHOOL_DATA
 
-        Dim dt As DataTable = objOleConnectionSchool.GetDataTable(sql, "Table1")
+        Dim dt As DataTable = OleStudent.GetDataTable(sql, "Table1")
         If dt.Rows.Count = 0 Then
-            objOleConnectionSchool.CloseDB()
+            OleStudent.CloseDB()
             Exit Sub
         End If
 
         If ssLevel = "4" Then
-            sqlProfiled1 = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Microsoft.VisualBasic.Strings.Replace(dt.Rows(0).Item("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '4'"
-            sqlProfiled2 = "Select CodeProgram4.Description as Description2 from CodeProgram4 where CodeProgram4.Code = '" & Microsoft.VisualBasic.Strings.Replace(dt.Rows(0).Item("Program_Code").ToString, "'", "''") & "'"
+            sqlType = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Replace(dt.Rows(0).Item("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '4'"
+            sqlProgram = "Select CodeProgram4.Description as Description2 from CodeProgram4 where CodeProgram4.Code = '" & Replace(dt.Rows(0).Item("Program_Code").ToString, "'", "''") & "'"
             ProgramType = "4"
         Else
-            sqlProfiled1 = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Microsoft.VisualBasic.Strings.Replace(dt.Rows(0).Item("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '3'"
-            sqlProfiled2 = "Select CodeProgram3.Description as Description2 from CodeProgram3 where CodeProgram3.Code = '" & Microsoft.VisualBasic.Strings.Replace(dt.Rows(0).Item("Program_Code").ToString, "'", "''") & "'"
+            sqlType = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Replace(dt.Rows(0).Item("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '3'"
+            sqlProgram = "Select CodeProgram3.Description as Description2 from CodeProgram3 where CodeProgram3.Code = '" & Replace(dt.Rows(0).Item("Program_Code").ToString, "'", "''") & "'"
             ProgramType = "3"
         End If
 
 
-        Dim dtSchool0 As DataTable = objOleConnection.GetDataTable(sql0, "Table1")
-        Dim dtSchool As DataTable = objOleConnection.GetDataTable(sqlSCHOOL, "Table1")
+        Dim dtSchool As DataTable = OleFreshy.GetDataTable(sqlSchool, "Table1")
+        Dim dtContact As DataTable = OleFreshy.GetDataTable(sqlContact, "Table1")
 
-        Dim dtProfiled1 As DataTable = objOleConnection.GetDataTable(sqlProfiled1, "Table1")
-        Dim dtProfiled2 As DataTable = objOleConnection.GetDataTable(sqlProfiled2, "Table1")
+        Dim dtType As DataTable = OleFreshy.GetDataTable(sqlType, "Table1")
+        Dim dtProgram As DataTable = OleFreshy.GetDataTable(sqlProgram, "Table1")
 
 
         R1 = New ReportDocument()
 
         'Report ภาพ
-        Dim PathMain2 As String = Server.MapPath("freshyformy.rpt")
-        R1.Load(PathMain2, CrystalDecisions.Shared.OpenReportMethod.OpenReportByDefault)
+        Dim reportPath As String = Server.MapPath("freshyformy.rpt")
+        R1.Load(reportPath, OpenReportMethod.OpenReportByDefault)
 
-        R1.Database.Tables(0).SetDataSource(DirectCast(dtSchool, DataTable))
+        R1.Database.Tables(0).SetDataSource(dtContact)
 
 
         If ssLevel = "4" Then
@@ -115,7 +114,7 @@ Partial Class ReFormMoYPdf
         End If
 
 
-        R1.DataDefinition.FormulaFields("f1").Text = "'โรงเรียน " & dtSchool0.Rows(0).Item("SCH_NAME").ToString.Replace("'", "''") & "  อำเภอ " & dtSchool0.Rows(0).Item("SCH_AMPHUR").ToString.Replace("'", "''") & "  จังหวัด " & dtSchool0.Rows(0).Item("SCH_PROVINCE").ToString.Replace("'", "''") & "'"
+        R1.DataDefinition.FormulaFields("f1").Text = "'โรงเรียน " & dtSchool.Rows(0).Item("SCH_NAME").ToString.Replace("'", "''") & "  อำเภอ " & dtSchool.Rows(0).Item("SCH_AMPHUR").ToString.Replace("'", "''") & "  จังหวัด " & dtSchool.Rows(0).Item("SCH_PROVINCE").ToString.Replace("'", "''") & "'"
 
 
         R1.DataDefinition.FormulaFields("f12").Text = "'*" & dt.Rows(0).Item("PIN").ToString.Replace("'", "''") & "*'"
@@ -126,8 +125,8 @@ Partial Class ReFormMoYPdf
         R1.DataDefinition.FormulaFields("P5").Text = "'" + myDR("PIN").ToString.Replace("'", "''") + "'"
         R1.DataDefinition.FormulaFields("P6").Text = "'" + myDR("BirthDay").ToString.Replace("'", "''") + "'"
         R1.DataDefinition.FormulaFields("P1").Text = "'" + myDR("PREFIX").ToString.Replace("'", "''") + myDR("FirstName").ToString.Replace("'", "''") + "   " + myDR("LastName").ToString.Replace("'", "''") + "'"
-        R1.DataDefinition.FormulaFields("P7").Text = "'" + dtProfiled1.Rows(0).Item("Description1").ToString.Replace("'", "''") + "'"
-        R1.DataDefinition.FormulaFields("P8").Text = "'" + dtProfiled2.Rows(0).Item("Description2").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P7").Text = "'" + dtType.Rows(0).Item("Description1").ToString.Replace("'", "''") + "'"
+        R1.DataDefinition.FormulaFields("P8").Text = "'" + dtProgram.Rows(0).Item("Description2").ToString.Replace("'", "''") + "'"
         R1.DataDefinition.FormulaFields("P21").Text = "'" + FreshDataS("CodeReligion", "ReligionCode", "txtreligion", myDR("RELIGION").ToString, "").Replace("'", "''") + "'"
         R1.DataDefinition.FormulaFields("P22").Text = "'" + FreshDataS("CodeRace", "RaceCode", "txtrace", myDR("Race").ToString, "").Replace("'", "''") + "'"
         Dim sex As String
@@ -254,8 +253,8 @@ Partial Class ReFormMoYPdf
         R1.DataDefinition.FormulaFields("P76").Text = "'" & Server.MapPath(strPicPath) & "'"
 
 
-        Dim strPicPath2 As String = "~/freshydata/reports/logo.jpg"
-        R1.DataDefinition.FormulaFields("filesign2").Text = "'" & Server.MapPath(strPicPath2) & "'"
+        Dim strLogoPath As String = "~/freshydata/reports/logo.jpg"
+        R1.DataDefinition.FormulaFields("filesign2").Text = "'" & Server.MapPath(strLogoPath) & "'"
 
 
         Dim strPath As String = "~/freshydata/tempreports/ChkY" + dt.Rows(0).Item("PIN").ToString + ".pdf"
@@ -264,7 +263,7 @@ Partial Class ReFormMoYPdf
         CrExportOptions = R1.ExportOptions
 
         With CrExportOptions
-            .ExportFormatType = CrystalDecisions.Shared.ExportFormatType.PortableDocFormat
+            .ExportFormatType = ExportFormatType.PortableDocFormat
             .ExportDestinationType = ExportDestinationType.DiskFile
             .DestinationOptions = New DiskFileDestinationOptions()
         End With
@@ -278,11 +277,11 @@ Partial Class ReFormMoYPdf
 
 
         dt = Nothing
-        dtSchool0 = Nothing
         dtSchool = Nothing
+        dtContact = Nothing
 
-        objOleConnectionSchool.CloseDB()
-        objOleConnection.CloseDB()
+        OleStudent.CloseDB()
+        OleFreshy.CloseDB()
         Response.End()
 
 

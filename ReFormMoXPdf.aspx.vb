@@ -16,7 +16,7 @@ Partial Class ReFormMoXPdf
     Public FormTable As String = "StudentF3"
     Private R1 As ReportDocument
 
-    Private Sub PrintReport3_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
+    Private Sub Page_Unload(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Unload
         If R1 Is Nothing Then Exit Sub
         R1.Close()
         R1.Dispose()
@@ -24,27 +24,24 @@ Partial Class ReFormMoXPdf
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim myPin As String = "WoW"
+        Dim ssPIN As String = Session.Item("ssPIN")
+        Dim LEVEL As String = Session.Item("ssLevel")
 
-        Dim mytype As String = CType(Session.Item("ssPIN"), String)
-        Dim LEVEL As String = CType(Session.Item("ssLevel"), String)
-
-        Dim dt, dt3, dt4, dt2, dt_Type As DataTable
-        Dim pp As ExportOptions
-        Dim diskOpts As DiskFileDestinationOptions
+        Dim dt, dtSchool, dtProgram, dtContact, dtType As DataTable
+        Dim CrExportOptions As ExportOptions
 
         Dim strExportFile, pdfPath, reportPath As String
 
-        Dim SOC As String = ""
+        Dim ProgramType As String = ""
 
         Dim strSQL1 As String = "select top 1 SCH_NAME,SCH_AMPHUR,SCH_PROVINCE from School"
         Dim strSQL2 As String = "select top 1 contact as a1,contact as a2,contact as a3,contact as a4,contact as b1,contact as b2,contact as b3,contact as b4,contact as c1,contact as c2,contact as c3,contact as c4 from School"
         Dim strSQL5, strSQL6 As String
         Dim path_Database As String = "~/freshydata/databases/freshy" & (Now.Year + 543).ToString & ".accdb"
-        Dim PASS_Databasa As String = "YOUR_DB_PASSWORD@" & (Now.Year + 543).ToString()
+        Dim PASS_Database As String = "YOUR_DB_PASSWORD@" & (Now.Year + 543).ToString()
 
-        Dim OleFreshy64 As New freshy4dbform(Server.MapPath(path_Database))
-        OleFreshy64.Password = PASS_Databasa
+        Dim OleFreshy As New freshy4dbform(Server.MapPath(path_Database))
+        OleFreshy.Password = PASS_Database
         Dim Form_DataBase As String = "~/freshydata/databases/FreshyForm4.accdb"
         Dim Form_PASS As String = "YOUR_FORM4_PASSWORD"
         Dim TableName As String = "StudentF4"
@@ -59,34 +56,34 @@ Partial Class ReFormMoXPdf
         End If
 
         Dim str As String = ""
-        str = "SELECT * from " & TableName & " WHERE PIN = '" & Replace(mytype, "'", "''") & "';"
+        str = "SELECT * from " & TableName & " WHERE PIN = '" & Replace(ssPIN, "'", "''") & "';"
 
-        Dim OleDoc As New freshy4dbform(Server.MapPath(Form_DataBase))
-        OleDoc.Password = Form_PASS
-        dt = OleDoc.GetDataTable(str, "Table1")
+        Dim OleForm As New freshy4dbform(Server.MapPath(Form_DataBase))
+        OleForm.Password = Form_PASS
+        dt = OleForm.GetDataTable(str, "Table1")
         If dt.Rows.Count = 0 Then
-            OleDoc.CloseDB()
+            OleForm.CloseDB()
             Exit Sub
         End If
         If LEVEL = "4" Then
             strSQL5 = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Replace(dt.Rows(0)("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '4'"
             strSQL6 = "Select CodeProgram4.Description as Description2 from CodeProgram4 where CodeProgram4.Code = '" & Replace(dt.Rows(0)("Program_Code").ToString, "'", "''") & "'"
-            SOC = "4"
+            ProgramType = "4"
         Else
             strSQL5 = "Select CodeType.DesCription As Description1 from CodeType where codeType.Adtype = '" & Replace(dt.Rows(0)("Adtype").ToString, "'", "''") & "' and codeType.xLevel = '3'"
             strSQL6 = "Select CodeProgram3.Description as Description2 from CodeProgram3 where CodeProgram3.Code = '" & Replace(dt.Rows(0)("Program_Code").ToString, "'", "''") & "'"
-            SOC = "3"
+            ProgramType = "3"
         End If
-        dt3 = OleFreshy64.GetDataTable(strSQL1, "Table1")
-        dt2 = OleFreshy64.GetDataTable(strSQL2, "Table1")
-        dt_Type = OleFreshy64.GetDataTable(strSQL5, "Table1")
-        dt4 = OleFreshy64.GetDataTable(strSQL6, "Table1")
+        dtSchool = OleFreshy.GetDataTable(strSQL1, "Table1")
+        dtContact = OleFreshy.GetDataTable(strSQL2, "Table1")
+        dtType = OleFreshy.GetDataTable(strSQL5, "Table1")
+        dtProgram = OleFreshy.GetDataTable(strSQL6, "Table1")
 
         R1 = New ReportDocument
         reportPath = Server.MapPath("freshyform.rpt")
 
         R1.Load(reportPath, OpenReportMethod.OpenReportByDefault)
-        R1.Database.Tables(0).SetDataSource(dt2)
+        R1.Database.Tables(0).SetDataSource(dtContact)
 
         If LEVEL = "4" Then
             R1.DataDefinition.FormulaFields("f0").Text = "'" & "แบบบันทึกข้อมูลสมัครเข้าเรียนต่อชั้นมัธยมศึกษาปีที่ 4" & "'"
@@ -94,7 +91,7 @@ Partial Class ReFormMoXPdf
             R1.DataDefinition.FormulaFields("f0").Text = "'" & "แบบบันทึกข้อมูลสมัครเข้าเรียนต่อชั้นมัธยมศึกษาปีที่ 1" & "'"
         End If
 
-        R1.DataDefinition.FormulaFields("f1").Text = "'" & "โรงเรียน " & dt3.Rows(0)("SCH_NAME").ToString.Replace("'", "''") & "  อำเภอ " & dt3.Rows(0)("SCH_AMPHUR").ToString.Replace("'", "''") & "  จังหวัด " & dt3.Rows(0)("SCH_PROVINCE").ToString.Replace("'", "''") & "'"
+        R1.DataDefinition.FormulaFields("f1").Text = "'" & "โรงเรียน " & dtSchool.Rows(0)("SCH_NAME").ToString.Replace("'", "''") & "  อำเภอ " & dtSchool.Rows(0)("SCH_AMPHUR").ToString.Replace("'", "''") & "  จังหวัด " & dtSchool.Rows(0)("SCH_PROVINCE").ToString.Replace("'", "''") & "'"
         R1.DataDefinition.FormulaFields("f12").Text = "'" & "*" & dt.Rows(0)("PIN").ToString.Replace("'", "''") & "*'"
         R1.DataDefinition.FormulaFields("f13").Text = "'" & "พิมพ์รายงานจาก Freshy64 Web App เวลา " & ShowTime() & "'"
 
@@ -103,8 +100,8 @@ Partial Class ReFormMoXPdf
             R1.DataDefinition.FormulaFields("P5").Text = "'" & .Item("PIN").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P6").Text = "'" & .Item("BirthDay").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P1").Text = "'" & .Item("PREFIX").ToString().Replace("'", "''") & .Item("FirstName").ToString().Replace("'", "''") & "   " & .Item("LastName").ToString().Replace("'", "''") & "'"
-            R1.DataDefinition.FormulaFields("P7").Text = "'" & dt_Type.Rows(0)("Description1").ToString().Replace("'", "''") & "'"
-            R1.DataDefinition.FormulaFields("P8").Text = "'" & dt4.Rows(0)("Description2").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P7").Text = "'" & dtType.Rows(0)("Description1").ToString().Replace("'", "''") & "'"
+            R1.DataDefinition.FormulaFields("P8").Text = "'" & dtProgram.Rows(0)("Description2").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P21").Text = "'" & FreshDataS("CodeReligion", "ReligionCode", "txtreligion", .Item("RELIGION").ToString(), "").Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P22").Text = "'" & FreshDataS("CodeRace", "RaceCode", "txtrace", .Item("Race").ToString(), "").Replace("'", "''") & "'"
             Dim Psex As String
@@ -143,14 +140,15 @@ Partial Class ReFormMoXPdf
             R1.DataDefinition.FormulaFields("P36").Text = "'" & .Item("P_AMPHUR").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P37").Text = "'" & .Item("P_PROVINCE").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P38").Text = "'" & .Item("P_ZIP").ToString().Replace("'", "''") & "'"
+            Dim Adservice As String
             If .Item("Adservice").ToString() = "1" Then
-                Psex = "อยู่"
+                Adservice = "อยู่"
             Else
-                Psex = "ไม่อยู่"
+                Adservice = "ไม่อยู่"
             End If
 
             R1.DataDefinition.FormulaFields("P39").Text = "'" & .Item("P_PHONE").ToString().Replace("'", "''") & "'"
-            R1.DataDefinition.FormulaFields("P42").Text = "'" & Psex & "'"
+            R1.DataDefinition.FormulaFields("P42").Text = "'" & Adservice & "'"
             R1.DataDefinition.FormulaFields("P40").Text = "'" & .Item("Latitude").ToString().Replace("'", "''") & "," & .Item("Longitude").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P44").Text = "'" & .Item("S_HM_FAR").ToString().Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P43").Text = "'" & FreshDataS("CodeTRAVELBY", "TRAVELBY", "txtTRAVELBY", .Item("TRAVELBY").ToString(), "").Replace("'", "''") & "'"
@@ -185,37 +183,36 @@ Partial Class ReFormMoXPdf
             R1.DataDefinition.FormulaFields("P73").Text = "'" & FreshDataS("CodeFM_Status", "FM_StatusCode", "txtfm_status", .Item("FM_Status").ToString(), "").Replace("'", "''") & "'"
             R1.DataDefinition.FormulaFields("P74").Text = "'" & FreshDataS("CodeRelative", "RelationCode", "txtRelation", .Item("A_Relation").ToString(), "").Replace("'", "''") & "'"
             If LEVEL = "4" Then
-                R1.DataDefinition.FormulaFields("P81").Text = "'" & FreshDataS("CodeProgram" & SOC, "Code", "Description", "'" & .Item("Program_Code1").ToString() & "'", "").Replace("'", "''") & "'"
-                R1.DataDefinition.FormulaFields("P82").Text = "'" & FreshDataS("CodeProgram" & SOC, "Code", "Description", "'" & .Item("Program_Code2").ToString() & "'", "").Replace("'", "''") & "'"
+                R1.DataDefinition.FormulaFields("P81").Text = "'" & FreshDataS("CodeProgram" & ProgramType, "Code", "Description", "'" & .Item("Program_Code1").ToString() & "'", "").Replace("'", "''") & "'"
+                R1.DataDefinition.FormulaFields("P82").Text = "'" & FreshDataS("CodeProgram" & ProgramType, "Code", "Description", "'" & .Item("Program_Code2").ToString() & "'", "").Replace("'", "''") & "'"
             Else
                 R1.DataDefinition.FormulaFields("P81").Text = "'" & "-" & "'"
                 R1.DataDefinition.FormulaFields("P82").Text = "'" & "-" & "'"
             End If
         End With
 
-        Dim ssFile As String = ""
-        Dim ImageUrl1 As String
+        Dim strPicPath As String = ""
+        Dim CheckPath_Photo As String
 
-        ImageUrl1 = MapPath("~/freshydata/studphoto/" & dt.Rows(0)("PIN").ToString() & ".jpg")
+        CheckPath_Photo = MapPath("~/freshydata/studphoto/" & dt.Rows(0)("PIN").ToString() & ".jpg")
 
-        If File.Exists(ImageUrl1) Then
-            ssFile = "~/freshydata/studphoto/" & dt.Rows(0)("PIN").ToString() & ".jpg"
+        If File.Exists(CheckPath_Photo) Then
+            strPicPath = "~/freshydata/studphoto/" & dt.Rows(0)("PIN").ToString() & ".jpg"
         Else
-            ssFile = "~/freshydata/studphoto/studphoto.jpg"
+            strPicPath = "~/freshydata/studphoto/studphoto.jpg"
         End If
 
-        R1.DataDefinition.FormulaFields("P76").Text = "'" & Server.MapPath(ssFile) & "'"
-        Dim ssFilePin As String = "~/freshydata/reports/logo.jpg"
+        R1.DataDefinition.FormulaFields("P76").Text = "'" & Server.MapPath(strPicPath) & "'"
+        Dim strLogoPath As String = "~/freshydata/reports/logo.jpg"
 
-        R1.DataDefinition.FormulaFields("filesign2").Text = "'" & Server.MapPath(ssFilePin) & "'"
+        R1.DataDefinition.FormulaFields("filesign2").Text = "'" & Server.MapPath(strLogoPath) & "'"
 
         strExportFile = "~/freshydata/tempreports/ChkX" & dt.Rows(0)("PIN").ToString() & ".pdf"
 
-        pp = R1.ExportOptions
-        pp.ExportFormatType = ExportFormatType.PortableDocFormat
-        pp.ExportDestinationType = ExportDestinationType.DiskFile
-        pp.DestinationOptions = New DiskFileDestinationOptions()
-        diskOpts = New DiskFileDestinationOptions()
+        CrExportOptions = R1.ExportOptions
+        CrExportOptions.ExportFormatType = ExportFormatType.PortableDocFormat
+        CrExportOptions.ExportDestinationType = ExportDestinationType.DiskFile
+        CrExportOptions.DestinationOptions = New DiskFileDestinationOptions()
         CType(R1.ExportOptions.DestinationOptions, DiskFileDestinationOptions).DiskFileName = Server.MapPath(strExportFile)
 
         R1.Export()
@@ -225,10 +222,10 @@ Partial Class ReFormMoXPdf
         Response.WriteFile(pdfPath)
 
         dt = Nothing
-        dt3 = Nothing
-        dt2 = Nothing
-        OleDoc.CloseDB()
-        OleFreshy64.CloseDB()
+        dtSchool = Nothing
+        dtContact = Nothing
+        OleForm.CloseDB()
+        OleFreshy.CloseDB()
         Response.End()
 
     End Sub
