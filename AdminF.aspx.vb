@@ -26,14 +26,14 @@ Partial Public Class _AdminF
         If Now.Year.ToString <> ActiveYear Then
             Server.Transfer("Default.aspx")
         End If
-        Dim ipi As String
+        Dim IP As String
 
-        ipi = "xxx.xxx.xxx.xxx"
-        ipi = Request.ServerVariables("HTTP_X_FORWARDED_FOR")
-        If ipi = "" Then
-            ipi = Request.ServerVariables("REMOTE_ADDR")
+        IP = "xxx.xxx.xxx.xxx"
+        IP = Request.ServerVariables("HTTP_X_FORWARDED_FOR")
+        If IP = "" Then
+            IP = Request.ServerVariables("REMOTE_ADDR")
         End If
-        lblIP.Text = ipi.ToString
+        lblIP.Text = IP.ToString
 
         If Not Page.IsPostBack Then
 

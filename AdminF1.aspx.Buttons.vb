@@ -14,7 +14,6 @@ Partial Class _AdminF1
         If FileUpload1.HasFile And FileUpload1.PostedFile.FileName.Length > 3 Then
             If FileUpload1.PostedFile.FileName.Substring(FileUpload1.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = FileUpload1.PostedFile.FileName
                 Dim str_folder As String = ""
 
                 str_folder = Server.MapPath("~/freshydata/studphoto/" & TextPIN.Text & ".jpg")
@@ -79,21 +78,20 @@ Partial Class _AdminF1
         Dim accessPass As String = "YOUR_DB_PASSWORD" & (Now.Year + 543).ToString
         Dim dataAdapter As OleDbDataAdapter
         Dim dbPath, dbConnect As String
-        Dim dbCon_water As OleDbConnection
+        Dim dbConnection As OleDbConnection
         Dim dbRow As DataRow
 
         Dim dbData As DataSet
 
-        Dim ds_water, qString As String
+        Dim sqlSchool As String
         Dim ds_latitude, ds_longitude As String
 
         If TextLatitude.Text.Trim <> "" And TextLongitude.Text.Trim <> "" Then
             dbPath = Server.MapPath(accessFile)
             dbConnect = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + dbPath + ";Jet OLEDB:Database Password=" + accessPass + ";Persist Security Info=False"
-            dbCon_water = New OleDbConnection(dbConnect)
-            ds_water = "SELECT top 1 [SCH_ID], [SCH_NAME], [AREA_ID], [SCH_PROVINCE], [Latitude], [Longitude] FROM [School] ORDER BY [SCH_ID]"
-            qString = ds_water
-            dataAdapter = New OleDbDataAdapter(qString, dbCon_water)
+            dbConnection = New OleDbConnection(dbConnect)
+            sqlSchool = "SELECT top 1 [SCH_ID], [SCH_NAME], [AREA_ID], [SCH_PROVINCE], [Latitude], [Longitude] FROM [School] ORDER BY [SCH_ID]"
+            dataAdapter = New OleDbDataAdapter(sqlSchool, dbConnection)
             dbData = New DataSet
             dataAdapter.Fill(dbData, "School")
 
@@ -101,7 +99,7 @@ Partial Class _AdminF1
             ds_latitude = dbRow("Latitude")
             ds_longitude = dbRow("Longitude")
             dbData.Clear()
-            dbCon_water.Close()
+            dbConnection.Close()
 
             Response.Redirect("maptohome.aspx?C=" + Server.UrlEncode(TextPIN.Text.Trim) + "&S=" + Server.UrlEncode(TextFirstName.Text.Trim) + "&R=" + Server.UrlEncode(TextLastName.Text.Trim) _
                                 + "&N1=" + ds_latitude + "&E1=" + ds_longitude _
@@ -115,7 +113,6 @@ Partial Class _AdminF1
         If docUpload1.HasFile And docUpload1.PostedFile.FileName.Length > 3 Then
             If docUpload1.PostedFile.FileName.Substring(docUpload1.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload1.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_1.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -145,7 +142,6 @@ Partial Class _AdminF1
         If docUpload2.HasFile And docUpload2.PostedFile.FileName.Length > 3 Then
             If docUpload2.PostedFile.FileName.Substring(docUpload2.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload2.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_2.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -175,7 +171,6 @@ Partial Class _AdminF1
         If docUpload3.HasFile And docUpload3.PostedFile.FileName.Length > 3 Then
             If docUpload3.PostedFile.FileName.Substring(docUpload3.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload3.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_3.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -205,7 +200,6 @@ Partial Class _AdminF1
         If docUpload4.HasFile And docUpload4.PostedFile.FileName.Length > 3 Then
             If docUpload4.PostedFile.FileName.Substring(docUpload4.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload4.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_4.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -235,7 +229,6 @@ Partial Class _AdminF1
         If docUpload5.HasFile And docUpload5.PostedFile.FileName.Length > 3 Then
             If docUpload5.PostedFile.FileName.Substring(docUpload5.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload5.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_5.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -265,7 +258,6 @@ Partial Class _AdminF1
         If docUpload6.HasFile And docUpload6.PostedFile.FileName.Length > 3 Then
             If docUpload6.PostedFile.FileName.Substring(docUpload6.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload6.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_6.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -295,7 +287,6 @@ Partial Class _AdminF1
         If docUpload7.HasFile And docUpload7.PostedFile.FileName.Length > 3 Then
             If docUpload7.PostedFile.FileName.Substring(docUpload7.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload7.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_7.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -325,7 +316,6 @@ Partial Class _AdminF1
         If docUpload8.HasFile And docUpload8.PostedFile.FileName.Length > 3 Then
             If docUpload8.PostedFile.FileName.Substring(docUpload8.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload8.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_8.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -355,7 +345,6 @@ Partial Class _AdminF1
         If docUpload9.HasFile And docUpload9.PostedFile.FileName.Length > 3 Then
             If docUpload9.PostedFile.FileName.Substring(docUpload9.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_filename As String = docUpload9.PostedFile.FileName
                 Dim str_folder As String = ""
                 str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_9.jpg")
                 If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
@@ -385,31 +374,28 @@ Partial Class _AdminF1
 
 
     Protected Sub SearchPIN_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SearchPIN.Click
-        Dim tb1, tb2, tb3, sql As String
+        Dim FreshyFile, FreshyPass, FreshyTable, sql As String
         Dim myTable As DataTable
         Dim freshy4_form As freshy4dbform
         Dim item As Integer
         Dim strPin As String = TextPIN0.Text.ToString
-        Dim str_level As String = ""
 
-        tb1 = ""
-        tb2 = ""
-        tb3 = ""
+        FreshyFile = ""
+        FreshyPass = ""
+        FreshyTable = ""
         item = RadioButtonMO.SelectedIndex
         If item = 0 Then
-            tb1 = "~/freshydata/databases/FreshyForm3.accdb"
-            tb2 = "YOUR_FORM3_DB_PASSWORD"
-            tb3 = "StudentF3"
-            str_level = "3"
+            FreshyFile = "~/freshydata/databases/FreshyForm3.accdb"
+            FreshyPass = "YOUR_FORM3_DB_PASSWORD"
+            FreshyTable = "StudentF3"
         Else
-            tb1 = "~/freshydata/databases/FreshyForm4.accdb"
-            tb2 = "YOUR_FORM4_DB_PASSWORD"
-            tb3 = "StudentF4"
-            str_level = "4"
+            FreshyFile = "~/freshydata/databases/FreshyForm4.accdb"
+            FreshyPass = "YOUR_FORM4_DB_PASSWORD"
+            FreshyTable = "StudentF4"
         End If
-        freshy4_form = New freshy4dbform(Server.MapPath(tb1))
-        freshy4_form.Password = tb2
-        sql = "select PIN,FirstName,LastName from " & tb3 & " WHERE PIN = '" & strPin.Replace("'", "''") & "';"
+        freshy4_form = New freshy4dbform(Server.MapPath(FreshyFile))
+        freshy4_form.Password = FreshyPass
+        sql = "select PIN,FirstName,LastName from " & FreshyTable & " WHERE PIN = '" & strPin.Replace("'", "''") & "';"
 
         myTable = freshy4_form.GetDataTable(sql, "Table1")
 
@@ -427,33 +413,30 @@ Partial Class _AdminF1
     End Sub
 
     Protected Sub SearchName_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SearchName.Click
-        Dim tb1, tb2, tb3, sql As String
+        Dim FreshyFile, FreshyPass, FreshyTable, sql As String
         Dim myTable As DataTable
         Dim freshy4_form As freshy4dbform
         Dim item As Integer
         Dim strPin As String = "XXX"
         Dim strFirstName As String = TextFirstName0.Text.ToString
         Dim strLastName As String = TextLastName0.Text.ToString
-        Dim str_level As String = ""
 
-        tb1 = ""
-        tb2 = ""
-        tb3 = ""
+        FreshyFile = ""
+        FreshyPass = ""
+        FreshyTable = ""
         item = RadioButtonMO.SelectedIndex
         If item = 0 Then
-            tb1 = "~/freshydata/databases/FreshyForm3.accdb"
-            tb2 = "YOUR_FORM3_DB_PASSWORD"
-            tb3 = "StudentF3"
-            str_level = "3"
+            FreshyFile = "~/freshydata/databases/FreshyForm3.accdb"
+            FreshyPass = "YOUR_FORM3_DB_PASSWORD"
+            FreshyTable = "StudentF3"
         Else
-            tb1 = "~/freshydata/databases/FreshyForm4.accdb"
-            tb2 = "YOUR_FORM4_DB_PASSWORD"
-            tb3 = "StudentF4"
-            str_level = "4"
+            FreshyFile = "~/freshydata/databases/FreshyForm4.accdb"
+            FreshyPass = "YOUR_FORM4_DB_PASSWORD"
+            FreshyTable = "StudentF4"
         End If
-        freshy4_form = New freshy4dbform(Server.MapPath(tb1))
-        freshy4_form.Password = tb2
-        sql = "select PIN,FirstName,LastName from " & tb3 & " WHERE FirstName = '" & strFirstName.Replace("'", "''") & "' and LastName = '" & strLastName.Replace("'", "''") & "';"
+        freshy4_form = New freshy4dbform(Server.MapPath(FreshyFile))
+        freshy4_form.Password = FreshyPass
+        sql = "select PIN,FirstName,LastName from " & FreshyTable & " WHERE FirstName = '" & strFirstName.Replace("'", "''") & "' and LastName = '" & strLastName.Replace("'", "''") & "';"
 
         myTable = freshy4_form.GetDataTable(sql, "Table1")
 

@@ -26,12 +26,6 @@ Partial Public Class _AdminF1
     Dim ActiveYear As String = "2000"
 
     ''' <summary>
-    ''' The field initializers above run inside this constructor, before its empty body.
-    ''' </summary>
-    Public Sub New()
-    End Sub
-
-    ''' <summary>
     ''' Web Forms binds these fields to the controls in the .aspx markup by matching ID, so renaming
     ''' a field without renaming its control ID leaves the field Nothing. WithEvents is what allows
     ''' Handles clauses on their events.

@@ -12,6 +12,7 @@ Partial Public Class _AdminF1
     ''' from the yearly database, and up to nine lines of the school list.
     ''' </summary>
     Protected Sub RadioButtonMO_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RadioButtonMO.SelectedIndexChanged
+        Dim PINTable As DataTable
         Dim ProgramTable As DataTable
 
         Dim AdTypeTable As DataTable
@@ -40,7 +41,6 @@ Partial Public Class _AdminF1
         Dim dbForm As freshy4dbform
 
 
-        Dim mydbPath As String
         ' The yearly database file name is the server's current year number plus 543, so a new
         ' freshy file must exist under databases once the server clock reaches a new year, or this
         ' open fails.
@@ -55,9 +55,7 @@ Partial Public Class _AdminF1
         Dim myPassword1 As String = ""
         Dim myTable As String = ""
 
-        Dim sqlText2 As String
 
-        Dim AdType As String
 
         Dim StudLevels As String = ""
         ' The typed PIN is cleared so an ID from the other level is not searched against the new
@@ -104,8 +102,8 @@ Partial Public Class _AdminF1
 
         ' Clearing first drops the PINs of the previously chosen level before the rebind.
         DropPINA.Items.Clear()
-        ProgramTable = db1.GetDataTable(sqlText, "Table1")
-        Me.DropPINA.DataSource = ProgramTable
+        PINTable = db1.GetDataTable(sqlText, "Table1")
+        Me.DropPINA.DataSource = PINTable
         Me.DropPINA.DataTextField = "PIN"
         Me.DropPINA.DataValueField = "PIN"
         Me.DropPINA.DataBind()
@@ -114,7 +112,7 @@ Partial Public Class _AdminF1
         Me.DropPINA.SelectedIndex = -1
 
 
-        ProgramTable = Nothing
+        PINTable = Nothing
 
         ' The per-level database is closed before the yearly one is opened, so only one Access
         ' connection is held at a time.
@@ -321,13 +319,11 @@ Partial Public Class _AdminF1
         Dim sr As StreamReader = Nothing
         Dim myLine As String
 
-        Dim Eof As Boolean
 
         ' StudLevels picks SchoolList3.txt or SchoolList4.txt. FileMode.Open throws if the file is
         ' missing, which ends the handler after all the lists have already been filled.
         myDocument = Server.MapPath("~/freshydata/studdocument/" & "SchoolList" & StudLevels & ".txt")
 
-        Eof = True
         ' The file is opened for reading only and shared for reading, so requests may read it at
         ' the same moment and the worker account needs no write permission on it.
         upStudDocFile = New FileStream(myDocument, FileMode.Open, FileAccess.Read, FileShare.Read)

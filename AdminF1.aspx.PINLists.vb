@@ -15,31 +15,28 @@ Partial Public Class _AdminF1
         Dim dtsY As System.Data.DataTable
         Dim strSQL As String
         Dim strSQLB As String
-        Dim intMop As Integer
+        Dim item As Integer
         Dim fDB As freshy4dbform
-        Dim strSqlx As String
-        Dim strSQLy As String
+        Dim strSQLY As String
+        Dim strSQLX As String
         Dim M9 As String
-        Dim XForm As String = ""
-        intMop = RadioButtonMO.SelectedIndex
-        If (intMop = 0) Then
+        item = RadioButtonMO.SelectedIndex
+        If (item = 0) Then
             FreshyFile = "~/freshydata/databases/FreshyForm3.accdb"
             FreshyPass = "<FORM3_DB_PASSWORD>"
             FreshyTable = "StudentF3"
-            XForm = "3"
         Else
             FreshyFile = "~/freshydata/databases/FreshyForm4.accdb"
             FreshyPass = "<FORM4_DB_PASSWORD>"
             FreshyTable = "StudentF4"
-            XForm = "4"
         End If
         fDB = New freshy4dbform(Server.MapPath(FreshyFile))
         fDB.Password = FreshyPass
         DropPINA.Items.Clear()
         strSQL = "select PIN from " & FreshyTable & "  order by PIN"
         strSQLB = ""
-        strSQLy = ""
-        strSqlx = ""
+        strSQLX = ""
+        strSQLY = ""
         Dim strProgram As String = XProgram.Value.Replace("'", "''")
         Dim strType As String = XType.Value.Replace("'", "''")
         If CheckCutOut.Checked = True Then
@@ -88,23 +85,23 @@ Partial Public Class _AdminF1
         If CheckCutOut.Checked = True Then
             If (XType.Value = "") Then
                 If (XProgram.Value = "") Then
-                    strSQLy = "select PIN from " & FreshyTable & " where Admit_Web = True  and PASSX <> '5'  order by Admit_Counter"
+                    strSQLX = "select PIN from " & FreshyTable & " where Admit_Web = True  and PASSX <> '5'  order by Admit_Counter"
 
-                    strSqlx = "SELECT PIN,Admit_Web,PASSX,Pass9,S_Expert_Code_5 FROM " & FreshyTable & " WHERE (PASSX <> '5') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLY = "SELECT PIN,Admit_Web,PASSX,Pass9,S_Expert_Code_5 FROM " & FreshyTable & " WHERE (PASSX <> '5') and " + M9 + " ORDER BY Admit_Counter;"
 
                 Else
-                    strSQLy = "select PIN from " & FreshyTable & " where Program_Code = '" + strProgram + "'  and Admit_Web = True  and PASSX <> '5' order by Admit_Counter"
-                    strSqlx = "select PIN from " & FreshyTable & " where (PASSX <> '5') and (Program_Code = '" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLX = "select PIN from " & FreshyTable & " where Program_Code = '" + strProgram + "'  and Admit_Web = True  and PASSX <> '5' order by Admit_Counter"
+                    strSQLY = "select PIN from " & FreshyTable & " where (PASSX <> '5') and (Program_Code = '" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
 
                 End If
             Else
                 If (XProgram.Value = "") Then
-                    strSQLy = "Select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Admit_Web = True  and PASSX <> '5' order by Admit_Counter"
-                    strSqlx = "select PIN from " & FreshyTable & " where (PASSX <> '5') and (AdType = '" + strType + "') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLX = "Select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Admit_Web = True  and PASSX <> '5' order by Admit_Counter"
+                    strSQLY = "select PIN from " & FreshyTable & " where (PASSX <> '5') and (AdType = '" + strType + "') and " + M9 + " ORDER BY Admit_Counter;"
 
                 Else
-                    strSQLy = "select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Program_Code = '" + strProgram + "' and Admit_Web = True  and PASSX <> '5' order by Admit_Counter"
-                    strSqlx = "select PIN from " & FreshyTable & " where (PASSX <> '5') and (AdType = '" + strType + "') and Program_Code = ('" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLX = "select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Program_Code = '" + strProgram + "' and Admit_Web = True  and PASSX <> '5' order by Admit_Counter"
+                    strSQLY = "select PIN from " & FreshyTable & " where (PASSX <> '5') and (AdType = '" + strType + "') and Program_Code = ('" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
 
                 End If
             End If
@@ -113,23 +110,23 @@ Partial Public Class _AdminF1
             'Go with Current List
             If (XType.Value = "") Then
                 If (XProgram.Value = "") Then
-                    strSQLy = "select PIN from " & FreshyTable & " where Admit_Web = True   order by Admit_Counter"
+                    strSQLX = "select PIN from " & FreshyTable & " where Admit_Web = True   order by Admit_Counter"
 
-                    strSqlx = "select PIN from " & FreshyTable & " where " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLY = "select PIN from " & FreshyTable & " where " + M9 + " ORDER BY Admit_Counter;"
 
                 Else
-                    strSQLy = "select PIN from " & FreshyTable & " where Program_Code = '" + strProgram + "'  and Admit_Web = True order by Admit_Counter"
-                    strSqlx = "select PIN from " & FreshyTable & " where (Program_Code = '" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLX = "select PIN from " & FreshyTable & " where Program_Code = '" + strProgram + "'  and Admit_Web = True order by Admit_Counter"
+                    strSQLY = "select PIN from " & FreshyTable & " where (Program_Code = '" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
 
                 End If
             Else
                 If (XProgram.Value = "") Then
-                    strSQLy = "select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Admit_Web = True  order by Admit_Counter"
-                    strSqlx = "select PIN from " & FreshyTable & " where (AdType = '" + strType + "') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLX = "select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Admit_Web = True  order by Admit_Counter"
+                    strSQLY = "select PIN from " & FreshyTable & " where (AdType = '" + strType + "') and " + M9 + " ORDER BY Admit_Counter;"
 
                 Else
-                    strSQLy = "select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Program_Code = '" + strProgram + "' and Admit_Web = True  order by Admit_Counter"
-                    strSqlx = "select PIN from " & FreshyTable & " where (AdType = '" + strType + "') and (Program_Code = '" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
+                    strSQLX = "select PIN from " & FreshyTable & " where AdType = '" + strType + "' and Program_Code = '" + strProgram + "' and Admit_Web = True  order by Admit_Counter"
+                    strSQLY = "select PIN from " & FreshyTable & " where (AdType = '" + strType + "') and (Program_Code = '" + strProgram + "') and " + M9 + " ORDER BY Admit_Counter;"
 
                 End If
             End If
@@ -158,7 +155,7 @@ Partial Public Class _AdminF1
         fDB.CloseDB()
 
         DropPINX.Enabled = True
-        dtsX = fDB.GetDataTable(strSQLy, "Table1")
+        dtsX = fDB.GetDataTable(strSQLX, "Table1")
         DropPINX.DataSource = dtsX
         DropPINX.DataTextField = "PIN"
         DropPINX.DataValueField = "PIN"
@@ -168,13 +165,13 @@ Partial Public Class _AdminF1
         fDB.CloseDB()
 
         DropPINY.Enabled = True
-        dtsY = fDB.GetDataTable(strSqlx, "Table1")
+        dtsY = fDB.GetDataTable(strSQLY, "Table1")
         DropPINY.DataSource = dtsY
         DropPINY.DataTextField = "PIN"
         DropPINY.DataValueField = "PIN"
         DropPINY.DataBind()
         DropPINY.SelectedIndex = -1
-        dtsX = Nothing
+        dtsY = Nothing
         fDB.CloseDB()
 
     End Sub

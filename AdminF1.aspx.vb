@@ -41,30 +41,26 @@ Partial Public Class _AdminF1
         ' ******************************************************** พบข้อผิดพลาดที่เกิดจาก BUG ของ VB.net  ของชื่อตัวแปร PARAMETER ที่แตกต่างจาก Oracle ********************************************************
         ' ********************************************************************************************************************************************************************************************
         Dim mycon As freshy4dbform
-        Dim i4dbName As String = ""
+        Dim P4dbName As String = ""
         Dim P4passwd As String = ""
         Dim P4table As String = ""
-        Dim i4mytb As Integer
-        Dim i4tableName As String = ""
+        Dim item As Integer
 
-        ' START ROTIN
         
-        i4mytb = RadioButtonMO.SelectedIndex
+        item = RadioButtonMO.SelectedIndex
         ' Index 0 selects the grade 3 database. Any other index, including -1 when nothing is
         ' selected, falls through to grade 4.
-        If i4mytb = 0 Then
-            i4dbName = "~/freshydata/databases/FreshyForm3.accdb"
+        If item = 0 Then
+            P4dbName = "~/freshydata/databases/FreshyForm3.accdb"
             P4passwd = "<DB_PASSWORD_F3>"
             P4table = "StudentF3"
-            i4tableName = "3"
         Else
-            i4dbName = "~/freshydata/databases/FreshyForm4.accdb"
+            P4dbName = "~/freshydata/databases/FreshyForm4.accdb"
             P4passwd = "<DB_PASSWORD_F4>"
             P4table = "StudentF4"
-            i4tableName = "4"
         End If
         '    ****** Open mY DataBase *********
-        mycon = New freshy4dbform(Server.MapPath(i4dbName))
+        mycon = New freshy4dbform(Server.MapPath(P4dbName))
         mycon.Password = P4passwd
 
         Dim Pcmd As OleDbCommand
@@ -155,7 +151,6 @@ Partial Public Class _AdminF1
         If (IP = "") Then
             IP = Request.ServerVariables("REMOTE_ADDR")
         End If
-        Dim File101 as Boolean = True
         ' This is the PIN the record was loaded with, and it is the WHERE key. TextPIN holds the
         ' new value written to the PIN column. Keeping them separate lets the PIN be corrected
         ' without losing the row.
@@ -163,7 +158,6 @@ Partial Public Class _AdminF1
         Dim P4dbName As String = ""
         Dim P4passwd As String = ""
         Dim P4table As String = ""
-        Dim i4tableName As String = ""
 
         ' Here the grade comes from the XMO hidden value, which follows RadioButtonMO. "0" selects
         ' grade 3, and anything else selects grade 4.
@@ -171,17 +165,15 @@ Partial Public Class _AdminF1
             P4dbName = "~/freshydata/databases/FreshyForm3.accdb"
             P4passwd = "<DB_PASSWORD_F3>"
             P4table = "StudentF3"
-            i4tableName = "3"
         Else
             P4dbName = "~/freshydata/databases/FreshyForm4.accdb"
             P4passwd = "<DB_PASSWORD_F4>"
             P4table = "StudentF4"
-            i4tableName = "4"
         End If
         ' An empty key PIN skips the update entirely and shows the "not saved" message.
-        If CheckBlankData() And File101 And Not (P4PIN = "") Then
+        If CheckBlankData() And Not (P4PIN = "") Then
 
-            Dim UCaption As String = ""
+            Dim EnglishName As String = ""
             '     ****** Open mY DataBase *********
             Dim mycon As freshy4dbform = New freshy4dbform(Server.MapPath(P4dbName))
             mycon.Password = P4passwd
@@ -200,11 +192,11 @@ Partial Public Class _AdminF1
             mycon.CreateParameter(DBpcm, "TTTTTTTTTTTTTTTTTTTIIIIIISSTTTTTTTTTTTTTTIISSSTTTTIIITTISTITTISTITTISTTIIITTTTTTTTTT")  ' 84
             ' EnglishNAME is the English prefix, first name, two spaces and last name joined. It
             ' is built from the same fields that are also saved separately as @P81..@P83.
-            UCaption = TextEPREFIX.Text.ToString() + TextEFirstName.Text.ToString() + "  " + TextELastName.Text.ToString()
+            EnglishName = TextEPREFIX.Text.ToString() + TextEFirstName.Text.ToString() + "  " + TextELastName.Text.ToString()
             DBpcm.Parameters("@P1").Value = TextFirstName.Text.ToString()       ' FIRSTNAME
             DBpcm.Parameters("@P2").Value = TextLastName.Text.ToString()
             DBpcm.Parameters("@P3").Value = TextNICKNAME.Text.ToString()
-            DBpcm.Parameters("@P4").Value = UCaption
+            DBpcm.Parameters("@P4").Value = EnglishName
 
             DBpcm.Parameters("@P5").Value = TextPIN.Text.ToString()
             DBpcm.Parameters("@P6").Value = TextBirthDay.Text.ToString()
@@ -310,11 +302,11 @@ Partial Public Class _AdminF1
             lblA_Relation.Text = DropA_Relation.SelectedValue.ToString()
             '        A_Relation, ChkData,  UpdateTime,DATE_ReForm,Admit_Reform_Status
             DBpcm.Parameters("@P74").Value = lblA_Relation.Text
-            Dim nPINName as String = ""
+            Dim ChkData as String = ""
             ' The PIN and names are trimmed here, although the name columns above are saved
             ' untrimmed.
-            nPINName = CreateChkData(TextPIN.Text.ToString().Trim(), TextFirstName.Text.ToString().Trim(), TextLastName.Text.ToString().Trim())     '   pin => ชื่อ สกุล
-            L75.Text = nPINName.ToString()
+            ChkData = CreateChkData(TextPIN.Text.ToString().Trim(), TextFirstName.Text.ToString().Trim(), TextLastName.Text.ToString().Trim())     '   pin => ชื่อ สกุล
+            L75.Text = ChkData.ToString()
 
             ' This has the same Buddhist Era timestamp format as the document check, for example
             ' "02/08/2559 16:09 05".
@@ -368,33 +360,33 @@ Partial Public Class _AdminF1
     ''' after its message, when the update fails.
     ''' </summary>
     Private Function SavePassX(ByVal P4dbName As String, ByVal P4passwd As String, ByVal P4table As String) As Boolean
-        Dim mycon4P4P4 As freshy4dbform
+        Dim mycon As freshy4dbform
         ' This is a second connection to the same database file and password, used only
         ' for the status update.
-        mycon4P4P4 = New freshy4dbform(Server.MapPath(P4dbName))
-        mycon4P4P4.Password = P4passwd
-        Dim PpcmP2 As OleDbCommand
+        mycon = New freshy4dbform(Server.MapPath(P4dbName))
+        mycon.Password = P4passwd
+        Dim Pcmd As OleDbCommand
         Dim UpPassX As String
         ' This update is keyed by Admit_Counter, while the first one used PIN. Both keys
         ' must point to the same row for the status to land on the saved application.
         UpPassX = "Update " & P4table & " Set PassX=@P1,Admit_Reform_Status=@P2 Where Admit_Counter=@P3"
-        PpcmP2 = mycon4P4P4.CreateCommand(UpPassX)
+        Pcmd = mycon.CreateCommand(UpPassX)
         ' There is one type letter per placeholder, in order: @P1, @P2, @P3.
-        mycon4P4P4.CreateParameter(PpcmP2, "TTI")
+        mycon.CreateParameter(Pcmd, "TTI")
         '  เริ่มต้นกำหนดข้อมูล 
         LblPassX.Text = DDLPassX.SelectedValue.ToString()
         LblReform.Text = DDLReForm.SelectedValue.ToString()
-        PpcmP2.Parameters("@P1").Value = LblPassX.Text
-        PpcmP2.Parameters("@P2").Value = LblReform.Text
-        PpcmP2.Parameters("@P3").Value = Admit_Counter.Text.ToString()
-        Dim nNumbUpdP2 As Integer
-        nNumbUpdP2 = mycon4P4P4.Execute(PpcmP2)
+        Pcmd.Parameters("@P1").Value = LblPassX.Text
+        Pcmd.Parameters("@P2").Value = LblReform.Text
+        Pcmd.Parameters("@P3").Value = Admit_Counter.Text.ToString()
+        Dim nNumbUpd As Integer
+        nNumbUpd = mycon.Execute(Pcmd)
         ' A failure here shows its own message; the caller's completion message is still
         ' shown after it.
-        If nNumbUpdP2 = -1 Then
+        If nNumbUpd = -1 Then
             Message(Me.Page, "ไม่สามารถปรับสถานะการสมัคร  [" & LblPassX.Text & "-" & LblReform.Text & "]")
         End If
-        Return nNumbUpdP2 <> -1
+        Return nNumbUpd <> -1
     End Function
 
     ''' <summary>
@@ -421,28 +413,24 @@ Partial Public Class _AdminF1
         ' ******************************************************** พบข้อผิดพลาดที่เกิดจาก BUG ของ VB.net  ของชื่อตัวแปร PARAMETER ที่แตกต่างจาก Oracle ********************************************************
         ' ********************************************************************************************************************************************************************************************
         Dim mycon As freshy4dbform
-        Dim i4dbName As String = ""
+        Dim P4dbName As String = ""
         Dim P4passwd As String = ""
         Dim P4table As String = ""
-        Dim i4mytb As Integer
-        Dim i4tableName As String = ""
+        Dim item As Integer
 
-        ' START ROTIN
-        i4mytb = RadioButtonMO.SelectedIndex
+        item = RadioButtonMO.SelectedIndex
         ' Index 0 selects grade 3. Any other index, including -1, selects grade 4.
-        If i4mytb = 0 Then
-            i4dbName = "~/freshydata/databases/FreshyForm3.accdb"
+        If item = 0 Then
+            P4dbName = "~/freshydata/databases/FreshyForm3.accdb"
             P4passwd = "<DB_PASSWORD_F3>"
             P4table = "StudentF3"
-            i4tableName = "3"
         Else
-            i4dbName = "~/freshydata/databases/FreshyForm4.accdb"
+            P4dbName = "~/freshydata/databases/FreshyForm4.accdb"
             P4passwd = "<DB_PASSWORD_F4>"
             P4table = "StudentF4"
-            i4tableName = "4"
         End If
         '    ****** Open mY DataBase *********
-        mycon = New freshy4dbform(Server.MapPath(i4dbName))
+        mycon = New freshy4dbform(Server.MapPath(P4dbName))
         mycon.Password = P4passwd
 
         Dim Pcmd As OleDbCommand

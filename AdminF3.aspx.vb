@@ -62,15 +62,12 @@ Partial Class _AdminF3
     ''' and suffix, so a change here belongs in all nine.
     ''' </summary>
     Protected Sub btnUpload1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload1.Click
-        Dim fullFilePath As String
         Dim fullFileDir As String
         ' Only names ending in "jpg" (any case) pass, so ".jpeg" files and names of three
         ' characters or fewer are dropped without a message. The length test comes before
         ' Substring so the start index is never negative.
         If docUpload1.HasFile = True And docUpload1.PostedFile.FileName.Length > 3 AndAlso docUpload1.PostedFile.FileName.Substring(docUpload1.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload1.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             ' TextPIN is the box ReloadData fills, not the search box TextPIN0. With TextPIN empty
             ' the saved name is just "_1.jpg".
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_1.jpg")
@@ -105,12 +102,9 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload2.Click
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload2.HasFile = True And docUpload2.PostedFile.FileName.Length > 3 AndAlso docUpload2.PostedFile.FileName.Substring(docUpload2.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload2.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_2.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload2.PostedFile.ContentType = "image/jpeg" And docUpload2.PostedFile.ContentLength < 6000000 Then
@@ -135,12 +129,9 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload3.Click
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload3.HasFile = True And docUpload3.PostedFile.FileName.Length > 3 AndAlso docUpload3.PostedFile.FileName.Substring(docUpload3.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload3.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_3.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload3.PostedFile.ContentType = "image/jpeg" And docUpload3.PostedFile.ContentLength < 6000000 Then
@@ -169,12 +160,9 @@ Partial Class _AdminF3
     ''' run only if the button markup names them in OnClick.
     ''' </summary>
     Protected Sub btnUpload4_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload4.HasFile = True And docUpload4.PostedFile.FileName.Length > 3 AndAlso docUpload4.PostedFile.FileName.Substring(docUpload4.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload4.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_4.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload4.PostedFile.ContentType = "image/jpeg" And docUpload4.PostedFile.ContentLength < 6000000 Then
@@ -199,12 +187,9 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload5_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload5.HasFile = True And docUpload5.PostedFile.FileName.Length > 3 AndAlso docUpload5.PostedFile.FileName.Substring(docUpload5.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload5.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_5.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload5.PostedFile.ContentType = "image/jpeg" And docUpload5.PostedFile.ContentLength < 6000000 Then
@@ -229,12 +214,9 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload6_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload6.HasFile = True And docUpload6.PostedFile.FileName.Length > 3 AndAlso docUpload6.PostedFile.FileName.Substring(docUpload6.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload6.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_6.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload6.PostedFile.ContentType = "image/jpeg" And docUpload6.PostedFile.ContentLength < 6000000 Then
@@ -259,12 +241,9 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload7_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload7.HasFile = True And docUpload7.PostedFile.FileName.Length > 3 AndAlso docUpload7.PostedFile.FileName.Substring(docUpload7.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload7.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_7.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload7.PostedFile.ContentType = "image/jpeg" And docUpload7.PostedFile.ContentLength < 6000000 Then
@@ -289,12 +268,9 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload8_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload8.HasFile = True And docUpload8.PostedFile.FileName.Length > 3 AndAlso docUpload8.PostedFile.FileName.Substring(docUpload8.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload8.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_8.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload8.PostedFile.ContentType = "image/jpeg" And docUpload8.PostedFile.ContentLength < 6000000 Then
@@ -319,12 +295,9 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload9_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFilePath As String
         Dim fullFileDir As String
         If docUpload9.HasFile = True And docUpload9.PostedFile.FileName.Length > 3 AndAlso docUpload9.PostedFile.FileName.Substring(docUpload9.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            fullFilePath = docUpload9.PostedFile.FileName
             '---------file name for save path and db
-            fullFileDir = ""
             fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_9.jpg")
             If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
             If docUpload9.PostedFile.ContentType = "image/jpeg" And docUpload9.PostedFile.ContentLength < 6000000 Then
@@ -391,7 +364,6 @@ Partial Class _AdminF3
         myDatabasePassword = ""
         myDatabaseTABLE = ""
 
-        Dim AdType As String = ""
 
         RowSelect = RadioButtonMO.SelectedIndex
         ' Index 0 picks table xStudent3; anything else, including no selection (-1), picks
@@ -402,13 +374,11 @@ Partial Class _AdminF3
             myDatabaseNAME = FreshDataBase
             myDatabasePassword = FreshPassword
             myDatabaseTABLE = "xStudent3"
-            AdType = "3"
         Else
             '---ปีการศึกษาเลือก MO4
             myDatabaseNAME = FreshDataBase
             myDatabasePassword = FreshPassword
             myDatabaseTABLE = "xStudent4"
-            AdType = "4"
         End If
         Dim FreshyDB As New freshy4dbform(Server.MapPath(myDatabaseNAME))
         FreshyDB.Password = myDatabasePassword
@@ -452,7 +422,6 @@ Partial Class _AdminF3
         myDatabasePassword = ""
         myDatabaseTABLE = ""
 
-        Dim AdType As String = ""
 
         RowSelect = RadioButtonMO.SelectedIndex
         If RowSelect = 0 Then
@@ -460,13 +429,11 @@ Partial Class _AdminF3
             myDatabaseNAME = FreshDataBase
             myDatabasePassword = FreshPassword
             myDatabaseTABLE = "xStudent3"
-            AdType = "3"
         Else
             '---ปีการศึกษาเลือก MO4
             myDatabaseNAME = FreshDataBase
             myDatabasePassword = FreshPassword
             myDatabaseTABLE = "xStudent4"
-            AdType = "4"
         End If
         Dim FreshyDB As New freshy4dbform(Server.MapPath(myDatabaseNAME))
         FreshyDB.Password = myDatabasePassword
@@ -507,7 +474,6 @@ Partial Class _AdminF3
         myDatabaseTABLE = ""
 
 
-        Dim AdType As String = ""
 
         RowSelect = RadioButtonMO.SelectedIndex
         If RowSelect = 0 Then
@@ -515,13 +481,11 @@ Partial Class _AdminF3
             myDatabaseNAME = FreshDataBase
             myDatabasePassword = FreshPassword
             myDatabaseTABLE = "xStudent3"
-            AdType = "3"
         Else
             '---ปีการศึกษาเลือก MO4
             myDatabaseNAME = FreshDataBase
             myDatabasePassword = FreshPassword
             myDatabaseTABLE = "xStudent4"
-            AdType = "4"
         End If
         Dim FreshyDB As New freshy4dbform(Server.MapPath(myDatabaseNAME))
         FreshyDB.Password = myDatabasePassword
@@ -620,7 +584,6 @@ Partial Class _AdminF3
         NumbA_EARN.Text = DR.Item("A_EARN").ToString
         TextA_MOBILE.Text = DR.Item("A_Mobile").ToString
 
-        Dim MyAdType As String = DR("AdType").ToString
         ' The first literal copies F_Cripple into the guardian list and the second copies
         ' M_Cripple. Any other relation picks the third option and leaves DropA_CRIPPLE as it was
         ' from the previous record.
@@ -803,7 +766,7 @@ Partial Class _AdminF3
         End If
         If CheckBlankData() And Not (P4ID = "") Then
 
-            Dim UCaption As String = ""
+            Dim EnglishName As String = ""
             Dim mycon As freshy4dbform = New freshy4dbform(Server.MapPath(FreshDataBase))
             mycon.Password = FreshPassword
 
@@ -816,11 +779,11 @@ Partial Class _AdminF3
             Dim DBpcm As OleDbCommand
             DBpcm = mycon.CreateCommand(UpData)
             mycon.CreateParameter(DBpcm, "TTTTTTTTTTTTTTTTTTTIIIIIISSTTTTTTTTTTTTTTIISSSTTTTIIITTISTITTISTITTISTTIIITTTTTTTIIII")  ' 85
-            UCaption = TextEPREFIX.Text.ToString() + TextEFirstName.Text.ToString() + "  " + TextELastName.Text.ToString()
+            EnglishName = TextEPREFIX.Text.ToString() + TextEFirstName.Text.ToString() + "  " + TextELastName.Text.ToString()
             DBpcm.Parameters("@P1").Value = TextFirstName.Text.ToString()
             DBpcm.Parameters("@P2").Value = TextLastName.Text.ToString()
             DBpcm.Parameters("@P3").Value = TextNICKNAME.Text.ToString()
-            DBpcm.Parameters("@P4").Value = UCaption
+            DBpcm.Parameters("@P4").Value = EnglishName
             DBpcm.Parameters("@P5").Value = TextPIN.Text.ToString()
             DBpcm.Parameters("@P6").Value = TextBirthDay.Text.ToString()
             LblAdType.Text = DropAdType.SelectedValue.ToString()

@@ -30,8 +30,6 @@ Partial Public Class ReFormMO1Upd
             ' The record key comes from the session. If no row matches it, or the session has no
             ' key (bound as Null), the Else branch below leaves both save buttons disabled.
             Dim RecoCounter As String = Session("RecoCounter")
-            Dim kk As Integer
-            kk = 0
 
             ' These defaults stay in use when no record is found. The check-in list then starts
             ' with "00/00/0000", and the open-days query runs with AdType "00".
@@ -237,12 +235,12 @@ Partial Public Class ReFormMO1Upd
                     End If
                 End If
 
-                Dim cmd As New Freshy4DBForm(Server.MapPath(MoDataBase))
-                cmd.Password = MoPassword
+                Dim freshyform As New freshy4dbform(Server.MapPath(MoDataBase))
+                freshyform.Password = MoPassword
 
                 ' Code lists are filtered to xStatus = '1' and, for AdType, to the current xLevel.
                 ' A stored code whose row is inactive therefore has no item to select.
-                Dim dt As DataTable = cmd.GetDataTable("select AdType,DesCription from CodeType Where xLevel = '" & xLevel & "' and xStatus = '1' order by AdType", "Table1")
+                Dim dt As DataTable = freshyform.GetDataTable("select AdType,DesCription from CodeType Where xLevel = '" & xLevel & "' and xStatus = '1' order by AdType", "Table1")
                 DropAdType.DataSource = dt
                 DropAdType.DataTextField = "DesCription"
                 DropAdType.DataValueField = "AdType"
@@ -254,14 +252,14 @@ Partial Public Class ReFormMO1Upd
 
                 ' The table name is built from xLevel, so each level reads its own program code
                 ' table.
-                Dim dt7 As DataTable = cmd.GetDataTable("select Code,DesCription from CodeProgram" & xLevel & " Where Status = '1' order by Code", "Table1")
+                Dim dt7 As DataTable = freshyform.GetDataTable("select Code,DesCription from CodeProgram" & xLevel & " Where Status = '1' order by Code", "Table1")
                 DropProgram.DataSource = dt7
                 DropProgram.DataTextField = "DesCription"
                 DropProgram.DataValueField = "Code"
                 DropProgram.DataBind()
                 DropProgram.SelectedIndex = DropProgram.Items.IndexOf(DropProgram.Items.FindByValue(rd2("Program_Code").ToString))
 
-                Dim dt8 As DataTable = cmd.GetDataTable("select PrefixCode,Prefix from CodePrefix Where xStatus = '1' order by PrefixCode", "Table1")
+                Dim dt8 As DataTable = freshyform.GetDataTable("select PrefixCode,Prefix from CodePrefix Where xStatus = '1' order by PrefixCode", "Table1")
                 DropPrefix.DataSource = dt8
                 DropPrefix.DataTextField = "Prefix"
                 ' Prefix uses the display text as its value and is matched with FindByText,
@@ -272,42 +270,42 @@ Partial Public Class ReFormMO1Upd
 
                 '     DropReligion
 
-                Dim dt9 As DataTable = cmd.GetDataTable("select ReligionCode,txtreligion from CodeReligion Where xStatus = '1' order by ReligionCode", "Table1")
+                Dim dt9 As DataTable = freshyform.GetDataTable("select ReligionCode,txtreligion from CodeReligion Where xStatus = '1' order by ReligionCode", "Table1")
                 DropReligion.DataSource = dt9
                 DropReligion.DataTextField = "txtreligion"
                 DropReligion.DataValueField = "ReligionCode"
                 DropReligion.DataBind()
                 DropReligion.SelectedIndex = DropReligion.Items.IndexOf(DropReligion.Items.FindByValue(rd2("Religion").ToString))
 
-                Dim dt10 As DataTable = cmd.GetDataTable("select RaceCode,txtrace from CodeRace Where xStatus = '1' order by RaceCode", "Table1")
+                Dim dt10 As DataTable = freshyform.GetDataTable("select RaceCode,txtrace from CodeRace Where xStatus = '1' order by RaceCode", "Table1")
                 DropRace.DataSource = dt10
                 DropRace.DataTextField = "txtrace"
                 DropRace.DataValueField = "RaceCode"
                 DropRace.DataBind()
                 DropRace.SelectedIndex = DropRace.Items.IndexOf(DropRace.Items.FindByValue(rd2("Race").ToString))
 
-                Dim dt11 As DataTable = cmd.GetDataTable("select NationalityCode,txtnationality from CodeNationality Where xStatus = '1' order by NationalityCode", "Table1")
+                Dim dt11 As DataTable = freshyform.GetDataTable("select NationalityCode,txtnationality from CodeNationality Where xStatus = '1' order by NationalityCode", "Table1")
                 DropNationality.DataSource = dt11
                 DropNationality.DataTextField = "txtnationality"
                 DropNationality.DataValueField = "NationalityCode"
                 DropNationality.DataBind()
                 DropNationality.SelectedIndex = DropNationality.Items.IndexOf(DropNationality.Items.FindByValue(rd2("Nationality").ToString))
 
-                Dim dt12 As DataTable = cmd.GetDataTable("select TalentItemCode,txtTalentItem from CodeTalentItem Where xStatus = '1' order by TalentItemCode", "Table1")
+                Dim dt12 As DataTable = freshyform.GetDataTable("select TalentItemCode,txtTalentItem from CodeTalentItem Where xStatus = '1' order by TalentItemCode", "Table1")
                 DropTalent.DataSource = dt12
                 DropTalent.DataTextField = "txtTalentItem"
                 DropTalent.DataValueField = "TalentItemCode"
                 DropTalent.DataBind()
                 DropTalent.SelectedIndex = DropTalent.Items.IndexOf(DropTalent.Items.FindByValue(rd2("Talent_Code").ToString))
 
-                Dim dt5 As DataTable = cmd.GetDataTable("select House_Code,txtHouse from CodeHouse Where xStatus = '1' order by House_Code", "Table1")
+                Dim dt5 As DataTable = freshyform.GetDataTable("select House_Code,txtHouse from CodeHouse Where xStatus = '1' order by House_Code", "Table1")
                 DropHouseCode.DataSource = dt5
                 DropHouseCode.DataTextField = "txtHouse"
                 DropHouseCode.DataValueField = "House_Code"
                 DropHouseCode.DataBind()
                 DropHouseCode.SelectedIndex = DropHouseCode.Items.IndexOf(DropHouseCode.Items.FindByValue(rd2("House_Code").ToString))
 
-                Dim dtTRAVELBY As DataTable = cmd.GetDataTable("select TRAVELBY,txtTRAVELBY from CodeTravelBy Where xStatus = '1' order by TRAVELBY", "Table1")
+                Dim dtTRAVELBY As DataTable = freshyform.GetDataTable("select TRAVELBY,txtTRAVELBY from CodeTravelBy Where xStatus = '1' order by TRAVELBY", "Table1")
                 DropTRAVELBY.DataSource = dtTRAVELBY
                 DropTRAVELBY.DataTextField = "txtTRAVELBY"
                 DropTRAVELBY.DataValueField = "TRAVELBY"
@@ -316,7 +314,7 @@ Partial Public Class ReFormMO1Upd
 
                 ' The disability lists for the student, father, mother and guardian are each bound
                 ' to their own query result, so each dropdown has its own data source.
-                Dim dt3 As DataTable = cmd.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
+                Dim dt3 As DataTable = freshyform.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
                 DropCRIPPLE.DataSource = dt3
                 DropCRIPPLE.DataTextField = "Description"
                 DropCRIPPLE.DataValueField = "Cripple"
@@ -324,7 +322,7 @@ Partial Public Class ReFormMO1Upd
                 DropCRIPPLE.SelectedIndex = DropCRIPPLE.Items.IndexOf(DropCRIPPLE.Items.FindByValue(rd2("Cripple").ToString))
 
 
-                Dim dt2 As DataTable = cmd.GetDataTable("select Blood_Code,blood_group from CodeBlood Where xStatus = '1' order by Blood_Code", "Table1")
+                Dim dt2 As DataTable = freshyform.GetDataTable("select Blood_Code,blood_group from CodeBlood Where xStatus = '1' order by Blood_Code", "Table1")
                 DropBlood.DataSource = dt2
                 DropBlood.DataTextField = "blood_group"
                 ' Blood group is also matched by text, because the record stores blood_group
@@ -335,7 +333,7 @@ Partial Public Class ReFormMO1Upd
 
                 'F_Cripple
 
-                Dim dt3a As DataTable = cmd.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
+                Dim dt3a As DataTable = freshyform.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
                 DropF_CRIPPLE.DataSource = dt3a
                 DropF_CRIPPLE.DataTextField = "Description"
                 DropF_CRIPPLE.DataValueField = "Cripple"
@@ -343,7 +341,7 @@ Partial Public Class ReFormMO1Upd
                 DropF_CRIPPLE.SelectedIndex = DropF_CRIPPLE.Items.IndexOf(DropF_CRIPPLE.Items.FindByValue(rd2("F_Cripple").ToString))
 
                 ' M_Cripple
-                Dim dt3b As DataTable = cmd.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
+                Dim dt3b As DataTable = freshyform.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
                 DropM_CRIPPLE.DataSource = dt3b
                 DropM_CRIPPLE.DataTextField = "Description"
                 DropM_CRIPPLE.DataValueField = "Cripple"
@@ -351,7 +349,7 @@ Partial Public Class ReFormMO1Upd
                 DropM_CRIPPLE.SelectedIndex = DropM_CRIPPLE.Items.IndexOf(DropM_CRIPPLE.Items.FindByValue(rd2("M_Cripple").ToString))
 
                 '	DropFM_Status
-                Dim dt4 As DataTable = cmd.GetDataTable("select FM_StatusCode,txtfm_status from CodeFM_STatus Where xStatus = '1' order by FM_StatusCode", "Table1")
+                Dim dt4 As DataTable = freshyform.GetDataTable("select FM_StatusCode,txtfm_status from CodeFM_STatus Where xStatus = '1' order by FM_StatusCode", "Table1")
                 DropFM_Status.DataSource = dt4
                 DropFM_Status.DataTextField = "txtfm_status"
                 DropFM_Status.DataValueField = "FM_StatusCode"
@@ -359,7 +357,7 @@ Partial Public Class ReFormMO1Upd
                 DropFM_Status.SelectedIndex = DropFM_Status.Items.IndexOf(DropFM_Status.Items.FindByValue(rd2("FM_Status").ToString))
 
                 'A_Relative
-                Dim dt2a As DataTable = cmd.GetDataTable("select RelationCode,txtRelation from CodeRelative Where xStatus = '1' order by RelationCode", "Table1")
+                Dim dt2a As DataTable = freshyform.GetDataTable("select RelationCode,txtRelation from CodeRelative Where xStatus = '1' order by RelationCode", "Table1")
 
                 DropA_Relation.DataSource = dt2a
                 DropA_Relation.DataTextField = "txtRelation"
@@ -368,7 +366,7 @@ Partial Public Class ReFormMO1Upd
                 DropA_Relation.SelectedIndex = DropA_Relation.Items.IndexOf(DropA_Relation.Items.FindByValue(rd2("A_Relation").ToString))
 
                 'F_Occupation
-                Dim dt4a As DataTable = cmd.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
+                Dim dt4a As DataTable = freshyform.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
 
                 DropF_Occupation.DataSource = dt4a
                 DropF_Occupation.DataTextField = "txtOccupation"
@@ -377,7 +375,7 @@ Partial Public Class ReFormMO1Upd
                 DropF_Occupation.SelectedIndex = DropF_Occupation.Items.IndexOf(DropF_Occupation.Items.FindByValue(rd2("F_Occupation").ToString))
 
                 'M_Occupation
-                Dim dt4b As DataTable = cmd.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
+                Dim dt4b As DataTable = freshyform.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
 
                 DropM_Occupation.DataSource = dt4b
                 DropM_Occupation.DataTextField = "txtOccupation"
@@ -386,7 +384,7 @@ Partial Public Class ReFormMO1Upd
                 DropM_Occupation.SelectedIndex = DropM_Occupation.Items.IndexOf(DropM_Occupation.Items.FindByValue(rd2("M_Occupation").ToString))
 
                 'A_Occupation
-                Dim dt4c As DataTable = cmd.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
+                Dim dt4c As DataTable = freshyform.GetDataTable("select OccupationCode,txtOccupation from CodeOccupation Where xStatus = '1' order by OccupationCode", "Table1")
 
                 DropA_Occupation.DataSource = dt4c
                 DropA_Occupation.DataTextField = "txtOccupation"
@@ -396,7 +394,7 @@ Partial Public Class ReFormMO1Upd
 
                 '   DropA_CRIPPLE
 
-                Dim dt10b As DataTable = cmd.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
+                Dim dt10b As DataTable = freshyform.GetDataTable("select Cripple,Description from CodeCripple Where xStatus = '1' order by Cripple", "Table1")
                 DropA_CRIPPLE.DataSource = dt10b
                 DropA_CRIPPLE.DataTextField = "Description"
                 DropA_CRIPPLE.DataValueField = "Cripple"
@@ -498,7 +496,6 @@ Partial Public Class ReFormMO1Upd
             ' even when that day is already full.
             DropComeInDay.Items.Clear()
             DropComeInDay.Items.Add(ComeInDay)
-            Dim xStr As String = "3"
             ' Only days whose ChildPerDay is at least ChildCheckIN are listed, that is, days that
             ' still have room, in dCounter order.
             Dim sql As String = "select ComeInDay from CheckIN Where AdType = ? and xLevel = ? and ChildPerDay" & vbTab & ">= ChildCheckIN order by dCounter"
@@ -512,7 +509,7 @@ Partial Public Class ReFormMO1Upd
                 ' The parameters are added in the same order as the "?" markers: AdType first,
                 ' then the level.
                 MyCom2.Parameters.AddWithValue("?", AdType)
-                MyCom2.Parameters.AddWithValue("?", xStr)
+                MyCom2.Parameters.AddWithValue("?", xLevel)
                 Dim DR2 As OleDb.OleDbDataReader = MyCom2.ExecuteReader
                 Do While DR2.Read = True
                     ' Rows equal to the current day are skipped, so the day already added at the
@@ -542,7 +539,6 @@ Partial Public Class ReFormMO1Upd
             Dim FileName As String = Server.MapPath(cFolder & "/SchoolList3.txt")
 
 
-            Dim uploadOK As Boolean = True
             ' FileMode.Open requires the file to exist; a missing file throws here and the rest of
             ' the page setup is skipped.
             Dim fs As New System.IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)

@@ -50,7 +50,7 @@ Partial Class ReFormMO1Upd
             Dim FORMdbCMD As OleDbCommand
             Dim sParam As String
             Dim db4txtform As New freshy4dbform(Server.MapPath(FormDataBase))
-            Dim NickAndName As String = ""
+            Dim EnglishName As String = ""
             db4txtform.Password = "YOUR_DB_PASSWORD"
             ' OLE DB binds parameters by position, not by name, so the placeholders must keep the
             ' order in which they are declared. Admit_Counter=@P84 is the last placeholder and
@@ -61,12 +61,12 @@ Partial Class ReFormMO1Upd
 
             ' Prefix and first name are joined with no space, and two spaces go before the last
             ' name: prefix "X", first "Y", last "Z" give "XY  Z".
-            NickAndName = TextEPREFIX.Text.ToString + TextEFirstName.Text.ToString + "  " + TextELastName.Text.ToString
+            EnglishName = TextEPREFIX.Text.ToString + TextEFirstName.Text.ToString + "  " + TextELastName.Text.ToString
             FORMdbCMD.Parameters("@P1").Value = TextFirstName.Text.ToString
             FORMdbCMD.Parameters("@P2").Value = TextLastName.Text.ToString
 
             FORMdbCMD.Parameters("@P3").Value = TextNICKNAME.Text.ToString
-            FORMdbCMD.Parameters("@P4").Value = NickAndName
+            FORMdbCMD.Parameters("@P4").Value = EnglishName
             FORMdbCMD.Parameters("@P5").Value = TextPIN.Text.ToString
             FORMdbCMD.Parameters("@P6").Value = TextBirthDay.Text.ToString
             ' The label is filled first and the parameter reads it back, so the label shows
@@ -238,7 +238,7 @@ Partial Class ReFormMO1Upd
             CheckIN.Close()
             Dim db4CheckinCmd As OleDbCommand
             Dim sParamA As String
-            Dim freshy4dbforma As New freshy4dbform(Server.MapPath(FormDataBase))
+            Dim freshy4dbformA As New freshy4dbform(Server.MapPath(FormDataBase))
             freshy4dbformA.Password = "YOUR_DB_PASSWORD"
             ' If CheckIN has no row for this AdType and ComeInDay, nothing is written. No row is
             ' created here.
@@ -248,7 +248,7 @@ Partial Class ReFormMO1Upd
             db4CheckinCmd.Parameters("@P1").Value = ChildCheckIN.ToString
             db4CheckinCmd.Parameters("@P2").Value = DropAdType.SelectedValue.ToString
             db4CheckinCmd.Parameters("@P3").Value = DropComeInDay.Text.ToString
-            Dim iReturnA As Integer = freshy4dbformA.Execute(db4CheckinCmd)
+            freshy4dbformA.Execute(db4CheckinCmd)
             freshy4dbformA.CloseDB()
             ' When the reporting day was changed, the day held in lblComeInDay is recounted too.
             ' Otherwise its total would still include this applicant.
@@ -278,7 +278,7 @@ Partial Class ReFormMO1Upd
                 db4CheckinCmdB.Parameters("@P1").Value = ChildCheckINB.ToString
                 db4CheckinCmdB.Parameters("@P2").Value = DropAdType.SelectedValue.ToString
                 db4CheckinCmdB.Parameters("@P3").Value = lblComeInDay.Text
-                Dim iReturnB As Integer = freshy4dbformB.Execute(db4CheckinCmdB)
+                freshy4dbformB.Execute(db4CheckinCmdB)
                 freshy4dbformB.CloseDB()
             End If
 
@@ -432,7 +432,7 @@ Partial Class ReFormMO1Upd
         Dim OLEDBReader As OleDbDataReader = OLEDBCommand.ExecuteReader(CommandBehavior.SingleRow)
         If OLEDBReader.Read Then
             Session.Item("ssPIN") = OLEDBReader(0).ToString
-            Session.Item("ssLevel") = "3"
+            Session.Item("ssLevel") = xLevel
             OLEDBReader.Close()
             ObjConnection.Close()
             Server.Transfer("ReFormMoXPdf.aspx")
@@ -451,8 +451,8 @@ Partial Class ReFormMO1Upd
             Dim ObjDataSet As New DataSet
             ObjDataAdapter.Fill(ObjDataSet, "School")
             Dim objDr As DataRow = ObjDataSet.Tables("School").Rows(0)
-            vN1 = CStr(objDr.Item("Latitude"))
-            vE1 = CStr(objDr.Item("Longitude"))
+            vN1 = objDr.Item("Latitude")
+            vE1 = objDr.Item("Longitude")
             ObjDataSet.Clear()
             ObjConnection.Close()
             Response.Redirect("maptohome.aspx?C=" & Server.UrlEncode(TextPIN.Text.Trim) & "&S=" & Server.UrlEncode(TextFirstName.Text.Trim) & "&R=" & Server.UrlEncode(TextLastName.Text.Trim) & _

@@ -33,13 +33,11 @@ Partial Public Class ReFormMO4Upd
     Protected Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         '------ ใช้ การค้นหาเลขที่ผู้สมัครก่อน --------
         Dim vPIN As String, vBirthDay As String
-        Dim pos As Integer
         Dim fName As String = ""
         Dim lName As String = ""
 
         vPIN = TextPIN.Text.ToString
         vBirthDay = TextBirthDay.Text.ToString
-        pos = 0
 
         If vPIN = "" Or vBirthDay = "" Or vPIN.Length <> 13 Then
             Message(Me.Page, "บันทึกหมายเลขประชาชนหรือวันเดือนปีเกิดไม่ถูกต้อง...\nตรวจสอบข้อมูลใหม่ ?")
@@ -62,7 +60,6 @@ Partial Public Class ReFormMO4Upd
 
         Dim dbName, dbConnect As String
         dbName = Server.MapPath(dbTable)
-        pos = 0
         dbConnect = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & dbName & ";Jet OLEDB:Database Password=" & dbPWD & ";Persist Security Info=False"
         ObjConnection = New System.Data.OleDb.OleDbConnection(dbConnect)
         OLEDBCommand = New System.Data.OleDb.OleDbCommand(Criteria, ObjConnection)
@@ -73,16 +70,13 @@ Partial Public Class ReFormMO4Upd
 
         If OLEDBReader.Read Then
             ' otherwise, read the relevant row of the MS Access database table 
-            pos = 1
-            If pos = 1 Then
-                Session.Item("ssPIN") = OLEDBReader(0).ToString  ' บัตรประชาชน
-                Session.Item("ssLevel") = "4"
-                OLEDBReader.Close()
-                ObjConnection.Close()
-                Server.Transfer("ReFormMoXPdf.aspx")
-                Session.Remove("ssPIN")
-                Session.Remove("ssLevel")
-            End If
+            Session.Item("ssPIN") = OLEDBReader(0).ToString  ' บัตรประชาชน
+            Session.Item("ssLevel") = xLevel
+            OLEDBReader.Close()
+            ObjConnection.Close()
+            Server.Transfer("ReFormMoXPdf.aspx")
+            Session.Remove("ssPIN")
+            Session.Remove("ssLevel")
         Else
             OLEDBReader.Close()
             ObjConnection.Close()
@@ -93,7 +87,7 @@ Partial Public Class ReFormMO4Upd
     End Sub
 
     Protected Sub MapToHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MapToHome.Click
-        Dim dbTable, dbPWD, dbOLEDB, dbConnect, dbName, dbCommand As String
+        Dim dbTable, dbPWD, dbConnect, dbName, dbCommand As String
         dbTable = "~/freshydata/databases/freshy" & (Now.Year + 543).ToString & ".accdb"
         dbPWD = "<db-password>@" & (Now.Year + 543).ToString
 
@@ -101,7 +95,7 @@ Partial Public Class ReFormMO4Upd
         Dim ObjConnection As System.Data.OleDb.OleDbConnection
         Dim ObjDataSet As System.Data.DataSet
         Dim objDr As System.Data.DataRow
-        Dim vN2, vE2, vN1, vE1 As String
+        Dim vN1, vE1 As String
 
         If TextLatitude.Text.Trim <> "" And TextLongitude.Text.Trim <> "" Then
 
@@ -115,8 +109,8 @@ Partial Public Class ReFormMO4Upd
             ObjDataAdapter.Fill(ObjDataSet, "School")
 
             objDr = ObjDataSet.Tables("School").Rows(0)
-            vN1 = CStr(objDr.Item("Latitude"))
-            vE1 = CStr(objDr.Item("Longitude"))
+            vN1 = objDr.Item("Latitude")
+            vE1 = objDr.Item("Longitude")
             ObjDataSet.Clear()
             ObjConnection.Close()
 
@@ -133,7 +127,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload1.HasFile And docUpload1.PostedFile.FileName.Length > 3 AndAlso docUpload1.PostedFile.FileName.Substring(docUpload1.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload1.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 1)
             If imageFile Is Nothing Then
@@ -146,9 +139,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload1.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_1.jpg"
-                    ImageButton1.ImageUrl = xxx
+                    ImageButton1.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_1.jpg"
                 Else
                     ImageButton1.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -160,7 +151,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload2.HasFile And docUpload2.PostedFile.FileName.Length > 3 AndAlso docUpload2.PostedFile.FileName.Substring(docUpload2.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload2.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 2)
             If imageFile Is Nothing Then
@@ -173,9 +163,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload2.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_2.jpg"
-                    ImageButton2.ImageUrl = xxx
+                    ImageButton2.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_2.jpg"
                 Else
                     ImageButton2.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -187,7 +175,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload3.HasFile And docUpload3.PostedFile.FileName.Length > 3 AndAlso docUpload3.PostedFile.FileName.Substring(docUpload3.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload3.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 3)
             If imageFile Is Nothing Then
@@ -200,9 +187,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload3.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_3.jpg"
-                    ImageButton3.ImageUrl = xxx
+                    ImageButton3.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_3.jpg"
                 Else
                     ImageButton3.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -214,7 +199,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload4.HasFile And docUpload4.PostedFile.FileName.Length > 3 AndAlso docUpload4.PostedFile.FileName.Substring(docUpload4.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload4.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 4)
             If imageFile Is Nothing Then
@@ -227,9 +211,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload4.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_4.jpg"
-                    ImageButton4.ImageUrl = xxx
+                    ImageButton4.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_4.jpg"
                 Else
                     ImageButton4.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -241,7 +223,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload5.HasFile And docUpload5.PostedFile.FileName.Length > 3 AndAlso docUpload5.PostedFile.FileName.Substring(docUpload5.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload5.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 5)
             If imageFile Is Nothing Then
@@ -254,9 +235,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload5.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_5.jpg"
-                    ImageButton5.ImageUrl = xxx
+                    ImageButton5.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_5.jpg"
                 Else
                     ImageButton5.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -268,7 +247,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload6.HasFile And docUpload6.PostedFile.FileName.Length > 3 AndAlso docUpload6.PostedFile.FileName.Substring(docUpload6.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload6.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 6)
             If imageFile Is Nothing Then
@@ -281,9 +259,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload6.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_6.jpg"
-                    ImageButton6.ImageUrl = xxx
+                    ImageButton6.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_6.jpg"
                 Else
                     ImageButton6.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -295,7 +271,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload7.HasFile And docUpload7.PostedFile.FileName.Length > 3 AndAlso docUpload7.PostedFile.FileName.Substring(docUpload7.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload7.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 7)
             If imageFile Is Nothing Then
@@ -308,9 +283,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload7.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_7.jpg"
-                    ImageButton7.ImageUrl = xxx
+                    ImageButton7.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_7.jpg"
                 Else
                     ImageButton7.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -322,7 +295,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload8.HasFile And docUpload8.PostedFile.FileName.Length > 3 AndAlso docUpload8.PostedFile.FileName.Substring(docUpload8.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload8.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 8)
             If imageFile Is Nothing Then
@@ -335,9 +307,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload8.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_8.jpg"
-                    ImageButton8.ImageUrl = xxx
+                    ImageButton8.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_8.jpg"
                 Else
                     ImageButton8.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If
@@ -349,7 +319,6 @@ Partial Public Class ReFormMO4Upd
 
     Protected Sub btnUpload9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If docUpload9.HasFile And docUpload9.PostedFile.FileName.Length > 3 AndAlso docUpload9.PostedFile.FileName.Substring(docUpload9.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
-            Dim ifilename As String = docUpload9.PostedFile.FileName
             Dim imageFile As String = ""
             imageFile = StudDocumentFile(Session("RecoPIN") & "", 9)
             If imageFile Is Nothing Then
@@ -362,9 +331,7 @@ Partial Public Class ReFormMO4Upd
                 End If
                 docUpload9.PostedFile.SaveAs(imageFile)
                 If File.Exists(imageFile) Then
-                    Dim xxx As String
-                    xxx = "~/freshydata/studdocument/" & Session("RecoPIN") & "_9.jpg"
-                    ImageButton9.ImageUrl = xxx
+                    ImageButton9.ImageUrl = "~/freshydata/studdocument/" & Session("RecoPIN") & "_9.jpg"
                 Else
                     ImageButton9.ImageUrl = "~/freshydata/studdocument/uploadjpg.jpg"
                 End If

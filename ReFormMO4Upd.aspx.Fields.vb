@@ -131,11 +131,4 @@ Partial Public Class ReFormMO4Upd
     Protected WithEvents NumbHome_Related As Global.System.Web.UI.WebControls.TextBox
     Protected WithEvents NumbSchool_Related As Global.System.Web.UI.WebControls.TextBox
 
-    ''' <summary>
-    ''' All the field initializers above run before this constructor body, including the year
-    ''' lookups and MapPath.
-    ''' </summary>
-    Public Sub New()
-    End Sub
-
 End Class

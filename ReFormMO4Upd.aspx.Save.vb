@@ -38,18 +38,18 @@ Partial Public Class ReFormMO4Upd
             Dim FORMdbCMD As OleDbCommand
             Dim sParam As String
             Dim db4txtform As New freshy4dbform(Server.MapPath(FormDataBase))
-            Dim NickAndName As String = ""
+            Dim EnglishName As String = ""
             db4txtform.Password = FormPassword
             ' Parameters bind by position: Admit_Counter=@P87 stays last.
             sParam = "Update " & FormTable & " Set FIRSTNAME=@P1,LASTNAME=@P2,NICKNAME=@P3,EnglishNAME=@P4,PIN=@P5,BIRTHDAY=@P6,AdType=@P7,Program_Code=@P8,PROGRAM=@P9,PREFIX=@P10,Blood_Group=@P11,Talent=@P12,Mobile=@P13,E_Mail=@P14,ExSCH_NAME=@P15,ExSCH_AMPHUR=@P16,ExSCH_PROVINCE=@P17,ExEDBE=@P18,ClientIP=@P19,SEX=@P20,RELIGION=@P21,Race=@P22,Nationality=@P23,CRIPPLE=@P24,Talent_Code=@P25,Weight=@P26,Height=@P27,Home_ID=@P28,P_HOME=@P29,p_village=@P30,P_NO=@P31,P_GROUP=@P32,P_SOI=@P33,P_STREET=@P34,P_TUMBOL=@P35,P_AMPHUR=@P36,P_PROVINCE=@P37,P_ZIP=@P38,P_PHONE=@P39,Latitude=@P40,Longitude=@P41,AdService=@P42,TRAVELBY=@P43,S_HM_FAR=@P44,S_HM_TravelFee=@P45,S_HM_TravelTime=@P46,BTAMBOL=@P47,BAMPHUR=@P48,BPROVINCE=@P49,BHOSPITAL=@P50,Home_Related=@P51,School_Related=@P52,House_Code=@P53,F_PIN=@P54,F_NAME=@P55,F_Occupation=@P56,F_EARN=@P57,F_Mobile=@P58,F_Cripple=@P59,M_PIN=@P60,M_NAME=@P61,M_Occupation=@P62,M_EARN=@P63,M_Mobile=@P64,M_Cripple=@P65,A_PIN=@P66,A_NAME=@P67,A_Occupation=@P68,A_EARN=@P69,A_Mobile=@P70,A_Relative=@P71,A_Cripple=@P72,FM_Status=@P73,A_Relation=@P74,ChkData=@P75,UpdateTime=@P76,DATE_ReForm=@P77,Admit_Reform_Status=@P78,ExSCH_TUMBOL=@P79,ComeInDay=@P80,EPREFIX=@P81,EFIRSTNAME=@P82,ELASTNAME=@P83,Program_Code1=@P84,Program_Code2=@P85,Ex_ID=@P86 Where Admit_Counter=@P87"
             FORMdbCMD = db4txtform.CreateCommand(sParam)
             db4txtform.CreateParameter(FORMdbCMD, "TTTTTTTTTTTTTTTTTTTIIIIIISSTTTTTTTTTTTTTTIISSSTTTTIIITTISTITTISTITTISTTIIITTTTTTTTTTTTI")
 
-            NickAndName = TextEPREFIX.Text.ToString + TextEFirstName.Text.ToString + "  " + TextELastName.Text.ToString
+            EnglishName = TextEPREFIX.Text.ToString + TextEFirstName.Text.ToString + "  " + TextELastName.Text.ToString
             FORMdbCMD.Parameters("@P1").Value = TextFirstName.Text.ToString
             FORMdbCMD.Parameters("@P2").Value = TextLastName.Text.ToString
             FORMdbCMD.Parameters("@P3").Value = TextNICKNAME.Text.ToString
-            FORMdbCMD.Parameters("@P4").Value = NickAndName
+            FORMdbCMD.Parameters("@P4").Value = EnglishName
             FORMdbCMD.Parameters("@P5").Value = TextPIN.Text.ToString
             FORMdbCMD.Parameters("@P6").Value = TextBirthDay.Text.ToString
             LblAdType.Text = DropAdType.SelectedValue.ToString
@@ -227,7 +227,7 @@ Partial Public Class ReFormMO4Upd
         db4CheckinCmd.Parameters("@P1").Value = ChildCheckIN.ToString
         db4CheckinCmd.Parameters("@P2").Value = DropAdType.SelectedValue.ToString
         db4CheckinCmd.Parameters("@P3").Value = ComeInDay
-        Dim iReturnA As Integer = freshy4dbforma.Execute(db4CheckinCmd)
+        freshy4dbforma.Execute(db4CheckinCmd)
         freshy4dbforma.CloseDB()
     End Sub
 

@@ -43,7 +43,6 @@ Partial Public Class ReFormMO4Upd
             ' read, because both values are only overwritten inside the Read branch.
             Dim OldComeInDay As String = "00/00/0000"
             Dim AdType As String = "00"
-            Dim IUD As Integer = 0
             Dim sqlsrc3 As String
             Dim objCmd As OleDbCommand
             ' Saving starts disabled. It is enabled only when a row is found, its status is "0",
@@ -446,11 +445,10 @@ Partial Public Class ReFormMO4Upd
             DropComeInDay.Items.Clear()
             DropComeInDay.Items.Add(OldComeInDay)
 
-            Dim LevelCode As String = "4"
             ' Only days where ChildPerDay >= ChildCheckIN are listed. A day whose check-in count
             ' equals its capacity still appears, and the order comes from dCounter, not the date
             ' text.
-            sqlsrc3 = "select ComeInDay from CheckIN Where AdType = ? and xLevel = '" & LevelCode & "' and ChildPerDay	>= ChildCheckIN order by dCounter"
+            sqlsrc3 = "select ComeInDay from CheckIN Where AdType = ? and xLevel = '" & xLevel & "' and ChildPerDay	>= ChildCheckIN order by dCounter"
 
             ' A new connection to the same form database is opened, because the first connection
             ' was closed above.
@@ -489,14 +487,12 @@ Partial Public Class ReFormMO4Upd
             Dim myFile As String
             Dim mydoc As FileStream
             Dim DOC As StreamReader
-            Dim AllowRead As Boolean = True
             Dim stline As String
 
             ' SchoolList4.txt supplies up to nine caption lines, one per document in order. If it
             ' has fewer lines, the remaining labels keep their markup text. Opening with
             ' FileMode.Open throws if the file is missing.
             myFile = Server.MapPath("~/freshydata/studdocument/SchoolList4.txt")
-            AllowRead = True
             mydoc = New FileStream(myFile, FileMode.Open, FileAccess.Read, FileShare.Read)
             DOC = New System.IO.StreamReader(mydoc)
             stline = DOC.ReadLine
