@@ -1,4 +1,4 @@
-<%@ Page Language="C#" AutoEventWireup="false" Inherits="_map1y" %>
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="maptohome" %>
 <!DOCTYPE html>
 <html>
 <head id="Head1" runat="server">

@@ -1,4 +1,4 @@
-Public Class _map1y
+Public Class maptohome
     Inherits System.Web.UI.Page
 
     Protected WithEvents Head1 As Global.System.Web.UI.HtmlControls.HtmlHead

@@ -1,4 +1,4 @@
-<%@ Page Language="C#" AutoEventWireup="false" Inherits="_map1X" %>
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="maptoschool" %>
 <!DOCTYPE html>
 <html>
 <head id="Head1" runat="server">

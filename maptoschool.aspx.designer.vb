@@ -1,7 +1,7 @@
 Option Strict On
 Option Explicit On
 
-Partial Public Class _map1X
+Partial Public Class maptoschool
 
     '''<summary>
     '''Head1 control.

@@ -1,4 +1,4 @@
-Partial Public Class _map1X
+Partial Public Class maptoschool
     Inherits System.Web.UI.Page
     Public FromLatitude As String = ""
     Public FromLongitude As String = ""
