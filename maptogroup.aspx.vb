@@ -5,13 +5,13 @@ Partial Class maptogroup
     ' ISet up Controls
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         If Not IsPostBack Then
-            Dim doPage As String
-            doPage = Request.QueryString("L")
+            Dim doLevel As String
+            doLevel = Request.QueryString("L")
             Dim doRoom As String
             doRoom = Request.QueryString("R")
             Dim doTumbol As String
             doTumbol = If(Request.QueryString("T"), "").Trim
-            Label1.Text = "แผนที่บ้านนักเรียนชั้นมัธยมศึกษาปีที่ " & Server.HtmlEncode(doPage) & " ห้องเรียนที่ " & Server.HtmlEncode(doRoom) & " ตำบล " & Server.HtmlEncode(doTumbol)
+            Label1.Text = "แผนที่บ้านนักเรียนชั้นมัธยมศึกษาปีที่ " & Server.HtmlEncode(doLevel) & " ห้องเรียนที่ " & Server.HtmlEncode(doRoom) & " ตำบล " & Server.HtmlEncode(doTumbol)
             Dim sqlTumbol As String = doTumbol.Replace("'", "''")
             Dim sqlRoom As Integer
             Integer.TryParse(doRoom, sqlRoom)
@@ -20,13 +20,10 @@ Partial Class maptogroup
             Dim sqlGetTarget As String
             Dim sqlGetBelongTo As String
             Dim TableDb As String
-            Dim Page As String
-            If doPage = "1" Then
+            If doLevel = "1" Then
                 TableDb = "xStudent3"
-                Page = "3"
             Else
                 TableDb = "xStudent4"
-                Page = "4"
             End If
             Dim dtContainer As New Data.DataTable("TableName")
             dtContainer.Columns.Add(New Data.DataColumn("Name", GetType(String)))
@@ -70,7 +67,7 @@ Partial Class maptogroup
 
             For Each TargetData As System.Data.DataRow In StusLocate.Rows
                 'Ordinal ,Latitude ,Longitude ,[P_NO], [P_GROUP], [P_SOI], [P_STREET], [P_TUMBOL], [P_AMPHUR], [P_PROVINCE]
-                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & System.Web.HttpUtility.JavaScriptStringEncode(doPage) & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
+                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & System.Web.HttpUtility.JavaScriptStringEncode(doLevel) & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
                                      TargetData("P_GROUP").ToString & " " & _
                                      TargetData("P_SOI").ToString & " " & _
                                      TargetData("P_STREET").ToString & " " & _
@@ -82,7 +79,7 @@ Partial Class maptogroup
             Dim BelongTo As DataTable = wFreshy.GetDataTable(sqlGetBelongTo, "Table1")
             For Each TargetData As System.Data.DataRow In BelongTo.Rows
                 'Ordinal ,Latitude ,Longitude ,[P_NO], [P_GROUP], [P_SOI], [P_STREET], [P_TUMBOL], [P_AMPHUR], [P_PROVINCE]
-                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & System.Web.HttpUtility.JavaScriptStringEncode(doPage) & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
+                dtContainer.Rows.Add(TargetData("FirstName").ToString & " " & TargetData("LastName").ToString & "\nม." & System.Web.HttpUtility.JavaScriptStringEncode(doLevel) & "/" & TargetData("Room").ToString & " เลขที่" & TargetData("Ordinal").ToString & " " & TargetData("P_PHONE").ToString, TargetData("Latitude").ToString, TargetData("Longitude").ToString, TargetData("P_NO").ToString & " " & _
                                      TargetData("P_GROUP").ToString & " " & _
                                      TargetData("P_SOI").ToString & " " & _
                                      TargetData("P_STREET").ToString & " " & _

@@ -2,7 +2,6 @@ Imports System
 Imports System.Data
 Imports System.Data.OleDb
 
-Imports System.Web.Mail
 Imports System.Web.UI
 
 Public Class maptogroups
@@ -36,34 +35,31 @@ Public Class maptogroups
             ' calendar year opens a different database with its own password.
             Dim databaseform As String = "~/freshydata/databases/freshy" + _
                           (DateAndTime.Now.Year + 543).ToString + ".accdb"
-            Dim pf As String = "DB_PASSWORD_PREFIX" + (DateAndTime.Now.Year + 543).ToString
-            Dim xT As String
+            Dim dbPassword As String = "DB_PASSWORD_PREFIX" + (DateAndTime.Now.Year + 543).ToString
             Dim xStudentTable As String
             ' Only L = "1" selects xStudent3; any other value, including a missing L, selects
             ' xStudent4.
             If L = "1" Then
-                xT = "3"
                 xStudentTable = "xStudent3"
             Else
-                xT = "4"
                 xStudentTable = "xStudent4"
             End If
             ' One row per marker, all columns as text. Flag marks the kind: T for the school, B
             ' for rows with NA = 1, R for all other rows.
-            Dim FooDT As New DataTable("TableName")
+            Dim MarkerDT As New DataTable("TableName")
             Dim col As DataColumn = Nothing
             col = New DataColumn("Name", GetType(String))
-            FooDT.Columns.Add(col)
+            MarkerDT.Columns.Add(col)
             col = New DataColumn("Latitude", GetType(String))
-            FooDT.Columns.Add(col)
+            MarkerDT.Columns.Add(col)
             col = New DataColumn("Longitude", GetType(String))
-            FooDT.Columns.Add(col)
+            MarkerDT.Columns.Add(col)
             col = New DataColumn("Description", GetType(String))
-            FooDT.Columns.Add(col)
+            MarkerDT.Columns.Add(col)
             col = New DataColumn("Flag", GetType(String))
-            FooDT.Columns.Add(col)
-            Dim Dbg6 As New freshy4dbform(Server.MapPath(databaseform))
-            Dbg6.Password = pf
+            MarkerDT.Columns.Add(col)
+            Dim dbaccess As New freshy4dbform(Server.MapPath(databaseform))
+            dbaccess.Password = dbPassword
             Dim s As String
 
             s = "select top 1 SCH_NAME," + _
@@ -74,14 +70,14 @@ Public Class maptogroups
                 " from School" + _
                 ";"
             Dim dt As DataTable
-            dt = Dbg6.GetDataTable(s, "Table1")
+            dt = dbaccess.GetDataTable(s, "Table1")
             Dim dr As DataRow
             ' Assumes School has at least one row; an empty table fails here.
             dr = dt.Rows(0)
             ' VB has no string escapes, so "\n" is a backslash and an n. It becomes a line break
             ' only when the text ends up inside a JavaScript string literal. The school row is
-            ' always the first row in FooDT.
-            FooDT.Rows.Add(New Object() {dr.Item("SCH_NAME").ToString + "" + dr.Item("SCH_AMPHUR").ToString + "\n" + dr.Item("SCH_PROVINCE").ToString, dr.Item("Latitude").ToString, dr.Item("Longitude").ToString, "", "T"})
+            ' always the first row in MarkerDT.
+            MarkerDT.Rows.Add(New Object() {dr.Item("SCH_NAME").ToString + "" + dr.Item("SCH_AMPHUR").ToString + "\n" + dr.Item("SCH_PROVINCE").ToString, dr.Item("Latitude").ToString, dr.Item("Longitude").ToString, "", "T"})
             ' Doubles single quotes so the value can sit inside a quoted SQL literal, e.g. O'x
             ' becomes 'O''x'.
             Dim sqlTumbol As String = Tumbol.Replace("'", "''")
@@ -179,34 +175,34 @@ Public Class maptogroups
                 End If
             End If
             Dim DT6 As DataTable
-            ' S rows are added before T rows, so FooDT holds the school first, then the B rows,
+            ' S rows are added before T rows, so MarkerDT holds the school first, then the B rows,
             ' then the R rows.
-            DT6 = Dbg6.GetDataTable(ssQueryS, "Table1")
+            DT6 = dbaccess.GetDataTable(ssQueryS, "Table1")
             For Each dr6 As DataRow In DT6.Rows
                 ' Room 3, ordinal 12 and L = 1 give "ม.1/3 เลขที่ 12" on the second line of the
                 ' marker text.
-                FooDT.Rows.Add(New Object() {dr6.Item("FirstName").ToString + " " + dr6.Item("LastName").ToString + _
+                MarkerDT.Rows.Add(New Object() {dr6.Item("FirstName").ToString + " " + dr6.Item("LastName").ToString + _
                                              "\nม." + markerLevel + "/" + dr6.Item("Room").ToString + " เลขที่ " + dr6.Item("Ordinal").ToString + _
                                              " โทร." + dr6.Item("P_PHONE").ToString + "\n" + _
                                              dr6.Item("P_NO").ToString + " " + dr6.Item("P_GROUP").ToString + " " + dr6.Item("P_SOI").ToString + " " + dr6.Item("P_STREET").ToString + " " + dr6.Item("P_TUMBOL").ToString + "\n" + _
                                              dr6.Item("P_AMPHUR").ToString + " " + dr6.Item("P_PROVINCE").ToString, dr6.Item("Latitude").ToString, dr6.Item("Longitude").ToString, "", "B"})
             Next
             Dim DT6T As DataTable
-            DT6T = Dbg6.GetDataTable(ssQueryT, "Table1")
+            DT6T = dbaccess.GetDataTable(ssQueryT, "Table1")
             For Each dr6 As DataRow In DT6T.Rows
-                FooDT.Rows.Add(New Object() {dr6.Item("FirstName").ToString + " " + dr6.Item("LastName").ToString + _
+                MarkerDT.Rows.Add(New Object() {dr6.Item("FirstName").ToString + " " + dr6.Item("LastName").ToString + _
                               "\nม." + markerLevel + "/" + dr6.Item("Room").ToString + " เลขที่ " + dr6.Item("Ordinal").ToString + _
                               " โทร." + dr6.Item("P_PHONE").ToString + "\n" + _
                               dr6.Item("P_NO").ToString + " " + dr6.Item("P_GROUP").ToString + " " + dr6.Item("P_SOI").ToString + " " + dr6.Item("P_STREET").ToString + " " + dr6.Item("P_TUMBOL").ToString + "\n" + _
                               dr6.Item("P_AMPHUR").ToString + " " + dr6.Item("P_PROVINCE").ToString, dr6.Item("Latitude").ToString, dr6.Item("Longitude").ToString, "", "R"})
             Next
-            Me.rptMarkers.DataSource = FooDT
+            Me.rptMarkers.DataSource = MarkerDT
             Me.rptMarkers.DataBind()
             dt = Nothing
             DT6 = Nothing
             DT6T = Nothing
             ' Closed only after all three queries have run on the same connection.
-            Dbg6.CloseDB()
+            dbaccess.CloseDB()
         End If
     End Sub
 

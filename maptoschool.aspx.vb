@@ -6,20 +6,20 @@ Partial Public Class maptoschool
     Public ToLongitude As String = ""
     Public FromToStr As String = ""
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim SCH3 As String = Request.QueryString("C")
-        Dim SCH2 As String = Request.QueryString("S")
+        Dim SchProvince As String = Request.QueryString("C")
+        Dim SchName As String = Request.QueryString("S")
         Dim N1, E1 As String
         N1 = Request.QueryString("N")
         E1 = Request.QueryString("E")
 
         FromLatitude = N1 : FromLongitude = E1
         ToLatitude = N1 : ToLongitude = E1
-        FromToStr = Server.HtmlEncode(SCH2) & "<br/>" & Server.HtmlEncode(SCH3)
-        Label1.Text = Server.HtmlEncode("แผนที่ตั้ง  " & SCH2 & "  " & SCH3)
+        FromToStr = Server.HtmlEncode(SchName) & "<br/>" & Server.HtmlEncode(SchProvince)
+        Label1.Text = Server.HtmlEncode("แผนที่ตั้ง  " & SchName & "  " & SchProvince)
         Label2.Text = Server.HtmlEncode("[" & N1 & "," & E1 & "]")
 
-        SchoolName.Value = SCH2
-        SchoolCode.Value = SCH3
+        SchoolName.Value = SchName
+        SchoolCode.Value = SchProvince
 
     End Sub
     Public Function cutnullstring(ByVal ystr As String) As String
@@ -28,9 +28,9 @@ Partial Public Class maptoschool
         cutnullstring = xstr
     End Function
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        If hlatitude.Value.ToString <> "" And hlongitude.Value.ToString <> "" Then
+        If hlatitude.Value <> "" And hlongitude.Value <> "" Then
 
-            Response.Redirect("maptohome.aspx?C=" & "เส้นทางจากที่นี่ไป&S=" & Server.UrlEncode(SchoolName.Value.ToString) & "&R=" & Server.UrlEncode(SchoolCode.Value.ToString) & "&N1=" & Server.UrlEncode(hlatitude.Value.ToString) & "&E1=" & Server.UrlEncode(hlongitude.Value.ToString) & "&N2=" & Server.UrlEncode(ToLatitude) & "&E2=" & Server.UrlEncode(ToLongitude))
+            Response.Redirect("maptohome.aspx?C=" & "เส้นทางจากที่นี่ไป&S=" & Server.UrlEncode(SchoolName.Value) & "&R=" & Server.UrlEncode(SchoolCode.Value) & "&N1=" & Server.UrlEncode(hlatitude.Value) & "&E1=" & Server.UrlEncode(hlongitude.Value) & "&N2=" & Server.UrlEncode(ToLatitude) & "&E2=" & Server.UrlEncode(ToLongitude))
 
         End If
     End Sub
