@@ -12,7 +12,6 @@ Partial Public Class MasterPage
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim Yrnow As Integer
-        Dim thai_date_now As String
         Dim SchConnetStr As String
         Dim SchPath As String
         Dim SchMSAccess1 As OleDbDataAdapter
@@ -31,7 +30,6 @@ Partial Public Class MasterPage
         Dim BookMark As String
         Dim i_SchLicFile As String
         Dim LicensePass As Boolean
-        Dim Provname As String
         Dim DoGradeCode As String
         Dim fs As System.IO.FileStream
         Dim sr As System.IO.StreamReader
@@ -58,8 +56,6 @@ Partial Public Class MasterPage
         ' Runs on the first load only, so button postbacks do not raise the counter or repeat the
         ' licence check.
         If Page.IsPostBack = False Then
-            thai_date_now = Mid(Now.ToString, 1, 10)
-            Provname = "None"
             ServerCounterPath = (Server.MapPath("~/nCounter.txt"))  '  V2555
             SchPath = (Server.MapPath(MoDataBase))
 
@@ -73,7 +69,6 @@ Partial Public Class MasterPage
             SchMSAccess1.Fill(SchDs, "School")
             ' Rows(0) throws if the School table is empty. Only the row with the lowest SCH_ID is
             ' used.
-            Provname = SchDs.Tables("School").Rows(0).Item("SCH_NAME").ToString.Trim   ' V2548 Last Name Version
             DoGradeCode = "XX"
             MyGoodDoGrade = True
             ' ' School Information subject "สำนักงาน"
@@ -309,26 +304,26 @@ Partial Public Class MasterPage
         Dim SchDs As DataSet
         Dim SchSearchStr As String
         Dim SchName As String
-        Dim Aunphoe As String
+        Dim SchProvince As String
         Dim SchLatitude As String
         Dim SchLongitude As String
 
         SchDbfPath = (Server.MapPath(MoDataBase))
         SchConn_str = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + SchDbfPath + ";Jet OLEDB:Database Password=" + MoPassword + ";Persist Security Info=False"
-        Dim SchConn_queryStr As OleDbConnection = New OleDbConnection(SchConn_str)
+        Dim SchConn As OleDbConnection = New OleDbConnection(SchConn_str)
         ' "top 1 ... ORDER BY [SCH_ID]" picks the same school row that Page_Load shows.
         SchSearchStr = "SELECT top 1 [SCH_ID], [SCH_NAME],  [SCH_PROVINCE], [Latitude] , [Longitude] FROM [School] ORDER BY [SCH_ID]"
-        SchMSAccess = New OleDbDataAdapter(SchSearchStr, SchConn_queryStr)
+        SchMSAccess = New OleDbDataAdapter(SchSearchStr, SchConn)
         SchDs = New DataSet
         SchMSAccess.Fill(SchDs, "School")
         SchName = SchDs.Tables("School").Rows(0).Item("SCH_NAME").ToString.Trim
-        Aunphoe = SchDs.Tables("School").Rows(0).Item("SCH_PROVINCE")  ' Get Search Amphur 
+        SchProvince = SchDs.Tables("School").Rows(0).Item("SCH_PROVINCE")
         SchLatitude = SchDs.Tables("School").Rows(0).Item("Latitude")
         SchLongitude = SchDs.Tables("School").Rows(0).Item("Longitude")
         SchDs.Clear()
-        SchConn_queryStr.Close()
+        SchConn.Close()
         ' C carries SCH_PROVINCE, S the trimmed name, N the latitude and E the longitude.
-        Response.Redirect("maptoschool.aspx?C=" + Server.UrlEncode(Aunphoe) + "&S=" + Server.UrlEncode(SchName) + "&N=" + Server.UrlEncode(SchLatitude) + "&E=" + Server.UrlEncode(SchLongitude))
+        Response.Redirect("maptoschool.aspx?C=" + Server.UrlEncode(SchProvince) + "&S=" + Server.UrlEncode(SchName) + "&N=" + Server.UrlEncode(SchLatitude) + "&E=" + Server.UrlEncode(SchLongitude))
     End Sub
 
     Function GoodDoGradeID(ByVal S_Code As String) As Boolean
