@@ -17,14 +17,14 @@ Public Class _MasterF2
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Counts only first requests, so postbacks from the same page do not raise the counter.
         If Page.IsPostBack = False Then
-            Dim Dbg3 As New freshy4dbform(Server.MapPath(Me.FormDataBase))
-            Dbg3.Password = "DB_PASSWORD"
+            Dim dbaccess As New freshy4dbform(Server.MapPath(Me.FormDataBase))
+            dbaccess.Password = "DB_PASSWORD"
             Dim DT As DataTable
             ' One visit at a time reads and raises the count, which the masters share.
             SyncLock GetType(freshy4dbform)
                 ' Only the lowest sch_id row is read and later updated, even if the table holds
                 ' several schools.
-                DT = Dbg3.GetDataTable("select top 1 * from school order by sch_id", "Table1")
+                DT = dbaccess.GetDataTable("select top 1 * from school order by sch_id", "Table1")
                 If DT.Rows.Count > 0 Then
                     Dim dr As DataRow
                     dr = DT.Rows(0)
@@ -40,11 +40,11 @@ Public Class _MasterF2
                     ' OLE DB binds parameters by position, not by name, so @P1 and @P2 must stay in
                     ' this order in the SQL.
                     Dim s As String = "update school set nCounter = @P1 where SCH_ID = @P2"
-                    Dim cmd As OleDbCommand = Dbg3.CreateCommand(s)
-                    Dbg3.CreateParameter(cmd, "IT")
+                    Dim cmd As OleDbCommand = dbaccess.CreateCommand(s)
+                    dbaccess.CreateParameter(cmd, "IT")
                     cmd.Parameters("@P1").Value = n
                     cmd.Parameters("@P2").Value = dr.Item("sch_id")
-                    Dim rCount As Integer = Dbg3.Execute(cmd)
+                    Dim rCount As Integer = dbaccess.Execute(cmd)
                     ' -1 is taken as a failed update; the request then moves to Default.aspx and
                     ' nothing after it runs.
                     If rCount = -1 Then
