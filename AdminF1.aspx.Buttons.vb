@@ -14,18 +14,18 @@ Partial Class _AdminF1
         If FileUpload1.HasFile And FileUpload1.PostedFile.FileName.Length > 3 Then
             If FileUpload1.PostedFile.FileName.Substring(FileUpload1.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
+                Dim str_file As String = ""
 
-                str_folder = Server.MapPath("~/freshydata/studphoto/" & TextPIN.Text & ".jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studphoto/") Then Exit Sub
+                str_file = Server.MapPath("~/freshydata/studphoto/" & TextPIN.Text & ".jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studphoto/") Then Exit Sub
 
                 If FileUpload1.PostedFile.ContentType = "image/jpeg" And FileUpload1.PostedFile.ContentLength < 4000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
-                    FileUpload1.PostedFile.SaveAs(str_folder)
+                    FileUpload1.PostedFile.SaveAs(str_file)
 
-                    If System.IO.File.Exists(str_folder) Then
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studphoto/" & TextPIN.Text & ".jpg"
                         StudImage.ImageUrl = newstring
                     Else
@@ -113,16 +113,16 @@ Partial Class _AdminF1
         If docUpload1.HasFile And docUpload1.PostedFile.FileName.Length > 3 Then
             If docUpload1.PostedFile.FileName.Substring(docUpload1.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_1.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_1.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload1.PostedFile.ContentType = "image/jpeg" And docUpload1.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload1.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload1.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_1.jpg"
                         ImageButton1.ImageUrl = newstring
                     Else
@@ -142,16 +142,16 @@ Partial Class _AdminF1
         If docUpload2.HasFile And docUpload2.PostedFile.FileName.Length > 3 Then
             If docUpload2.PostedFile.FileName.Substring(docUpload2.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_2.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_2.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload2.PostedFile.ContentType = "image/jpeg" And docUpload2.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload2.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload2.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_2.jpg"
                         ImageButton2.ImageUrl = newstring
                     Else
@@ -171,16 +171,16 @@ Partial Class _AdminF1
         If docUpload3.HasFile And docUpload3.PostedFile.FileName.Length > 3 Then
             If docUpload3.PostedFile.FileName.Substring(docUpload3.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_3.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_3.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload3.PostedFile.ContentType = "image/jpeg" And docUpload3.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload3.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload3.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_3.jpg"
                         ImageButton3.ImageUrl = newstring
                     Else
@@ -200,16 +200,16 @@ Partial Class _AdminF1
         If docUpload4.HasFile And docUpload4.PostedFile.FileName.Length > 3 Then
             If docUpload4.PostedFile.FileName.Substring(docUpload4.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_4.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_4.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload4.PostedFile.ContentType = "image/jpeg" And docUpload4.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload4.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload4.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_4.jpg"
                         ImageButton4.ImageUrl = newstring
                     Else
@@ -229,16 +229,16 @@ Partial Class _AdminF1
         If docUpload5.HasFile And docUpload5.PostedFile.FileName.Length > 3 Then
             If docUpload5.PostedFile.FileName.Substring(docUpload5.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_5.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_5.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload5.PostedFile.ContentType = "image/jpeg" And docUpload5.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload5.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload5.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_5.jpg"
                         ImageButton5.ImageUrl = newstring
                     Else
@@ -258,16 +258,16 @@ Partial Class _AdminF1
         If docUpload6.HasFile And docUpload6.PostedFile.FileName.Length > 3 Then
             If docUpload6.PostedFile.FileName.Substring(docUpload6.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_6.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_6.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload6.PostedFile.ContentType = "image/jpeg" And docUpload6.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload6.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload6.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_6.jpg"
                         ImageButton6.ImageUrl = newstring
                     Else
@@ -287,16 +287,16 @@ Partial Class _AdminF1
         If docUpload7.HasFile And docUpload7.PostedFile.FileName.Length > 3 Then
             If docUpload7.PostedFile.FileName.Substring(docUpload7.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_7.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_7.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload7.PostedFile.ContentType = "image/jpeg" And docUpload7.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload7.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload7.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_7.jpg"
                         ImageButton7.ImageUrl = newstring
                     Else
@@ -316,16 +316,16 @@ Partial Class _AdminF1
         If docUpload8.HasFile And docUpload8.PostedFile.FileName.Length > 3 Then
             If docUpload8.PostedFile.FileName.Substring(docUpload8.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_8.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_8.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload8.PostedFile.ContentType = "image/jpeg" And docUpload8.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload8.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload8.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_8.jpg"
                         ImageButton8.ImageUrl = newstring
                     Else
@@ -345,16 +345,16 @@ Partial Class _AdminF1
         If docUpload9.HasFile And docUpload9.PostedFile.FileName.Length > 3 Then
             If docUpload9.PostedFile.FileName.Substring(docUpload9.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
 
-                Dim str_folder As String = ""
-                str_folder = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_9.jpg")
-                If Not IsInFolder(str_folder, "~/freshydata/studdocument/") Then Exit Sub
+                Dim str_file As String = ""
+                str_file = Server.MapPath("~/freshydata/studdocument/" & TextPIN.Text & "_9.jpg")
+                If Not IsInFolder(str_file, "~/freshydata/studdocument/") Then Exit Sub
                 If docUpload9.PostedFile.ContentType = "image/jpeg" And docUpload9.PostedFile.ContentLength < 6000000 Then
-                    If System.IO.File.Exists(str_folder) Then
-                        System.IO.File.Delete(str_folder)
+                    If System.IO.File.Exists(str_file) Then
+                        System.IO.File.Delete(str_file)
                     End If
 
-                    docUpload9.PostedFile.SaveAs(str_folder)
-                    If System.IO.File.Exists(str_folder) Then
+                    docUpload9.PostedFile.SaveAs(str_file)
+                    If System.IO.File.Exists(str_file) Then
                         Dim newstring As String = "~/freshydata/studdocument/" & TextPIN.Text & "_9.jpg"
                         ImageButton9.ImageUrl = newstring
                     Else

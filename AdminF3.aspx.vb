@@ -62,7 +62,7 @@ Partial Class _AdminF3
     ''' and suffix, so a change here belongs in all nine.
     ''' </summary>
     Protected Sub btnUpload1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload1.Click
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         ' Only names ending in "jpg" (any case) pass, so ".jpeg" files and names of three
         ' characters or fewer are dropped without a message. The length test comes before
         ' Substring so the start index is never negative.
@@ -70,22 +70,22 @@ Partial Class _AdminF3
             '---------file name for save path and db
             ' TextPIN is the box ReloadData fills, not the search box TextPIN0. With TextPIN empty
             ' the saved name is just "_1.jpg".
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_1.jpg")
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_1.jpg")
             ' A PIN containing path separators could map outside the folder. Such a save is
             ' skipped without any message.
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             ' ContentType is what the browser declared. The limit is strictly under 6,000,000
             ' bytes, so a file of exactly 6,000,000 bytes gets the size message.
             If docUpload1.PostedFile.ContentType = "image/jpeg" And docUpload1.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload1.PostedFile.SaveAs(fullFileDir)
+                docUpload1.PostedFile.SaveAs(fullFilePath)
                 ' The preview shows the new file only if it is on disk after SaveAs; otherwise it
                 ' falls back to the placeholder image.
-                If System.IO.File.Exists(fullFileDir) = True Then
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_1.jpg"
                     ImageButton1.ImageUrl = stemp
                 Else
@@ -102,19 +102,19 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload2_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload2.Click
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload2.HasFile = True And docUpload2.PostedFile.FileName.Length > 3 AndAlso docUpload2.PostedFile.FileName.Substring(docUpload2.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_2.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_2.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload2.PostedFile.ContentType = "image/jpeg" And docUpload2.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload2.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload2.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_2.jpg"
                     ImageButton2.ImageUrl = stemp
                 Else
@@ -129,19 +129,19 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload3_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnUpload3.Click
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload3.HasFile = True And docUpload3.PostedFile.FileName.Length > 3 AndAlso docUpload3.PostedFile.FileName.Substring(docUpload3.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_3.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_3.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload3.PostedFile.ContentType = "image/jpeg" And docUpload3.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload3.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload3.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_3.jpg"
                     ImageButton3.ImageUrl = stemp
                 Else
@@ -160,19 +160,19 @@ Partial Class _AdminF3
     ''' run only if the button markup names them in OnClick.
     ''' </summary>
     Protected Sub btnUpload4_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload4.HasFile = True And docUpload4.PostedFile.FileName.Length > 3 AndAlso docUpload4.PostedFile.FileName.Substring(docUpload4.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_4.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_4.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload4.PostedFile.ContentType = "image/jpeg" And docUpload4.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload4.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload4.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_4.jpg"
                     ImageButton4.ImageUrl = stemp
                 Else
@@ -187,19 +187,19 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload5_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload5.HasFile = True And docUpload5.PostedFile.FileName.Length > 3 AndAlso docUpload5.PostedFile.FileName.Substring(docUpload5.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_5.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_5.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload5.PostedFile.ContentType = "image/jpeg" And docUpload5.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload5.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload5.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_5.jpg"
                     ImageButton5.ImageUrl = stemp
                 Else
@@ -214,19 +214,19 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload6_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload6.HasFile = True And docUpload6.PostedFile.FileName.Length > 3 AndAlso docUpload6.PostedFile.FileName.Substring(docUpload6.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_6.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_6.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload6.PostedFile.ContentType = "image/jpeg" And docUpload6.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload6.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload6.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_6.jpg"
                     ImageButton6.ImageUrl = stemp
                 Else
@@ -241,19 +241,19 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload7_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload7.HasFile = True And docUpload7.PostedFile.FileName.Length > 3 AndAlso docUpload7.PostedFile.FileName.Substring(docUpload7.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_7.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_7.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload7.PostedFile.ContentType = "image/jpeg" And docUpload7.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload7.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload7.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_7.jpg"
                     ImageButton7.ImageUrl = stemp
                 Else
@@ -268,19 +268,19 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload8_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload8.HasFile = True And docUpload8.PostedFile.FileName.Length > 3 AndAlso docUpload8.PostedFile.FileName.Substring(docUpload8.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_8.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_8.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload8.PostedFile.ContentType = "image/jpeg" And docUpload8.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload8.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload8.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_8.jpg"
                     ImageButton8.ImageUrl = stemp
                 Else
@@ -295,19 +295,19 @@ Partial Class _AdminF3
     End Sub
 
     Protected Sub btnUpload9_Click(ByVal sender As Object, ByVal e As EventArgs)
-        Dim fullFileDir As String
+        Dim fullFilePath As String
         If docUpload9.HasFile = True And docUpload9.PostedFile.FileName.Length > 3 AndAlso docUpload9.PostedFile.FileName.Substring(docUpload9.PostedFile.FileName.Length - 3, 3).ToLower = "jpg" Then
             '---------file name for save path and db
-            fullFileDir = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_9.jpg")
-            If Not IsInStudDocumentFolder(fullFileDir) Then Exit Sub
+            fullFilePath = Server.MapPath("~/freshydata/studdocument/" + TextPIN.Text + "_9.jpg")
+            If Not IsInStudDocumentFolder(fullFilePath) Then Exit Sub
             If docUpload9.PostedFile.ContentType = "image/jpeg" And docUpload9.PostedFile.ContentLength < 6000000 Then
                 '------delete the same name file
-                If System.IO.File.Exists(fullFileDir) = True Then
-                    System.IO.File.Delete(fullFileDir)
+                If System.IO.File.Exists(fullFilePath) = True Then
+                    System.IO.File.Delete(fullFilePath)
                 End If
                 '-----------------------
-                docUpload9.PostedFile.SaveAs(fullFileDir)
-                If System.IO.File.Exists(fullFileDir) = True Then
+                docUpload9.PostedFile.SaveAs(fullFilePath)
+                If System.IO.File.Exists(fullFilePath) = True Then
                     Dim stemp As String = "~/freshydata/studdocument/" + TextPIN.Text + "_9.jpg"
                     ImageButton9.ImageUrl = stemp
                 Else
@@ -335,12 +335,12 @@ Partial Class _AdminF3
     ''' compared without case; a subfolder fails too. Example: "...\studdocument\123_1.jpg" passes,
     ''' while a PIN of "a\b" gives parent "...\studdocument\a" and fails.
     ''' </summary>
-    Private Function IsInStudDocumentFolder(ByVal fullFileDir As String) As Boolean
+    Private Function IsInStudDocumentFolder(ByVal fullFilePath As String) As Boolean
         ' TrimEnd drops the trailing separator from the mapped folder because GetDirectoryName
         ' returns its result without one. Without the trim, equal folders would never compare
         ' equal.
         Dim baseDir As String = System.IO.Path.GetFullPath(Server.MapPath("~/freshydata/studdocument/")).TrimEnd(System.IO.Path.DirectorySeparatorChar, System.IO.Path.AltDirectorySeparatorChar)
-        Dim fileDir As String = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(fullFileDir))
+        Dim fileDir As String = System.IO.Path.GetDirectoryName(System.IO.Path.GetFullPath(fullFilePath))
         Return String.Equals(baseDir, fileDir, StringComparison.OrdinalIgnoreCase)
     End Function
 

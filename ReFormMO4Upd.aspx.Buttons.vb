@@ -347,57 +347,57 @@ Partial Public Class ReFormMO4Upd
 
     '-------------- Image Button Click - Enlarge ----------
     Protected Sub ImageButton1_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload1.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton1.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload1.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton1.ImageUrl)
     End Sub
 
     Protected Sub ImageButton2_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload2.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton2.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload2.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton2.ImageUrl)
     End Sub
 
     Protected Sub ImageButton3_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload3.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton3.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload3.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton3.ImageUrl)
     End Sub
 
     Protected Sub ImageButton4_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload4.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton4.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload4.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton4.ImageUrl)
     End Sub
 
     Protected Sub ImageButton5_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload5.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton5.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload5.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton5.ImageUrl)
     End Sub
 
     Protected Sub ImageButton6_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload6.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton6.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload6.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton6.ImageUrl)
     End Sub
 
     Protected Sub ImageButton7_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload7.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton7.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload7.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton7.ImageUrl)
     End Sub
 
     Protected Sub ImageButton8_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload8.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton8.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload8.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton8.ImageUrl)
     End Sub
 
     Protected Sub ImageButton9_Click(ByVal sender As System.Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Dim strx As String
-        strx = lblUpload9.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
-        Response.Redirect("FreshyPhotoC.aspx?H=" & strx & "&I=" & ImageButton9.ImageUrl)
+        Dim strCaption As String
+        strCaption = lblUpload9.Text + " ของ" + TextFirstName.Text.Trim + " " + TextLastName.Text.Trim
+        Response.Redirect("FreshyPhotoC.aspx?H=" & strCaption & "&I=" & ImageButton9.ImageUrl)
     End Sub
 
     Protected Sub ButtonConfirm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
